@@ -1,0 +1,4 @@
+Partial Public Class frmPre_ManModPresupuesto
+    Inherits System.Windows.Forms.Form
+
+End Class
