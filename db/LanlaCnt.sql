@@ -1,0 +1,1 @@
+-- Database modstrBDCnt: its tables come with the screens that use them.

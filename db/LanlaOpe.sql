@@ -1,0 +1,1 @@
+-- Database modstrBDOpe: its tables come with the screens that use them.

@@ -1,0 +1,1 @@
+-- Database modstrBDPol: its tables come with the screens that use them.

@@ -1,0 +1,36 @@
+''' <summary>
+''' Main menu: one entry per top-level screen.
+''' </summary>
+Public Class frmPre_MenuPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuPrincipal As System.Windows.Forms.MainMenu
+    Friend WithEvents mnuSistema As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuSalir As System.Windows.Forms.MenuItem
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub InitializeComponent()
+        Me.mnuPrincipal = New System.Windows.Forms.MainMenu
+        Me.mnuSistema = New System.Windows.Forms.MenuItem("&Sistema")
+        Me.mnuSalir = New System.Windows.Forms.MenuItem("&Salir")
+        Me.mnuSistema.MenuItems.Add(Me.mnuSalir)
+        Me.mnuPrincipal.MenuItems.Add(Me.mnuSistema)
+        Me.Menu = Me.mnuPrincipal
+        Me.ClientSize = New System.Drawing.Size(640, 120)
+        Me.Name = "frmPre_MenuPrincipal"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Presupuestos y Facturas"
+    End Sub
+
+    Private Sub frmPre_MenuPrincipal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = "Presupuestos y Facturas - " & modNombreEmpresa & " - " & modNomMes & " " & modAno
+    End Sub
+
+    Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSalir.Click
+        Me.Close()
+    End Sub
+End Class

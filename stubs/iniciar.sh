@@ -1,0 +1,21 @@
+#!/usr/bin/env bash
+# Starts what the program needs here: MariaDB (if it is not running), the databases of db/ (each file
+# db/NAME.sql makes database NAME; its statements can be run again), and the SQL Server stand-in
+# (stubs/SqlServer) on 127.0.0.1:1433, in the background.
+set -e
+cd "$(dirname "$0")/.."
+if ! mariadb -e "SELECT 1" >/dev/null 2>&1; then
+  mkdir -p /run/mysqld && chown mysql:mysql /run/mysqld 2>/dev/null || true
+  (mysqld_safe >/dev/null 2>&1 &)
+  for i in $(seq 1 60); do mariadb -e "SELECT 1" >/dev/null 2>&1 && break; sleep 1; done
+fi
+for f in db/*.sql; do
+  base=$(basename "$f" .sql)
+  mariadb -e "CREATE DATABASE IF NOT EXISTS \`$base\` CHARACTER SET utf8mb4"
+  mariadb "$base" < "$f"
+done
+if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
+  dotnet build stubs/SqlServer -nologo -v:q -c Release -o stubs/SqlServer/bin/out >/dev/null
+  nohup dotnet stubs/SqlServer/bin/out/SqlServer.dll --port 1433 >/tmp/lanlarel-sqlserver.log 2>&1 &
+  for i in $(seq 1 30); do (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null && break; sleep 1; done
+fi
