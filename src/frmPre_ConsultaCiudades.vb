@@ -129,7 +129,7 @@ Partial Public Class frmPre_ConsultaCiudades
             dapCiudades.Fill(dasCiudades, "tblCiu")
             If Not dasCiudades Is Nothing Then
                 grdCiudades.DataSource = dasCiudades.Tables("tblCiu")
-                grdCiudades.TableStyles.Add(DataGridTableStyle1)
+                If Not grdCiudades.TableStyles.Contains(DataGridTableStyle1) Then grdCiudades.TableStyles.Add(DataGridTableStyle1)
                 davCiudades = dasCiudades.Tables("tblCiu").DefaultView
                 ' Only selects the first row when the query returned at least one.
                 If grdCiudades.CurrentRowIndex <> -1 Then

@@ -148,7 +148,7 @@ Public Class frmPre_ConsultarPedimentos
 
             If Not dasCdx Is Nothing Then
                 grdCdx.DataSource = dasCdx.Tables("tblCdx")
-                grdCdx.TableStyles.Add(DataGridTableStyle1)
+                If Not grdCdx.TableStyles.Contains(DataGridTableStyle1) Then grdCdx.TableStyles.Add(DataGridTableStyle1)
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
                 ' With an empty result there is no current row, so nothing is selected.
                 If Me.grdCdx.CurrentRowIndex <> -1 Then Me.grdCdx.Select(0)

@@ -23,7 +23,7 @@ Module modInicio
             modCliPub = .modCliPub : modAge = .modAge : modAlmVta = .modAlmVta
             modCtaIvaF = .modCtaIvaF : modComent = .modComent
             modTca = .modTca : modDecIva = .modDecIva
-            mPathPdf = .mPathPdf
+            mPathPdf = .mPathPdf : modLogoChico = .modLogoChico
         End With
         ' Working period: the current month of the current year, up to its last day.
         modAno = Today.Year.ToString

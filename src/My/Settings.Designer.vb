@@ -192,6 +192,14 @@ Namespace My
                 Return CType(Me("mPathPdf"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property modLogoChico() As String
+            Get
+                Return CType(Me("modLogoChico"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

@@ -1,0 +1,77 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>What the tests share: answering dialogs that block, clicking toolbars, reading the database.</summary>
+Module Ayudante
+
+    ''' <summary>Texts of the message boxes closed by AlAbrir's timers.</summary>
+    Public Mensajes As New List(Of String)
+
+    ''' <summary>
+    ''' When a form of type T opens (a ShowDialog blocks the test meanwhile), runs accion on it once and
+    ''' then closes it if it is still open. Until Termina, it also answers every message box, keeping
+    ''' its text in Mensajes. An exception in accion is thrown again by Termina.
+    ''' </summary>
+    Public Function AlAbrir(Of T As Form)(ByVal accion As Action(Of T)) As Timer
+        Dim tmr As New Timer With {.Interval = 50}
+        Dim bolHecho As Boolean = False
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                     If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                                         Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                         Mensajes.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
+                                         f.Close()
+                                     ElseIf Not bolHecho AndAlso TypeOf f Is T AndAlso f.Visible Then
+                                         bolHecho = True
+                                         Try
+                                             accion(CType(f, T))
+                                         Catch ex As Exception
+                                             tmr.Tag = ex
+                                         End Try
+                                         If Not f.IsDisposed Then f.Close()
+                                     End If
+                                 Next
+                             End Sub
+        tmr.Start()
+        Return tmr
+    End Function
+
+    Public Sub Termina(ByVal tmr As Timer)
+        tmr.Stop()
+        If TypeOf tmr.Tag Is Exception Then Throw New Exception("En el dialogo", CType(tmr.Tag, Exception))
+    End Sub
+
+    ''' <summary>Raises ButtonClick for a toolbar button, as a click on it does.</summary>
+    Public Sub Pulsa(ByVal tba As ToolBar, ByVal intBoton As Integer)
+        GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(tba, New Object() {New ToolBarButtonClickEventArgs(tba.Buttons(intBoton))})
+    End Sub
+
+    Public Sub Ejecuta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object())
+        Using cnn As New SqlConnection(strCnn)
+            cnn.Open()
+            Dim cmd As New SqlCommand(strSql, cnn)
+            For i As Integer = 0 To valores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Consulta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object()) As Object
+        Using cnn As New SqlConnection(strCnn)
+            cnn.Open()
+            Dim cmd As New SqlCommand(strSql, cnn)
+            For i As Integer = 0 To valores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Public Function Marca() As String
+        Return Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper
+    End Function
+End Module
