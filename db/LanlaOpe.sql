@@ -17,3 +17,94 @@ CREATE TABLE IF NOT EXISTS OpePed (
 );
 CREATE OR REPLACE VIEW vwPed AS
   SELECT OpePed_Ped AS aPed, OpePed_Fec AS aFec, OpePed_Adu AS aAdu FROM OpePed;
+
+-- Clients: every column is read as text; by position 1 RFC, 2 name, 3 address, 4 colonia, 5 city,
+-- 6 postal code, 7 phone, 10 folio, 11 CURP, 16/17 account and name, 18/19 dollar account and name, 24 zone.
+CREATE TABLE IF NOT EXISTS OpeCli (
+  OpeCli_Cve VARCHAR(5) NOT NULL PRIMARY KEY,
+  OpeCli_Rfc VARCHAR(13), OpeCli_Nom VARCHAR(80), OpeCli_Dom VARCHAR(80), OpeCli_Col VARCHAR(60),
+  OpeCli_Ciu VARCHAR(5), OpeCli_Cp VARCHAR(5), OpeCli_Tel VARCHAR(30), OpeCli_Fax VARCHAR(30), OpeCli_Mail VARCHAR(60),
+  OpeCli_Fol VARCHAR(10), OpeCli_Curp VARCHAR(18), OpeCli_Con VARCHAR(60), OpeCli_Dia VARCHAR(5), OpeCli_Lim VARCHAR(15),
+  OpeCli_Gpo VARCHAR(3), OpeCli_Cta VARCHAR(19), OpeCli_NomCta VARCHAR(80), OpeCli_Cta2 VARCHAR(19), OpeCli_NomCta2 VARCHAR(80),
+  OpeCli_Sel VARCHAR(100), OpeCli_Obs VARCHAR(250), OpeCli_Ext1 VARCHAR(30), OpeCli_Ext2 VARCHAR(30), OpeCli_Zon VARCHAR(3)
+);
+
+-- Agents (4-digit key; 1 name).
+CREATE TABLE IF NOT EXISTS OpeAge (
+  OpeAge_Cve VARCHAR(4) NOT NULL PRIMARY KEY,
+  OpeAge_Nom VARCHAR(60)
+);
+
+-- Warehouses (3-digit key; 1 name, 2 account, 3 account name).
+CREATE TABLE IF NOT EXISTS OpeAlm (
+  OpeAlm_Clave VARCHAR(3) NOT NULL PRIMARY KEY,
+  OpeAlm_Nom VARCHAR(60), OpeAlm_Cta VARCHAR(19), OpeAlm_NomCta VARCHAR(80)
+);
+
+-- IVA tables (1-character key; 1 rate in percent).
+CREATE TABLE IF NOT EXISTS OpeIva (
+  OpeIva_Clave VARCHAR(1) NOT NULL PRIMARY KEY,
+  OpeIva_Por DECIMAL(9,4) NOT NULL DEFAULT 0,
+  OpeIva_Des VARCHAR(40)
+);
+
+-- Groups of items and clients (3-digit key; 1 description).
+CREATE TABLE IF NOT EXISTS OpeGpo (
+  OpeGpo_Clave VARCHAR(3) NOT NULL PRIMARY KEY,
+  OpeGpo_Des VARCHAR(60)
+);
+
+-- Items: key = type character + 5 digits. 53 columns in the order of frmPre_AltaInsMp's INSERT.
+CREATE TABLE IF NOT EXISTS OpeIns (
+  OpeIns_Cve VARCHAR(6) NOT NULL PRIMARY KEY,
+  OpeIns_Des VARCHAR(80), OpeIns_Uco VARCHAR(8), OpeIns_Uco2 VARCHAR(8),
+  OpeIns_Pco DECIMAL(18,4) DEFAULT 0, OpeIns_Pan DECIMAL(18,4) DEFAULT 0, OpeIns_Fco DECIMAL(18,4) DEFAULT 1,
+  OpeIns_Fec DATETIME, OpeIns_Tip VARCHAR(2), OpeIns_Img VARCHAR(100), OpeIns_Prv VARCHAR(20), OpeIns_Upc VARCHAR(20),
+  OpeIns_Gpo VARCHAR(3), OpeIns_Sel VARCHAR(100), OpeIns_Iva VARCHAR(1), OpeIns_X15 VARCHAR(10), OpeIns_X16 VARCHAR(10),
+  OpeIns_Min DECIMAL(18,4) DEFAULT 0, OpeIns_Max DECIMAL(18,4) DEFAULT 0,
+  OpeIns_Pve DECIMAL(18,4) DEFAULT 0, OpeIns_Pre DECIMAL(18,4) DEFAULT 0, OpeIns_Pes DECIMAL(18,4) DEFAULT 0,
+  OpeIns_X22 DECIMAL(18,4) DEFAULT 0, OpeIns_X23 DECIMAL(18,4) DEFAULT 0,
+  OpeIns_Pov DECIMAL(18,4) DEFAULT 0, OpeIns_Por DECIMAL(18,4) DEFAULT 0, OpeIns_Poe DECIMAL(18,4) DEFAULT 0,
+  OpeIns_X27 DECIMAL(18,4) DEFAULT 0, OpeIns_X28 DECIMAL(18,4) DEFAULT 0, OpeIns_X29 VARCHAR(50),
+  OpeIns_Cd0 DECIMAL(18,4) DEFAULT 0, OpeIns_Pd1 DECIMAL(18,4) DEFAULT 0, OpeIns_Pd2 DECIMAL(18,4) DEFAULT 0,
+  OpeIns_Pd3 DECIMAL(18,4) DEFAULT 0, OpeIns_X34 DECIMAL(18,4) DEFAULT 0, OpeIns_X35 DECIMAL(18,4) DEFAULT 0,
+  OpeIns_Tca DECIMAL(18,4) DEFAULT 1, OpeIns_Emp DECIMAL(18,4) DEFAULT 1, OpeIns_Uem VARCHAR(8),
+  OpeIns_Aci VARCHAR(100), OpeIns_Acc VARCHAR(100), OpeIns_CtaCntCom VARCHAR(19), OpeIns_CtaCntVta VARCHAR(19),
+  OpeIns_Fam VARCHAR(10), OpeIns_Iesp VARCHAR(2),
+  OpeIns_PorCms1 DECIMAL(18,4) DEFAULT 0, OpeIns_PorCms2 DECIMAL(18,4) DEFAULT 0, OpeIns_PorCms3 DECIMAL(18,4) DEFAULT 0,
+  OpeIns_CatSat VARCHAR(8), OpeIns_UniSat VARCHAR(3), OpeIns_CveSatDes VARCHAR(250), OpeIns_UniSatDes VARCHAR(250),
+  OpeIns_CtaPredial VARCHAR(12)
+);
+
+-- Quote headers. Column 0 is an identity that an INSERT without a column list skips; the 23 values of
+-- frmPre_Presupuesto's INSERT follow in order. Sfa '1' means still to invoice.
+CREATE TABLE IF NOT EXISTS OpePre (
+  OpePre_Id INT AUTO_INCREMENT PRIMARY KEY,
+  OpePre_Cve VARCHAR(10) NOT NULL UNIQUE, OpePre_Num VARCHAR(5), OpePre_Fec DATETIME,
+  OpePre_Tca DECIMAL(18,4), OpePre_Piv DECIMAL(18,4), OpePre_Iva DECIMAL(18,4), OpePre_Mon VARCHAR(1), OpePre_Tiv VARCHAR(1),
+  OpePre_Sta VARCHAR(1), OpePre_Hoj VARCHAR(9), OpePre_Ord VARCHAR(20), OpePre_Age VARCHAR(4), OpePre_Cc VARCHAR(1),
+  OpePre_Sfa VARCHAR(1), OpePre_X15 VARCHAR(1), OpePre_FecReg DATETIME, OpePre_X17 DECIMAL(18,4), OpePre_X18 DECIMAL(18,4),
+  OpePre_DesEsp VARCHAR(250), OpePre_DesLey VARCHAR(250), OpePre_FecEnt DATETIME, OpePre_HorEnt VARCHAR(10), OpePre_Ant DECIMAL(18,4)
+);
+
+-- Quote lines: Con is the identity, Sur the quantity supplied.
+CREATE TABLE IF NOT EXISTS OpeMpr (
+  OpeMpr_Con INT AUTO_INCREMENT PRIMARY KEY,
+  OpeMpr_Cve VARCHAR(10) NOT NULL, OpeMpr_Ins VARCHAR(6), OpeMpr_Can DECIMAL(18,4), OpeMpr_Uni DECIMAL(18,4),
+  OpeMpr_Sur DECIMAL(18,4), OpeMpr_Iva DECIMAL(18,4), OpeMpr_Txt VARCHAR(250),
+  KEY (OpeMpr_Cve)
+);
+
+CREATE OR REPLACE VIEW vwMpr AS
+  SELECT m.OpeMpr_Cve AS aCve, m.OpeMpr_Con AS aCon, m.OpeMpr_Ins AS aIns, m.OpeMpr_Txt AS aTxt, m.OpeMpr_Can AS aCan,
+         m.OpeMpr_Sur AS aSur, i.OpeIns_Uco AS aUco, m.OpeMpr_Uni AS aUni, m.OpeMpr_Can * m.OpeMpr_Uni AS aExt,
+         i.OpeIns_Iva AS aTiv, m.OpeMpr_Iva AS aIva, p.OpePre_Tca AS aTca, i.OpeIns_Pco AS aCto
+  FROM OpeMpr m LEFT JOIN OpeIns i ON i.OpeIns_Cve = m.OpeMpr_Ins LEFT JOIN OpePre p ON p.OpePre_Cve = m.OpeMpr_Cve;
+
+CREATE OR REPLACE VIEW vwPre AS
+  SELECT p.OpePre_Cve AS aCve, p.OpePre_Fec AS aFec, SUBSTRING(p.OpePre_Cve, 5, 6) AS aFac, p.OpePre_Num AS aNum,
+         c.OpeCli_Nom AS aNom, s.aSub, p.OpePre_Iva AS aIva, s.aSub + COALESCE(p.OpePre_Iva, 0) AS aTot,
+         p.OpePre_Sfa AS aSfa, p.OpePre_Age AS aAge, p.OpePre_Mon AS aMon
+  FROM OpePre p LEFT JOIN OpeCli c ON c.OpeCli_Cve = p.OpePre_Num
+  JOIN (SELECT p2.OpePre_Cve AS aCve, COALESCE(SUM(m.OpeMpr_Can * m.OpeMpr_Uni), 0) AS aSub
+        FROM OpePre p2 LEFT JOIN OpeMpr m ON m.OpeMpr_Cve = p2.OpePre_Cve GROUP BY p2.OpePre_Cve) s ON s.aCve = p.OpePre_Cve;

@@ -29,6 +29,7 @@ Public Class frmPre_ImpReportes
         Dim strTitulo As String
         Select Case modRep
             Case 5 : strTitulo = "Catálogo de ciudades"
+            Case 24 : strTitulo = "Presupuesto"
             Case 36 : strTitulo = "Pedimentos"
             Case Else : strTitulo = "Reporte " & modRep
         End Select
