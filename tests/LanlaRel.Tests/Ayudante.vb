@@ -50,16 +50,10 @@ Module Ayudante
     End Sub
 
     Public Sub Ejecuta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object())
-        Using cnn As New SqlConnection(strCnn)
-            cnn.Open()
-            Dim cmd As New SqlCommand(strSql, cnn)
-            For i As Integer = 0 To valores.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, valores(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        Consulta(strCnn, strSql, valores)
     End Sub
 
+    ''' <summary>Runs strSql with @p0, @p1, ... and returns the first column of its first row.</summary>
     Public Function Consulta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object()) As Object
         Using cnn As New SqlConnection(strCnn)
             cnn.Open()
