@@ -108,3 +108,66 @@ CREATE OR REPLACE VIEW vwPre AS
   FROM OpePre p LEFT JOIN OpeCli c ON c.OpeCli_Cve = p.OpePre_Num
   JOIN (SELECT p2.OpePre_Cve AS aCve, COALESCE(SUM(m.OpeMpr_Can * m.OpeMpr_Uni), 0) AS aSub
         FROM OpePre p2 LEFT JOIN OpeMpr m ON m.OpeMpr_Cve = p2.OpePre_Cve GROUP BY p2.OpePre_Cve) s ON s.aCve = p.OpePre_Cve;
+
+-- Item types, in the order of the type list of frmPre_AltaInsMp (the index is the stored type).
+CREATE TABLE IF NOT EXISTS OpeTip (
+  OpeTip_Cve VARCHAR(1) NOT NULL PRIMARY KEY,
+  OpeTip_Des VARCHAR(40)
+);
+INSERT IGNORE INTO OpeTip VALUES ('0', 'VARIOS'), ('1', 'MATERIA PRIMA'), ('2', 'MANO DE OBRA'), ('3', 'EQUIPO'), ('4', 'PRODUCTOS');
+CREATE OR REPLACE VIEW vwTipos AS SELECT OpeTip_Cve AS aCve, OpeTip_Des AS ades FROM OpeTip ORDER BY OpeTip_Cve;
+
+-- Selections (3-digit key = its position in OpeIns_Sel) and the income / purchase policy groups.
+CREATE TABLE IF NOT EXISTS OpeSel (OpeSel_Clave VARCHAR(3) NOT NULL PRIMARY KEY, OpeSel_Des VARCHAR(60));
+CREATE OR REPLACE VIEW vwSel AS SELECT OpeSel_Clave AS aCve, OpeSel_Des AS aDes FROM OpeSel;
+CREATE TABLE IF NOT EXISTS OpeAci (OpeAci_Clave VARCHAR(3) NOT NULL PRIMARY KEY, OpeAci_Des VARCHAR(60));
+CREATE TABLE IF NOT EXISTS OpeAcc (OpeAcc_Clave VARCHAR(3) NOT NULL PRIMARY KEY, OpeAcc_Des VARCHAR(60));
+
+-- Special tax (IEPS) tables and the SAT product and unit catalogues.
+CREATE TABLE IF NOT EXISTS OpeIesp (OpeIesp_Cve VARCHAR(2) NOT NULL PRIMARY KEY, OpeIesp_Por DECIMAL(9,4) NOT NULL DEFAULT 0, OpeIesp_Des VARCHAR(40));
+CREATE TABLE IF NOT EXISTS OpeCatSat (OpeCatSat_Cve VARCHAR(8) NOT NULL PRIMARY KEY, OpeCatSat_Des VARCHAR(250));
+CREATE TABLE IF NOT EXISTS OpeUniSat (OpeUniSat_Cve VARCHAR(3) NOT NULL PRIMARY KEY, OpeUniSat_Des VARCHAR(250));
+
+-- Per item and warehouse (1-100): physical counts (OpeIfi, 26 columns) and costs (OpeCif, 16 columns);
+-- the key is warehouse + item, the item stands at position 15.
+CREATE TABLE IF NOT EXISTS OpeIfi (
+  OpeIfi_Cve VARCHAR(9) NOT NULL PRIMARY KEY,
+  OpeIfi_X1 DECIMAL(18,4), OpeIfi_X2 DECIMAL(18,4), OpeIfi_X3 DECIMAL(18,4), OpeIfi_X4 DECIMAL(18,4), OpeIfi_X5 DECIMAL(18,4),
+  OpeIfi_X6 DECIMAL(18,4), OpeIfi_X7 DECIMAL(18,4), OpeIfi_X8 DECIMAL(18,4), OpeIfi_X9 DECIMAL(18,4), OpeIfi_X10 DECIMAL(18,4),
+  OpeIfi_X11 DECIMAL(18,4), OpeIfi_X12 DECIMAL(18,4), OpeIfi_Ini DECIMAL(18,4), OpeIfi_Alm VARCHAR(3), OpeIfi_Ins VARCHAR(6),
+  OpeIfi_X16 DECIMAL(18,4), OpeIfi_X17 DECIMAL(18,4), OpeIfi_X18 DECIMAL(18,4), OpeIfi_X19 DECIMAL(18,4), OpeIfi_X20 DECIMAL(18,4),
+  OpeIfi_X21 DECIMAL(18,4), OpeIfi_X22 DECIMAL(18,4), OpeIfi_X23 DECIMAL(18,4), OpeIfi_X24 DECIMAL(18,4), OpeIfi_X25 DECIMAL(18,4),
+  KEY (OpeIfi_Ins)
+);
+CREATE TABLE IF NOT EXISTS OpeCif (
+  OpeCif_Cve VARCHAR(9) NOT NULL PRIMARY KEY,
+  OpeCif_X1 DECIMAL(18,4), OpeCif_X2 DECIMAL(18,4), OpeCif_X3 DECIMAL(18,4), OpeCif_X4 DECIMAL(18,4), OpeCif_X5 DECIMAL(18,4),
+  OpeCif_X6 DECIMAL(18,4), OpeCif_X7 DECIMAL(18,4), OpeCif_X8 DECIMAL(18,4), OpeCif_X9 DECIMAL(18,4), OpeCif_X10 DECIMAL(18,4),
+  OpeCif_X11 DECIMAL(18,4), OpeCif_X12 DECIMAL(18,4), OpeCif_X13 DECIMAL(18,4), OpeCif_Alm VARCHAR(3), OpeCif_Ins VARCHAR(6),
+  KEY (OpeCif_Ins)
+);
+CREATE OR REPLACE VIEW vwIfi2 AS SELECT OpeIfi_Cve AS aCve, OpeIfi_Ins AS aIns, OpeIfi_Alm AS aAlm, OpeIfi_Ini AS Ini FROM OpeIfi;
+
+-- Members of a product group (agrupación) with their quantities.
+CREATE TABLE IF NOT EXISTS OpeStk (
+  OpeStk_Con INT AUTO_INCREMENT PRIMARY KEY,
+  OpeStk_Gpo VARCHAR(3) NOT NULL, OpeStk_Ins VARCHAR(6) NOT NULL, OpeStk_Can DECIMAL(18,4)
+);
+CREATE OR REPLACE VIEW vwStk AS SELECT OpeStk_Gpo AS aGpo, OpeStk_Ins AS aIns, OpeStk_Can AS aCan FROM OpeStk;
+
+-- Stock movements: entries C, E, N, R, I, G; exits F, S, D, T, V, M, K, P.
+CREATE TABLE IF NOT EXISTS OpeMov (
+  OpeMov_Con INT AUTO_INCREMENT PRIMARY KEY,
+  OpeMov_Ins VARCHAR(6), OpeMov_Tip VARCHAR(1), OpeMov_Alm VARCHAR(3), OpeMov_Can DECIMAL(18,4), OpeMov_Fec DATETIME,
+  OpeMov_Num VARCHAR(5), OpeMov_Fac VARCHAR(10)
+);
+CREATE OR REPLACE VIEW vwMov AS
+  SELECT OpeMov_Ins AS aIns, OpeMov_Tip AS aTip, OpeMov_Alm AS aAlo, OpeMov_Can AS aCan, OpeMov_Fec AS aFec,
+         OpeMov_Num AS aNum, OpeMov_Fac AS aFac FROM OpeMov;
+
+-- Document lines (invoices and notes); an item with lines cannot be deleted.
+CREATE TABLE IF NOT EXISTS OpeCdx (
+  OpeCdx_Con INT AUTO_INCREMENT PRIMARY KEY,
+  OpeCdx_Cve VARCHAR(10) NOT NULL, OpeCdx_Ins VARCHAR(6), OpeCdx_Can DECIMAL(18,4), OpeCdx_Uni DECIMAL(18,4),
+  OpeCdx_Iva DECIMAL(18,4), OpeCdx_Txt VARCHAR(250)
+);

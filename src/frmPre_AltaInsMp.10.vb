@@ -54,7 +54,7 @@ Partial Public Class frmPre_AltaInsMp
                 grdSel.DataSource = davSel
                 ' CurrentRowIndex is -1 when the view has no rows, so the first row is selected
                 ' only when there is one.
-                If grdSel.CurrentRowIndex <> -1 Then
+                If grdSel.CurrentRowIndex <> -1 AndAlso davSel.Count > 0 Then
                     grdSel.Select(0)
                 End If
             End If
@@ -81,7 +81,7 @@ Partial Public Class frmPre_AltaInsMp
                 davSel = New DataView()
                 davSel = dasSel.Tables("grdSel").DefaultView
                 grdSel.DataSource = davSel
-                If grdSel.CurrentRowIndex <> -1 Then
+                If grdSel.CurrentRowIndex <> -1 AndAlso davSel.Count > 0 Then
                     grdSel.Select(0)
                 End If
             End If

@@ -378,7 +378,7 @@ Partial Public Class frmPre_AltaInsMp
         End If
 
     End Sub
-    Private Sub txtDes_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtDes_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDes.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             Proceso_cancelar()
             txtIns.Focus()

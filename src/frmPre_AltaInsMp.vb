@@ -193,7 +193,6 @@ Partial Public Class frmPre_AltaInsMp
     ''' and it must be closed before that connection runs another command.
     ''' </summary>
     Dim darIns As SqlDataReader
-    Dim strIns As String
 
 #End Region
 #Region "Dimensiones CLASIFICADORES"
@@ -211,7 +210,6 @@ Partial Public Class frmPre_AltaInsMp
 #Region "Dimensiones GRUPOS"
 
     Dim darGpo As SqlDataReader
-    Dim strGpo As String
 
 #End Region
 #Region "Dimensiones IVA"

@@ -46,3 +46,24 @@ Public Class frmPre_AltaIva
         Configura("tablas de iva", "OpeIva", "OpeIva_Clave", "Tabla", 1, "OpeIva_Por", "Porcentaje", 8, "OpeIva_Des", "Descripción", 40)
     End Sub
 End Class
+
+Public Class frmPre_AltaGrupos
+    Inherits frmPre_Alta
+    Public Sub New()
+        Configura("grupos", "OpeGpo", "OpeGpo_Clave", "Clave", 3, "OpeGpo_Des", "Descripción", 60)
+    End Sub
+End Class
+
+Public Class frmPre_AltaSel2
+    Inherits frmPre_Alta
+    Public Sub New()
+        Configura("selecciones", "OpeSel", "OpeSel_Clave", "Clave", 3, "OpeSel_Des", "Descripción", 60)
+    End Sub
+End Class
+
+Public Class frmPre_AltIesp
+    Inherits frmPre_Alta
+    Public Sub New()
+        Configura("tablas de IEPS", "OpeIesp", "OpeIesp_Cve", "Tabla", 2, "OpeIesp_Por", "Porcentaje", 8, "OpeIesp_Des", "Descripción", 40)
+    End Sub
+End Class

@@ -77,13 +77,13 @@ Partial Public Class frmPre_ConsultaCiudades
     End Sub
   
     Private Sub grdCiudades_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCiudades.Click, grdCiudades.DoubleClick  'C
-        If grdCiudades.CurrentRowIndex <> -1 Then
+        If grdCiudades.CurrentRowIndex <> -1 AndAlso davCiudades.Count > 0 Then
             grdCiudades.Select(grdCiudades.CurrentRowIndex)
         End If
     End Sub
 
     Private Sub grdCiudades_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCiudades.DoubleClick  'C
-        If grdCiudades.CurrentRowIndex <> -1 Then
+        If grdCiudades.CurrentRowIndex <> -1 AndAlso davCiudades.Count > 0 Then
             Asigna_campos()
             Me.Close()
         End If
@@ -132,7 +132,7 @@ Partial Public Class frmPre_ConsultaCiudades
                 If Not grdCiudades.TableStyles.Contains(DataGridTableStyle1) Then grdCiudades.TableStyles.Add(DataGridTableStyle1)
                 davCiudades = dasCiudades.Tables("tblCiu").DefaultView
                 ' Only selects the first row when the query returned at least one.
-                If grdCiudades.CurrentRowIndex <> -1 Then
+                If grdCiudades.CurrentRowIndex <> -1 AndAlso davCiudades.Count > 0 Then
                     grdCiudades.Select(0)
                 End If
             End If

@@ -151,7 +151,7 @@ Public Class frmPre_ConsultarPedimentos
                 If Not grdCdx.TableStyles.Contains(DataGridTableStyle1) Then grdCdx.TableStyles.Add(DataGridTableStyle1)
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
                 ' With an empty result there is no current row, so nothing is selected.
-                If Me.grdCdx.CurrentRowIndex <> -1 Then Me.grdCdx.Select(0)
+                If Me.grdCdx.CurrentRowIndex <> -1 AndAlso davCdx.Count > 0 Then Me.grdCdx.Select(0)
             End If
 
         Catch ex As Exception

@@ -93,3 +93,71 @@ Public Class frmPre_ConsultarAgrupaciones2
         mDescripcion = If(drv Is Nothing, "", drv("aDes").ToString.Trim)
     End Sub
 End Class
+
+''' <summary>Groups of items and clients.</summary>
+Public Class frmPre_ConsultaGrupos
+    Inherits frmPre_ConsultarAgrupaciones
+    Public Sub New()
+        Text = "Sistema de Presupuestos - Consultar grupos"
+    End Sub
+End Class
+
+''' <summary>Selections (modAc 0), income policy groups (modAc 1) or purchase policy groups (modAc 2).</summary>
+Public Class frmPre_ConsultaSelecciones
+    Inherits frmPre_Consulta
+    Public Sub New()
+        Dim strTabla As String = If(modAc = 1, "OpeAci", If(modAc = 2, "OpeAcc", "OpeSel"))
+        Configura("Consultar selecciones", "SELECT " & strTabla & "_Clave AS aCve, " & strTabla & "_Des AS aDes FROM " & strTabla & " ORDER BY " & strTabla & "_Clave", "aDes", _
+                  "aCve", "Clave", 60, "aDes", "Descripción", 400)
+    End Sub
+    Protected Overrides Sub Asigna(ByVal drv As DataRowView)
+        modClaveSel = If(drv Is Nothing, "", drv("aCve").ToString.Trim)
+    End Sub
+End Class
+
+''' <summary>The SAT product keys; hands back the key and its description.</summary>
+Public Class frmPre_ConsultarCatProdSat
+    Inherits frmPre_Consulta
+    Public Sub New()
+        Configura("Catálogo de productos SAT", "SELECT OpeCatSat_Cve AS aCve, OpeCatSat_Des AS aDes FROM OpeCatSat ORDER BY OpeCatSat_Cve", "aDes", _
+                  "aCve", "Clave", 80, "aDes", "Descripción", 400)
+    End Sub
+    Protected Overrides Sub Asigna(ByVal drv As DataRowView)
+        mClave = If(drv Is Nothing, "", drv("aCve").ToString.Trim)
+        mClaveDes = If(drv Is Nothing, "", drv("aDes").ToString.Trim)
+    End Sub
+End Class
+
+''' <summary>The SAT unit keys; hands back the key and its description.</summary>
+Public Class frmPre_ConsultarCatUnidSat
+    Inherits frmPre_ConsultarCatProdSat
+    Public Sub New()
+        Text = "Sistema de Presupuestos - Catálogo de unidades SAT"
+        strSql = "SELECT OpeUniSat_Cve AS aCve, OpeUniSat_Des AS aDes FROM OpeUniSat ORDER BY OpeUniSat_Cve"
+    End Sub
+End Class
+
+''' <summary>Special tax (IEPS) tables.</summary>
+Public Class frmPre_ConsultarIesp
+    Inherits frmPre_Consulta
+    Public Sub New()
+        Configura("Consultar tablas de IEPS", "SELECT OpeIesp_Cve AS aCve, OpeIesp_Por AS aPor, OpeIesp_Des AS aDes FROM OpeIesp ORDER BY OpeIesp_Cve", "aDes", _
+                  "aCve", "Tabla", 60, "aPor", "%", 80, "aDes", "Descripción", 320)
+    End Sub
+    Protected Overrides Sub Asigna(ByVal drv As DataRowView)
+        mCveIesp = If(drv Is Nothing, "", drv("aCve").ToString.Trim)
+    End Sub
+End Class
+
+''' <summary>Accounts of the accounting catalogue (Cnt database); hands back the key in spaced form.</summary>
+Public Class frmPre_CatCtaDesMay
+    Inherits frmPre_Consulta
+    Public Sub New()
+        Configura("Catálogo de cuentas", "SELECT CntCat_Clave AS aCve, CntCat_Des AS aDes FROM CntCat ORDER BY CntCat_Clave", "aDes", _
+                  "aCve", "Cuenta", 140, "aDes", "Descripción", 340)
+        strConexion = modstrcnnBDCnt
+    End Sub
+    Protected Overrides Sub Asigna(ByVal drv As DataRowView)
+        modClaveCnt = If(drv Is Nothing, "", drv("aCve").ToString.Trim)
+    End Sub
+End Class
