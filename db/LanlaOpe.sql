@@ -171,3 +171,32 @@ CREATE TABLE IF NOT EXISTS OpeCdx (
   OpeCdx_Cve VARCHAR(10) NOT NULL, OpeCdx_Ins VARCHAR(6), OpeCdx_Can DECIMAL(18,4), OpeCdx_Uni DECIMAL(18,4),
   OpeCdx_Iva DECIMAL(18,4), OpeCdx_Txt VARCHAR(250)
 );
+
+-- Zones: 1 description, 2/3 account and name, 4 IVA table.
+CREATE TABLE IF NOT EXISTS OpeZon (
+  OpeZon_Cve VARCHAR(3) NOT NULL PRIMARY KEY,
+  OpeZon_Des VARCHAR(60), OpeZon_Cta VARCHAR(19), OpeZon_NomCta VARCHAR(80), OpeZon_Iva VARCHAR(1)
+);
+
+-- Folio counters; row '0001' holds the last quote folio (column 12) and the last draft folio (13).
+CREATE TABLE IF NOT EXISTS OpeFol (
+  OpeFol_Cve VARCHAR(4) NOT NULL PRIMARY KEY,
+  OpeFol_F1 INT DEFAULT 0, OpeFol_F2 INT DEFAULT 0, OpeFol_F3 INT DEFAULT 0, OpeFol_F4 INT DEFAULT 0, OpeFol_F5 INT DEFAULT 0,
+  OpeFol_F6 INT DEFAULT 0, OpeFol_F7 INT DEFAULT 0, OpeFol_F8 INT DEFAULT 0, OpeFol_F9 INT DEFAULT 0, OpeFol_F10 INT DEFAULT 0,
+  OpeFol_F11 INT DEFAULT 0, OpeFol_Pre INT DEFAULT 0, OpeFol_Imp INT DEFAULT 0
+);
+INSERT IGNORE INTO OpeFol (OpeFol_Cve) VALUES ('0001');
+
+-- Next quote folio and next draft folio: advance the counter and return it.
+DELIMITER //
+CREATE OR REPLACE PROCEDURE sp_FolioPre()
+BEGIN
+  UPDATE OpeFol SET OpeFol_Pre = OpeFol_Pre + 1 WHERE OpeFol_Cve = '0001';
+  SELECT OpeFol_Pre FROM OpeFol WHERE OpeFol_Cve = '0001';
+END //
+CREATE OR REPLACE PROCEDURE sp_FolioImp()
+BEGIN
+  UPDATE OpeFol SET OpeFol_Imp = OpeFol_Imp + 1 WHERE OpeFol_Cve = '0001';
+  SELECT OpeFol_Imp FROM OpeFol WHERE OpeFol_Cve = '0001';
+END //
+DELIMITER ;

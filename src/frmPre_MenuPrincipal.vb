@@ -7,6 +7,8 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuPrincipal As System.Windows.Forms.MainMenu
     Friend WithEvents mnuSistema As System.Windows.Forms.MenuItem
     Friend WithEvents mnuSalir As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPresupuestos As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
 
     Public Sub New()
         MyBase.New()
@@ -18,7 +20,10 @@ Public Class frmPre_MenuPrincipal
         Me.mnuSistema = New System.Windows.Forms.MenuItem("&Sistema")
         Me.mnuSalir = New System.Windows.Forms.MenuItem("&Salir")
         Me.mnuSistema.MenuItems.Add(Me.mnuSalir)
-        Me.mnuPrincipal.MenuItems.Add(Me.mnuSistema)
+        Me.mnuPresupuestos = New System.Windows.Forms.MenuItem("&Presupuestos")
+        Me.mnuPresupuesto = New System.Windows.Forms.MenuItem("&Presupuestar")
+        Me.mnuPresupuestos.MenuItems.Add(Me.mnuPresupuesto)
+        Me.mnuPrincipal.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSistema, Me.mnuPresupuestos})
         Me.Menu = Me.mnuPrincipal
         Me.ClientSize = New System.Drawing.Size(640, 120)
         Me.Name = "frmPre_MenuPrincipal"
@@ -28,6 +33,11 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub frmPre_MenuPrincipal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Presupuestos y Facturas - " & modNombreEmpresa & " - " & modNomMes & " " & modAno
+    End Sub
+
+    Private Sub mnuPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPresupuesto.Click
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
     End Sub
 
     Private Sub mnuSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSalir.Click

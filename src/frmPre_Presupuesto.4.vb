@@ -5,7 +5,7 @@ Partial Public Class frmPre_Presupuesto
 
 #Region " Windows Form Designer generated code "
 
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         'Exhibe la imagen de logo tipo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -41,10 +41,10 @@ Partial Public Class frmPre_Presupuesto
         txtCli.Focus()
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Closed
     End Sub
 
-    Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
         ' The cases refer to positions in tbaPrincipal.Buttons, so inserting or reordering buttons
         ' changes which action runs.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
@@ -83,7 +83,7 @@ Partial Public Class frmPre_Presupuesto
                 txtCli.Focus()
             Case 10
                 Call Proceso_cancelar()
-                txtIva.Text = "" : txtAnt.Text = "'"
+                txtIva.Text = "" : txtAnt.Text = ""
                 Carga_FormatoCdx()
                 txtCli.Focus()
             Case 12
@@ -243,7 +243,7 @@ Partial Public Class frmPre_Presupuesto
         End Try
     End Sub
 
-    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrar.Click
         ' -1 means no row is selected. bolNuevoCdx is still set below in that case.
         If grdCdx.CurrentRowIndex <> -1 Then
             davCdx.Delete(grdCdx.CurrentRowIndex)
@@ -255,11 +255,11 @@ Partial Public Class frmPre_Presupuesto
         bolNuevoCdx = True
     End Sub
 
-    Private Sub btnLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLimpiar.Click
         Call Limpiar_Insumo()
     End Sub
 
-    Private Sub btnGrabar_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnGrabar_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGrabar.Click
         ' An unparsable quantity or unit price is taken as 0 before Proceso_BorraModifica runs.
         Try
             decCan = CDec(txtCan.Text)
@@ -276,14 +276,14 @@ Partial Public Class frmPre_Presupuesto
         txtTipIns.Focus()
     End Sub
 
-    Private Sub txtAlm_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtAlm_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAlm.TextChanged
         If Len(txtAlm.Text) = txtAlm.MaxLength Then
             Proceso_claveAlm()
             txtAlm.Enabled = True : txtFac.Enabled = False : txtCli.Focus()
         End If
     End Sub
 
-    Private Sub txtAlm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAlm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAlm.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtAlm.Text) = 0 Or Val(txtAlm.Text) = 0 Then
                 txtAlm.Text = "" : txtAlm.Focus()
@@ -295,7 +295,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtAlm_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAlm_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlm.KeyPress
         ' Enter, Tab and Escape are kept out of the text. Movement between fields is handled in
         ' KeyDown and KeyUp instead.
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
@@ -310,7 +310,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub chkIva_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkIva_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIva.CheckedChanged
         If chkIva.Checked = True Then
             txtTabIva.Text = "" : lblIva.Text = "" : txtTabIva.Enabled = False
             lblPorIva.Text = ""
@@ -331,14 +331,14 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
         ' An empty tax table key falls back to "1", the same default as in chkIva_CheckedChanged.
         If Len(txtTabIva.Text) = 0 Then
             txtTabIva.Text = "1"
         End If
     End Sub
 
-    Private Sub txtTabIva_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTabIva.TextChanged
 
         If Len(txtTabIva.Text) = txtTabIva.MaxLength Then
             Call Leer_Iva()
@@ -351,13 +351,13 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtTca_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTca_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTca.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus()
         End If
     End Sub
 
-    Private Sub txtTca_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTca_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTca.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
         Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -376,7 +376,7 @@ Partial Public Class frmPre_Presupuesto
     ''' An empty or non-numeric exchange rate is replaced by 1.0000. For example, "17.5" becomes
     ''' "17.5000".
     ''' </summary>
-    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTca.LostFocus
         Try
             txtTca.Text = Format(CDec(txtTca.Text), "###0.0000")
         Catch ex As Exception
@@ -385,7 +385,7 @@ Partial Public Class frmPre_Presupuesto
         Call Tipo_de_Cambio() : txtTipIns.Focus()
     End Sub
 
-    Private Sub radP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radP.CheckedChanged
         If radP.Checked = True Then
             Call Exhibe_Pesos()
         Else
@@ -397,7 +397,7 @@ Partial Public Class frmPre_Presupuesto
     ''' radP and radD each react to both checking and unchecking. One switch raises two events that
     ''' call the same Exhibe_ routine, so that routine must give the same result when run twice.
     ''' </summary>
-    Private Sub radD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub radD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radD.CheckedChanged
         If radD.Checked = True Then
             Call Exhibe_Dolares()
         Else
@@ -405,11 +405,11 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtFac.LostFocus
         ErrorProv.SetError(txtFac, "")
     End Sub
 
-    Private Sub txtCli_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCli.TextChanged
         ' The lookup runs only once the code is full length. The padding in txtCli_KeyDown changes
         ' the text and so raises this handler again.
         If Len(txtCli.Text) = txtCli.MaxLength Then 'Valida el cliente
@@ -440,7 +440,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtCli_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCli_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCli.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
        Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -453,22 +453,22 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtCli_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCli_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCli.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtCli.Text = StrDup(5 - Len(txtCli.Text), "0") + txtCli.Text
         End If
     End Sub
 
-    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCli.LostFocus
     End Sub
 
-    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtAge.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtOrd_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOrd_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOrd.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
         Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -476,13 +476,13 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtTca.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtAge_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtAge_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtAge.TextChanged
         ' The length is fixed at 4 to match the padding in txtAge_KeyDown, not taken from
         ' MaxLength.
         If Len(txtAge.Text) = 4 Then
@@ -497,13 +497,13 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtAge.Text = StrDup(4 - Len(txtAge.Text), "0") + txtAge.Text
         End If
     End Sub
 
-    Private Sub txtAge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAge_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAge.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
         Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -516,19 +516,19 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtOrd.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtHoj_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtHoj_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtHoj.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
         Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -541,13 +541,13 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtAge.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtTipIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtTipIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
         If Len(txtTipIns.Text) = txtTipIns.MaxLength Then
             ' Only item types 0, 1 and 3 are accepted.
             Select Case Val(txtTipIns.Text)
@@ -562,13 +562,13 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTipIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtIns.Focus() : Exit Sub
         End If
     End Sub
 
-    Private Sub txtTipIns_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTipIns_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
        Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -581,7 +581,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtIns_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtIns.TextChanged
         If Len(txtIns.Text) = txtIns.MaxLength Then 'Valida el insumo
             ' Lines whose key equals modComent skip both the account check and the existence check
             ' and go straight to the description.
@@ -624,7 +624,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtIns_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIns_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If strClaveIns = modComent Then
                 txtCan.Enabled = True : txtUni.Enabled = True
@@ -637,7 +637,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtIns_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIns_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIns.KeyPress
         If e.KeyChar = Chr(Keys.Enter) Or e.KeyChar = Chr(Keys.Tab) _
        Or e.KeyChar = Chr(Keys.Escape) Then
             e.Handled = True
@@ -675,7 +675,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCan.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decCan = CDec(txtCan.Text)

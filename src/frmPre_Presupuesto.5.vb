@@ -25,7 +25,7 @@ Partial Public Class frmPre_Presupuesto
     ''' only digits, control keys, "." and "-" get through. The text can still be unparseable, e.g.
     ''' "1.2.3", which the KeyDown handlers turn into 0.
     ''' </summary>
-    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCan.KeyPress
         'Admite digitos, punto y borrar.
         If e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(9) Or e.KeyChar = ChrW(27) Then
             e.Handled = True
@@ -35,7 +35,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUni.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decUni = CDec(txtUni.Text)
@@ -72,7 +72,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUni.KeyPress
         'Admite digitos, punto y borrar.
         If e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(9) Or e.KeyChar = ChrW(27) Then
             e.Handled = True
@@ -88,7 +88,7 @@ Partial Public Class frmPre_Presupuesto
     ''' rounded to two decimals, e.g. 1,000.00 + 160.00 = 1,160.00. Totals are recomputed only when
     ''' staCnx is "1" and ValidaCtaContab passes; focus moves to the advance either way.
     ''' </summary>
-    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIva.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decIva = CDec(txtIva.Text)
@@ -124,7 +124,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
 
-    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIva.KeyPress
         'Admite digitos, punto y borrar.
         If e.KeyChar = ChrW(13) Or e.KeyChar = ChrW(9) Or e.KeyChar = ChrW(27) Then
             e.Handled = True
@@ -238,7 +238,7 @@ Partial Public Class frmPre_Presupuesto
     ''' <summary>
     ''' Once a warehouse is chosen from the lookup, txtFac is disabled.
     ''' </summary>
-    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAlm.Click
         Dim frm As New frmPre_ConsultaAlmacen
         frm.ShowDialog()
         If modClaveAlm = "" Then
@@ -251,14 +251,14 @@ Partial Public Class frmPre_Presupuesto
         txtCli.Focus()
     End Sub
 
-    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
         Dim frm As New frmPre_AltaAlmacen
         frm.ShowDialog()
         txtAlm.Focus()
     End Sub
 
 
-    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAge.Click
         Dim frm As New frmPre_ConsultarAgentes
         frm.ShowDialog()
         If modClaveAge = "" Then
@@ -287,7 +287,7 @@ Partial Public Class frmPre_Presupuesto
     ''' Expands a group into grid rows. The client must exist first. Each group row supplies the
     ''' item key and quantity; Leer_Ins2 supplies the price and description.
     ''' </summary>
-    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAgr.Click
         Leer_Cli()
         If bolExisteCli = False Then
             Beep()
@@ -337,13 +337,13 @@ Partial Public Class frmPre_Presupuesto
         txtTipIns.Focus()
     End Sub
 
-    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAge.Click
         Dim frm As New frmPre_AltaAgente
         frm.ShowDialog()
         txtAge.Focus()
     End Sub
 
-    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIva.Click
         Dim frm As New frmPre_consultarIvas
         frm.ShowDialog()
         If modClaveIva = "" Then
@@ -355,32 +355,32 @@ Partial Public Class frmPre_Presupuesto
         txtTca.Focus()
     End Sub
 
-    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIva.Click
         Dim frm As New frmPre_AltaIva
         frm.ShowDialog()
         txtTabIva.Focus()
     End Sub
 
-    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacRes.Click
         modRep = 10
         modTip = 0
         modStaRep = 1   'Indica que se genera por rango de series
         modStaRep = 0
     End Sub
 
-    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacDet.Click
         modRep = 15
         modTip = 0
         modStaRep = 1   'Indica que se genera por rango de series
         modStaRep = 0
     End Sub
 
-    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuModFacCom.Click
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mncCli.Click
         Dim frm As New frmPre_ConsultaClientes
         frm.ShowDialog()
         If modClaveCli = "" Then
@@ -390,7 +390,7 @@ Partial Public Class frmPre_Presupuesto
         txtCli.Text = modClaveCli
     End Sub
 
-    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltCli.Click
         'Asigna 0 a la variable pública mProCli para entonces indicar 
         'al formulario de altas, que es proceso normal (no pago agrupado)
         mProCli = 0
@@ -399,7 +399,7 @@ Partial Public Class frmPre_Presupuesto
         txtCli.Focus()
     End Sub
 
-    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIns.Click
         ' With no type typed, modTip is 4; otherwise it is Val of the type text, which is 0 for
         ' text that does not start with a number.
         If Len(txtTipIns.Text) = 0 Then
@@ -487,7 +487,7 @@ Partial Public Class frmPre_Presupuesto
         lblIns.SelectionStart = Len(lblIns.Text)
     End Sub
 
-    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIns.Click
         Dim frm As New frmPre_AltaInsMp
         frm.ShowDialog()
         txtTipIns.Focus()
@@ -543,7 +543,7 @@ Partial Public Class frmPre_Presupuesto
     ''' totals are recalculated and put back afterwards, so the row read below is the one the user
     ''' clicked.
     ''' </summary>
-    Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click
         Dim intR As Integer
         intR = grdCdx.CurrentRowIndex
         Calcula_total()

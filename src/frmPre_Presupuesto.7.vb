@@ -603,7 +603,7 @@ Partial Public Class frmPre_Presupuesto
 
                 Dim dtaFec As Date
                 dtaFec = Today
-                dtpFec.Text = dtaFec.ToString
+                dtpFec.Text = dtaFec.ToShortDateString
 
             Else
                 dtpFec.MinDate = New Date(CInt(modAno), CInt(modMesOpe), 1)

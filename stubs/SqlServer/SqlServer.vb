@@ -13,6 +13,8 @@
 '   3. [name]                   ->  `name`
 '   4. DELETE X WHERE ...       ->  DELETE FROM X WHERE ...
 '   5. LEN(x)                   ->  CHAR_LENGTH(x)
+'   6. INSERT [INTO] X VALUES (...), where X has an identity column: the column list is added without it,
+'      as SQL Server skips an identity column in an INSERT that names no columns.
 ' Each MariaDB session runs with NO_BACKSLASH_ESCAPES, as T-SQL literals take a backslash as it is.
 '
 ' Settings: --port N (1433 by default) and --mariadb "connection string" (Debian's MariaDB as root over
@@ -222,7 +224,7 @@ Public Class Sesion
         Dim w As New TdsWriter
         Dim bytDone As Byte = If(bolRpc, CByte(&HFF), CByte(&HFD))
         Try
-            Using cmd As New MySqlCommand(Traduce(strSql), cnn)
+            Using cmd As New MySqlCommand(ListaInsert(Traduce(strSql)), cnn)
                 If par IsNot Nothing Then
                     For Each p In par
                         cmd.Parameters.AddWithValue(p.Key, If(p.Value, DBNull.Value))
@@ -255,6 +257,24 @@ Public Class Sesion
             w.Done(&HFD, 0, 0, 0)
         End If
         Return w.ToArray()
+    End Function
+
+    ''' <summary>Rule 6: names the columns of an INSERT without a list into a table with an identity column.</summary>
+    Private Function ListaInsert(strSql As String) As String
+        Dim m As Match = Regex.Match(strSql, "^\s*INSERT\s+(INTO\s+)?(\w+)\s+VALUES\b", RegexOptions.IgnoreCase)
+        If Not m.Success Then Return strSql
+        Dim cols As New List(Of String)
+        Dim bolIdentidad As Boolean = False
+        Using cmd As New MySqlCommand("SELECT COLUMN_NAME, EXTRA FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = @t ORDER BY ORDINAL_POSITION", cnn)
+            cmd.Parameters.AddWithValue("@t", m.Groups(2).Value)
+            Using dr = cmd.ExecuteReader()
+                While dr.Read()
+                    If dr.GetString(1).Contains("auto_increment") Then bolIdentidad = True Else cols.Add("`" & dr.GetString(0) & "`")
+                End While
+            End Using
+        End Using
+        If Not bolIdentidad Then Return strSql
+        Return "INSERT INTO " & m.Groups(2).Value & " (" & String.Join(", ", cols) & ") VALUES" & strSql.Substring(m.Length)
     End Function
 
     ''' <summary>Rewrites the T-SQL forms named at the top of this file, outside string literals.</summary>
