@@ -8,6 +8,9 @@ Partial Public Class frmPre_Presupuesto
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' Mono ignores a new CurrentRowIndex on a read-only grid, and the totals walk the lines by
+        ' moving it. The columns take no edit caret, so the grid stays read-only to the user.
+        grdCdx.ReadOnly = False
         claExhibeLogo = New claseExhibeLogo
         claImpTxt = New claseImporteAtexto
         cnnBDOpe = New SqlConnection : cnnBDPol = New SqlConnection : cnnBDOpePed = New SqlConnection

@@ -475,7 +475,7 @@ Partial Public Class frmPre_Presupuesto
                 Leer_Costo_PorIva()
                 decTotIva = decTotIva + ((decTem * decPorIva) / 100)
             End If
-            grdCdx.CurrentRowIndex = intI
+            If intI < intReg Then grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdx.Count.ToString
         ' With no rows, only the row count is refreshed, and the totals labels keep whatever they

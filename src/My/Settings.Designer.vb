@@ -130,7 +130,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("000001")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("00001")> _
         Public ReadOnly Property modCliPub() As String
             Get
                 Return CType(Me("modCliPub"), String)
@@ -138,7 +138,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("01")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("0001")> _
         Public ReadOnly Property modAge() As String
             Get
                 Return CType(Me("modAge"), String)
@@ -146,7 +146,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("01")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("001")> _
         Public ReadOnly Property modAlmVta() As String
             Get
                 Return CType(Me("modAlmVta"), String)
@@ -154,7 +154,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("2106 0001")> _
         Public ReadOnly Property modCtaIvaF() As String
             Get
                 Return CType(Me("modCtaIvaF"), String)

@@ -6,25 +6,25 @@ Imports System.Reflection
 ''' <summary>What the tests share: answering dialogs that block, clicking toolbars, reading the database.</summary>
 Module Ayudante
 
-    ''' <summary>Texts of the message boxes closed by AlAbrir's timers.</summary>
+    ''' <summary>Texts of the message boxes answered since the first AlAbrir.</summary>
     Public Mensajes As New List(Of String)
 
     ''' <summary>
     ''' When a form of type T opens (a ShowDialog blocks the test meanwhile), runs accion on it once and
-    ''' then closes it if it is still open. Until Termina, it also answers every message box, keeping
-    ''' its text in Mensajes. An exception in accion is thrown again by Termina.
+    ''' then closes it if it is still open. From the first call on, every message box is answered,
+    ''' its text kept in Mensajes. An exception in accion is thrown again by Termina.
     ''' </summary>
     Public Function AlAbrir(Of T As Form)(ByVal accion As Action(Of T)) As Timer
+        If tmrMensajes Is Nothing Then
+            tmrMensajes = New Timer With {.Interval = 50}
+            AddHandler tmrMensajes.Tick, AddressOf CierraMensajes
+            tmrMensajes.Start()
+        End If
         Dim tmr As New Timer With {.Interval = 50}
-        Dim bolHecho As Boolean = False
         AddHandler tmr.Tick, Sub()
                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                     If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
-                                         Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                         Mensajes.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
-                                         f.Close()
-                                     ElseIf Not bolHecho AndAlso TypeOf f Is T AndAlso f.Visible Then
-                                         bolHecho = True
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso tmr.Enabled Then
+                                         tmr.Stop()
                                          Try
                                              accion(CType(f, T))
                                          Catch ex As Exception
@@ -38,6 +38,18 @@ Module Ayudante
         Return tmr
     End Function
 
+    Private tmrMensajes As Timer
+
+    Private Sub CierraMensajes(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Mensajes.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
+                f.Close()
+            End If
+        Next
+    End Sub
+
     Public Sub Termina(ByVal tmr As Timer)
         tmr.Stop()
         If TypeOf tmr.Tag Is Exception Then Throw New Exception("En el dialogo", CType(tmr.Tag, Exception))
@@ -47,6 +59,12 @@ Module Ayudante
     Public Sub Pulsa(ByVal tba As ToolBar, ByVal intBoton As Integer)
         GetType(ToolBar).GetMethod("OnButtonClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .Invoke(tba, New Object() {New ToolBarButtonClickEventArgs(tba.Buttons(intBoton))})
+    End Sub
+
+    ''' <summary>Raises KeyDown for a key on a control, as pressing it does.</summary>
+    Public Sub Tecla(ByVal ctl As Control, ByVal tec As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(ctl, New Object() {New KeyEventArgs(tec)})
     End Sub
 
     Public Sub Ejecuta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object())
