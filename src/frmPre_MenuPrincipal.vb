@@ -9,6 +9,8 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuSalir As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuestos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuInsumos As System.Windows.Forms.MenuItem
 
     Public Sub New()
         MyBase.New()
@@ -23,7 +25,10 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuestos = New System.Windows.Forms.MenuItem("&Presupuestos")
         Me.mnuPresupuesto = New System.Windows.Forms.MenuItem("&Presupuestar")
         Me.mnuPresupuestos.MenuItems.Add(Me.mnuPresupuesto)
-        Me.mnuPrincipal.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSistema, Me.mnuPresupuestos})
+        Me.mnuCatalogos = New System.Windows.Forms.MenuItem("&Catálogos")
+        Me.mnuInsumos = New System.Windows.Forms.MenuItem("&Insumos")
+        Me.mnuCatalogos.MenuItems.Add(Me.mnuInsumos)
+        Me.mnuPrincipal.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSistema, Me.mnuPresupuestos, Me.mnuCatalogos})
         Me.Menu = Me.mnuPrincipal
         Me.ClientSize = New System.Drawing.Size(640, 120)
         Me.Name = "frmPre_MenuPrincipal"
@@ -37,6 +42,11 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub mnuPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPresupuesto.Click
         Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub mnuInsumos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuInsumos.Click
+        Dim frm As New frmPre_AltaInsMp
         frm.ShowDialog()
     End Sub
 

@@ -26,3 +26,19 @@ Public Class InicioTests
         Assert.True(frm.IsDisposed)
     End Sub
 End Class
+
+Public Class AltaInsumosTests
+
+    <Fact>
+    Public Sub AltaInsMp_AbreDesdeElMenuSinErrores()
+        Inicializa_Valores()
+        Mensajes.Clear()
+        Dim intTipos As Integer = -1
+        Dim tmr = AlAbrir(Of frmPre_AltaInsMp)(Sub(f) intTipos = f.cmbTip.Items.Count)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuInsumos.PerformClick()
+        Termina(tmr)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+        Assert.True(intTipos >= 5)
+    End Sub
+End Class

@@ -5,6 +5,7 @@ Public Class PresupuestoTests
 
     Public Sub New()
         Inicializa_Valores()
+        Mensajes.Clear()
         Dim m As String = CStr(New Random().Next(10000, 99999))
         strCli = m : strIns1 = "1" & m : strIns2 = "3" & m
         Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeAlm VALUES ('001', 'ALMACEN GENERAL', '1101 0001', 'INVENTARIOS')")
