@@ -22,17 +22,16 @@ Public Class frmPre_Consulta
         MyBase.New()
         tbaPrincipal.Buttons.Add(New ToolBarButton With {.Style = ToolBarButtonStyle.Separator})
         tbaPrincipal.Buttons.Add(New ToolBarButton("Insertar") With {.ToolTipText = "Insertar"})
-        tbaPrincipal.ButtonSize = New Size(70, 24)
-        Dim lblFiltro As New Label With {.Text = "Búsqueda por nombre", .Location = New Point(8, 40), .AutoSize = True}
-        txtFiltro.SetBounds(140, 36, 260, 20)
-        lblReg.SetBounds(420, 40, 80, 20)
-        grdDatos.SetBounds(8, 64, 520, 440)
+        Dim lblFiltro As New Label With {.Text = "Búsqueda por nombre", .Location = New Point(8, 52), .AutoSize = True}
+        txtFiltro.SetBounds(140, 48, 260, 20)
+        lblReg.SetBounds(420, 52, 80, 20)
+        grdDatos.SetBounds(8, 76, 520, 440)
         grdDatos.ReadOnly = True
         grdDatos.CaptionVisible = False
         tbsDatos.MappingName = "tblDatos"
         grdDatos.TableStyles.Add(tbsDatos)
         Controls.AddRange(New Control() {grdDatos, lblReg, txtFiltro, lblFiltro, tbaPrincipal})
-        ClientSize = New Size(536, 512)
+        ClientSize = New Size(536, 524)
         FormBorderStyle = FormBorderStyle.FixedDialog
         StartPosition = FormStartPosition.CenterScreen
         MaximizeBox = False
@@ -69,6 +68,7 @@ Public Class frmPre_Consulta
             MessageBox.Show("Error al exhibir grid: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         lblReg.Text = davDatos.Count.ToString
+        ActiveControl = txtFiltro
     End Sub
 
     Private Sub txtFiltro_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFiltro.TextChanged
