@@ -55,4 +55,42 @@ Public Class PresupuestoTests
         Assert.Equal(350D, CDec(Consulta(modstrcnnBDOpe, "SELECT SUM(OpeMpr_Can * OpeMpr_Uni) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
         Assert.Equal(56D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpePre_Iva FROM OpePre WHERE OpePre_Cve = @p0", strClave)))
     End Sub
+
+    <Fact>
+    Public Sub Presupuesto_GrabarEImprimirMuestraLasLineasEnElReporte()
+        Dim intFilas As Integer = -1
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                f.txtAlm.Text = "001"
+                f.txtCli.Text = strCli
+                f.txtAge.Text = "0001"
+                f.txtTabIva.Text = "1"
+                Linea(f, strIns1, "1", "10")
+                Linea(f, strIns2, "4", "5")
+                Pulsa(f.tbaPrincipal, 12)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrRep)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+        Assert.Equal(24, modRep)
+        Assert.Equal(2, intFilas)
+        Assert.Equal(1, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_ClienteInexistenteDaElMensajeDelCodigo()
+        Dim strError As String = ""
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                f.txtAlm.Text = "001"
+                f.txtCli.Text = "X" & strCli.Substring(1)
+                strError = f.ErrorProv.GetError(f.txtCli)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal("No existe el cliente", strError)
+    End Sub
 End Class
