@@ -18,6 +18,14 @@ Public Class PresupuestoTests
                 "(@p0, 'TORNILLO', 'PZA', 5, '1', '001', 12, 10, 9), (@p1, 'TUERCA', 'PZA', 2, '1', '001', 6, 5, 4)", strIns1, strIns2)
     End Sub
 
+    ''' <summary>Warehouse, client, agent and IVA table of a new quote.</summary>
+    Private Sub Cabecera(ByVal f As frmPre_Presupuesto)
+        f.txtAlm.Text = "001"
+        f.txtCli.Text = strCli
+        f.txtAge.Text = "0001"
+        f.txtTabIva.Text = "1"
+    End Sub
+
     ''' <summary>Enters one item line as a user does: type, key, quantity (Enter), price (Enter).</summary>
     Private Sub Linea(ByVal f As frmPre_Presupuesto, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
         f.txtTipIns.Text = strIns.Substring(0, 1)
@@ -33,10 +41,7 @@ Public Class PresupuestoTests
         Dim strSub As String = "", intLineas As Integer = -1
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
-                f.txtAlm.Text = "001"
-                f.txtCli.Text = strCli
-                f.txtAge.Text = "0001"
-                f.txtTabIva.Text = "1"
+                Cabecera(f)
                 Linea(f, strIns1, "2", "100")
                 Linea(f, strIns2, "3", "50")
                 intLineas = CInt(f.lblReg.Text)
@@ -62,10 +67,7 @@ Public Class PresupuestoTests
         Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
-                f.txtAlm.Text = "001"
-                f.txtCli.Text = strCli
-                f.txtAge.Text = "0001"
-                f.txtTabIva.Text = "1"
+                Cabecera(f)
                 Linea(f, strIns1, "1", "10")
                 Linea(f, strIns2, "4", "5")
                 Pulsa(f.tbaPrincipal, 12)
