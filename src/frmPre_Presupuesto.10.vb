@@ -5,12 +5,17 @@ Imports System.Data.SqlClient
 ''' </summary>
 Partial Public Class frmPre_Presupuesto
 
+    ''' <summary>Loads a saved quote (mnuConOrdCom_Click); it closes the item menu, after its last separator.</summary>
+    Friend WithEvents mnuConOrdCom As System.Windows.Forms.MenuItem
+
     Public Sub New()
         MyBase.New()
         InitializeComponent()
         ' Mono ignores a new CurrentRowIndex on a read-only grid, and the totals walk the lines by
         ' moving it. The columns take no edit caret, so the grid stays read-only to the user.
         grdCdx.ReadOnly = False
+        mnuConOrdCom = New System.Windows.Forms.MenuItem("Consultar &presupuestos")
+        cmnuIns.MenuItems.Add(mnuConOrdCom)
         claExhibeLogo = New claseExhibeLogo
         claImpTxt = New claseImporteAtexto
         cnnBDOpe = New SqlConnection : cnnBDPol = New SqlConnection : cnnBDOpePed = New SqlConnection

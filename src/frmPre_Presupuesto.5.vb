@@ -493,7 +493,7 @@ Partial Public Class frmPre_Presupuesto
         txtTipIns.Focus()
     End Sub
 
-    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConOrdCom.Click
         Cursor.Current = Cursors.WaitCursor     'Prende cursor de relojito hasta que se ejecuta el proceso de registrar. 
         modTip = 0      'Se requiere incializar para el CALL CENTER
         Dim frm As New frmPre_ConsultarPresupuestos

@@ -162,7 +162,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("C")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("099999")> _
         Public ReadOnly Property modComent() As String
             Get
                 Return CType(Me("modComent"), String)

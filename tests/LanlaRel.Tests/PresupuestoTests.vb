@@ -36,6 +36,12 @@ Public Class PresupuestoTests
         Tecla(f.txtUni, Keys.Enter)
     End Sub
 
+    ''' <summary>Clicks line i of the grid, which loads it into the entry fields.</summary>
+    Private Sub ClicEnLinea(ByVal f As frmPre_Presupuesto, ByVal i As Integer)
+        f.grdCdx.CurrentRowIndex = i
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+    End Sub
+
     <Fact>
     Public Sub Presupuesto_NuevoConDosLineasSeGraba()
         Dim strSub As String = "", intLineas As Integer = -1
@@ -94,5 +100,169 @@ Public Class PresupuestoTests
         frm.ShowDialog()
         Termina(tmr)
         Assert.Equal("No existe el cliente", strError)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_SoloImprimirMuestraElBorradorYNoLoDejaGrabado()
+        Dim intFilas As Integer = -1
+        Dim strMsg As String = ""
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(
+            Sub(r)
+                intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count
+                strMsg = modMsgTra
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                Linea(f, strIns1, "1", "10")
+                Linea(f, strIns2, "2", "5")
+                Pulsa(f.tbaPrincipal, 14)
+            End Sub)
+        Dim intImp As Integer = CInt(Consulta(modstrcnnBDOpe, "SELECT OpeFol_Imp FROM OpeFol WHERE OpeFol_Cve = '0001'"))
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrRep)
+        Assert.Equal(2, intFilas)
+        Assert.Equal("NO REGISTRADO", strMsg)
+        Assert.Equal(intImp + 1, CInt(Consulta(modstrcnnBDOpe, "SELECT OpeFol_Imp FROM OpeFol WHERE OpeFol_Cve = '0001'")))
+        Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_EditarYBorrarUnaLineaYCancelar()
+        Dim strSub1, strSub2, strReg As String
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                Linea(f, strIns1, "1", "10")
+                Linea(f, strIns2, "2", "5")
+                ClicEnLinea(f, 0)
+                f.txtCan.Text = "3"
+                f.btnGrabar.PerformClick()
+                strSub1 = f.lblSub.Text
+                ClicEnLinea(f, 1)
+                f.btnBorrar.PerformClick()
+                strSub2 = f.lblSub.Text
+                strReg = f.lblReg.Text
+                Pulsa(f.tbaPrincipal, 10)
+                strReg &= "/" & f.txtAnt.Text & "/" & f.txtCli.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal("40.00", strSub1)
+        Assert.Equal("30.00", strSub2)
+        Assert.Equal("1//", strReg)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_CargaUnPresupuestoGrabado()
+        Dim strClave As String = modAno & CStr(New Random().Next(900000, 999999))
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Sfa) VALUES (@p0, @p1, @p2, '1')", strClave, strCli, Today)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 2, 10, 0, 0, 'TORNILLO'), (@p0, @p2, 1, 5, 0, 0, 'TUERCA')", strClave, strIns1, strIns2)
+        Dim strReg As String = ""
+        Dim tmrCon = AlAbrir(Of frmPre_ConsultarPresupuestos)(
+            Sub(c)
+                c.txtFactura.Text = strClave.Substring(4)
+                c.grdDoc.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 2)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                f.mnuConOrdCom.PerformClick()
+                strReg = f.lblReg.Text & "/" & f.lblSub.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrCon)
+        Assert.Equal(strClave, modClave)
+        Assert.Equal("2/25.00", strReg)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_ParametrosYConsultasDelMenuContextual()
+        Dim strMes As String = "", strAlm As String = "", strCliX As String = ""
+        Dim tmrPar = AlAbrir(Of frmPre_ManParametros)(
+            Sub(p)
+                p.cmbMes.SelectedIndex = CInt(modMesOpe) - 1
+                p.btnAceptar.PerformClick()
+            End Sub)
+        Dim tmrAlm = AlAbrir(Of frmPre_ConsultaAlmacen)(
+            Sub(c)
+                c.txtFiltro.Text = "GENERAL"
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmrCli = AlAbrir(Of frmPre_ConsultaClientes)(
+            Sub(c)
+                c.txtFiltro.Text = "CLIENTE " & strCli
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Pulsa(f.tbaPrincipal, 4)
+                strMes = f.lblNomMes.Text
+                f.mnuConAlm.PerformClick()
+                strAlm = f.txtAlm.Text & " " & f.lblAlm.Text
+                f.mncCli.PerformClick()
+                strCliX = f.txtCli.Text & " " & f.lblCli.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrPar) : Termina(tmrAlm) : Termina(tmrCli)
+        Assert.Equal(modNomMes, strMes)
+        Assert.Equal("001 ALMACEN GENERAL", strAlm)
+        Assert.Equal(strCli & " CLIENTE " & strCli, strCliX)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_GrupoPedimentoYNotasSeGraban()
+        Dim strGpo As String = strCli.Substring(2)
+        Dim strPed As String = "26 " & strCli
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "KIT " & strCli)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 2), (@p0, @p2, 3)", strGpo, strIns1, strIns2)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePed VALUES (@p0, @p1, 'LAREDO')", strPed, New Date(2026, 11, 5))
+        Dim strTexto As String = ""
+        Dim tmrGpo = AlAbrir(Of frmPre_ConsultarAgrupaciones)(
+            Sub(c)
+                c.txtFiltro.Text = "KIT " & strCli
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmrPed = AlAbrir(Of frmPre_ConsultarPedimentos)(
+            Sub(c)
+                Dim dav As DataView = CType(c.grdCdx.DataSource, DataTable).DefaultView
+                For i As Integer = 0 To dav.Count - 1
+                    If dav(i)("aPed").ToString = strPed Then c.grdCdx.CurrentRowIndex = i
+                Next
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                f.mnuConAgr.PerformClick()
+                f.txtTipIns.Text = strIns1.Substring(0, 1)
+                f.txtIns.Text = strIns1.Substring(1)
+                f.mnuConPed.PerformClick()
+                f.txtCan.Text = "1"
+                Tecla(f.txtCan, Keys.Enter)
+                f.txtUni.Text = "7"
+                Tecla(f.txtUni, Keys.Enter)
+                f.txtDesEsp.Text = "ENTREGA EN OBRA"
+                strTexto = f.lblImporteTexto.Text
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrGpo) : Termina(tmrPed)
+        Dim strClave As String = CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
+        Assert.Equal(3, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
+        Assert.Equal(23D, CDec(Consulta(modstrcnnBDOpe, "SELECT SUM(OpeMpr_Can * OpeMpr_Uni) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
+        Assert.Contains(". Ped " & strPed & " - ", CStr(Consulta(modstrcnnBDOpe, "SELECT OpeMpr_Txt FROM OpeMpr WHERE OpeMpr_Cve = @p0 AND OpeMpr_Uni = 7", strClave)))
+        Assert.Equal("ENTREGA EN OBRA", Consulta(modstrcnnBDOpe, "SELECT OpePre_DesEsp FROM OpePre WHERE OpePre_Cve = @p0", strClave))
+        Assert.StartsWith("(VEINTISEIS ", strTexto)
     End Sub
 End Class
