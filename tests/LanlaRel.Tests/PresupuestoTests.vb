@@ -265,4 +265,28 @@ Public Class PresupuestoTests
         Assert.Equal("ENTREGA EN OBRA", Consulta(modstrcnnBDOpe, "SELECT OpePre_DesEsp FROM OpePre WHERE OpePre_Cve = @p0", strClave))
         Assert.StartsWith("(VEINTISEIS ", strTexto)
     End Sub
+
+    <Fact>
+    Public Sub Presupuesto_DatosDeOrdenMonedaTipoDeCambioIvaPorInsumoYDescuento()
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                f.txtOrd.Text = "OC-1"
+                f.txtHoj.Text = "HOJA1"
+                f.radP.Checked = True
+                f.txtTca.Text = "17.5"
+                f.chkIva.Checked = True
+                f.txtDsc.Text = "10"
+                Tecla(f.txtDsc, Keys.Enter)
+                Linea(f, strIns1, "2", "100")
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Dim strClave As String = CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
+        Assert.Equal("0|17.5000|OC-1|HOJA1|28.8000", CStr(Consulta(modstrcnnBDOpe,
+            "SELECT CONCAT_WS('|', OpePre_Mon, OpePre_Tca, OpePre_Ord, OpePre_Hoj, OpePre_Iva) FROM OpePre WHERE OpePre_Cve = @p0", strClave)))
+        Assert.Equal(90D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeMpr_Uni FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
+    End Sub
 End Class
