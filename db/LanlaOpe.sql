@@ -200,3 +200,6 @@ BEGIN
   SELECT OpeFol_Imp FROM OpeFol WHERE OpeFol_Cve = '0001';
 END //
 DELIMITER ;
+
+-- The comment line's item (modComent): its text is typed over the description.
+INSERT IGNORE INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('099999', 'COMENTARIO', '', '1');

@@ -88,18 +88,27 @@ Public Class PresupuestoTests
     End Sub
 
     <Fact>
-    Public Sub Presupuesto_ClienteInexistenteDaElMensajeDelCodigo()
+    Public Sub Presupuesto_ClienteInsumoOCantidadErroneosDanElMensajeDelCodigo()
         Dim strError As String = ""
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
                 f.txtAlm.Text = "001"
                 f.txtCli.Text = "X" & strCli.Substring(1)
                 strError = f.ErrorProv.GetError(f.txtCli)
+                Cabecera(f)
+                f.txtTipIns.Text = "1"
+                f.txtIns.Text = "X" & strCli.Substring(1)
+                strError &= "|" & f.ErrorProv.GetError(f.txtIns)
+                f.txtIns.Text = ""
+                f.txtIns.Text = strIns1.Substring(1)
+                f.txtCan.Text = ""
+                Tecla(f.txtCan, Keys.Enter)
+                strError &= "|" & f.ErrorProv.GetError(f.txtCan)
             End Sub)
         Dim frm As New frmPre_Presupuesto
         frm.ShowDialog()
         Termina(tmr)
-        Assert.Equal("No existe el cliente", strError)
+        Assert.Equal("No existe el cliente|El insumo no existe|Debe indicar un importe", strError)
     End Sub
 
     <Fact>
@@ -288,5 +297,45 @@ Public Class PresupuestoTests
         Assert.Equal("0|17.5000|OC-1|HOJA1|28.8000", CStr(Consulta(modstrcnnBDOpe,
             "SELECT CONCAT_WS('|', OpePre_Mon, OpePre_Tca, OpePre_Ord, OpePre_Hoj, OpePre_Iva) FROM OpePre WHERE OpePre_Cve = @p0", strClave)))
         Assert.Equal(90D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpeMpr_Uni FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_ComentarioSerieYAltasDelMenuContextual()
+        Dim strSer As String = "S" & strCli
+        Ejecuta(modstrcnnBDPol, "INSERT INTO PolSerie VALUES (@p0, @p1, '001', '0', NULL, 'PED9', '2026-11-05', 'ADUANA9')", strSer, strIns1)
+        Dim bolAlta As Boolean = False
+        Dim tmrAlta = AlAbrir(Of frmPre_AltaAlmacen)(Sub(a) bolAlta = True)
+        Dim tmrSer = AlAbrir(Of frmPre_ConsultarSeries)(
+            Sub(c)
+                c.txtFiltro.Text = strSer
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                f.mnuAltAlm.PerformClick()
+                f.mnuComent.PerformClick()
+                f.lblIns.Text = "ENTREGA EN DOS SEMANAS"
+                f.txtCan.Text = "1"
+                Tecla(f.txtCan, Keys.Enter)
+                f.txtUni.Text = "0"
+                Tecla(f.txtUni, Keys.Enter)
+                f.txtTipIns.Text = strIns1.Substring(0, 1)
+                f.txtIns.Text = strIns1.Substring(1)
+                f.mnuConSer.PerformClick()
+                f.txtCan.Text = "1"
+                Tecla(f.txtCan, Keys.Enter)
+                f.txtUni.Text = "10"
+                Tecla(f.txtUni, Keys.Enter)
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrSer) : Termina(tmrAlta)
+        Assert.True(bolAlta)
+        Dim strClave As String = CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
+        Assert.Equal("ENTREGA EN DOS SEMANAS", Consulta(modstrcnnBDOpe, "SELECT OpeMpr_Txt FROM OpeMpr WHERE OpeMpr_Cve = @p0 AND OpeMpr_Ins = '099999'", strClave))
+        Assert.Contains(". " & strSer & ". Ped PED9 - ", CStr(Consulta(modstrcnnBDOpe, "SELECT OpeMpr_Txt FROM OpeMpr WHERE OpeMpr_Cve = @p0 AND OpeMpr_Ins = @p1", strClave, strIns1)))
     End Sub
 End Class
