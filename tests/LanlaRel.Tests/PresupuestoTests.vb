@@ -47,6 +47,7 @@ Public Class PresupuestoTests
         Dim strSub As String = "", intLineas As Integer = -1
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
+                Pulsa(f.tbaPrincipal, 2)
                 Cabecera(f)
                 Linea(f, strIns1, "2", "100")
                 Linea(f, strIns2, "3", "50")
