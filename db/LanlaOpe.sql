@@ -203,3 +203,6 @@ DELIMITER ;
 
 -- The comment line's item (modComent): its text is typed over the description.
 INSERT IGNORE INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES ('099999', 'COMENTARIO', '', '1');
+
+-- The installation charge's item, which frmPre_Presupuesto2 adds by this key.
+INSERT IGNORE INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Gpo) VALUES ('100407', 'INSTALACION DE EQUIPO', 'PZA', '1', '000');

@@ -9,6 +9,7 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuSalir As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuestos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPresupuesto2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuInsumos As System.Windows.Forms.MenuItem
 
@@ -24,7 +25,8 @@ Public Class frmPre_MenuPrincipal
         Me.mnuSistema.MenuItems.Add(Me.mnuSalir)
         Me.mnuPresupuestos = New System.Windows.Forms.MenuItem("&Presupuestos")
         Me.mnuPresupuesto = New System.Windows.Forms.MenuItem("&Presupuestar")
-        Me.mnuPresupuestos.MenuItems.Add(Me.mnuPresupuesto)
+        Me.mnuPresupuesto2 = New System.Windows.Forms.MenuItem("Presupuestar con &instalación y pagos")
+        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2})
         Me.mnuCatalogos = New System.Windows.Forms.MenuItem("&Catálogos")
         Me.mnuInsumos = New System.Windows.Forms.MenuItem("&Insumos")
         Me.mnuCatalogos.MenuItems.Add(Me.mnuInsumos)
@@ -42,6 +44,11 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub mnuPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPresupuesto.Click
         Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub mnuPresupuesto2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPresupuesto2.Click
+        Dim frm As New frmPre_Presupuesto2
         frm.ShowDialog()
     End Sub
 

@@ -6,7 +6,7 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmPre_Presupuesto2
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
 
@@ -60,9 +60,9 @@ Partial Public Class frmPre_Presupuesto2
         txtCli.Focus()
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     End Sub
-    Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
         ' Each case is a position in tbaPrincipal.Buttons, so inserting or reordering toolbar
         ' buttons shifts every case. The same positions are used in the Load handler.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
@@ -332,7 +332,7 @@ Partial Public Class frmPre_Presupuesto2
             cnnBDOpeCdxIns.Dispose()
         End Try
     End Sub
-    Private Sub btnBorrar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnBorrar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBorrar.Click
         'Procedimiento para borrar un renglón del Grid Cdx
         If Not grdCdx.CurrentRowIndex = -1 Then
             davCdx.Delete(grdCdx.CurrentRowIndex)
@@ -348,10 +348,10 @@ Partial Public Class frmPre_Presupuesto2
         End If
         bolNuevoCdx = True
     End Sub
-    Private Sub btnLimpiar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnLimpiar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLimpiar.Click
         Limpiar_Insumo()
     End Sub
-    Private Sub btnGrabar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnGrabar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnGrabar.Click
         Try
             ' Quantity or price text that cannot be converted becomes 0 instead of raising an
             ' error.
@@ -369,7 +369,7 @@ Partial Public Class frmPre_Presupuesto2
         txtTipIns.Focus()
     End Sub
 
-    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlm.TextChanged
         ' The lookup fires only once the text reaches MaxLength. The zero padding in KeyDown is
         ' what normally completes the code, e.g. "7" becomes "007".
         If Len(txtAlm.Text) = txtAlm.MaxLength Then
@@ -379,7 +379,7 @@ Partial Public Class frmPre_Presupuesto2
             txtCli.Focus()
         End If
     End Sub
-    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAlm.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ' Empty text or an all-zero value is cleared instead of padded.
             If Len(txtAlm.Text) = 0 Or Val(txtAlm.Text) = 0.0 Then
@@ -392,7 +392,7 @@ Partial Public Class frmPre_Presupuesto2
             Exit Sub
         End If
     End Sub
-    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlm.KeyPress
         ' Enter, Tab and Esc are swallowed here because navigation is handled in KeyDown and
         ' KeyUp. Only digits and control keys reach the box.
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
@@ -402,7 +402,7 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub chkIva_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkIva_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkIva.CheckedChanged
         If chkIva.Checked Then
             txtTabIva.Text = ""
             lblIva.Text = ""
@@ -422,10 +422,10 @@ Partial Public Class frmPre_Presupuesto2
             Calcular_Pagos()
         End If
     End Sub
-    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
         If Len(txtTabIva.Text) = 0 Then txtTabIva.Text = "1"
     End Sub
-    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.TextChanged
         If Len(txtTabIva.Text) = txtTabIva.MaxLength Then
             Leer_Iva()
             lblPorIva.Text = Format$(decPiv, "#0.0000")
@@ -436,12 +436,12 @@ Partial Public Class frmPre_Presupuesto2
             txtTca.Focus()
         End If
     End Sub
-    Private Sub txtTca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTca.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus()
         End If
     End Sub
-    Private Sub txtTca_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTca_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTca.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Char.IsNumber(e.KeyChar) = True Or Char.IsControl(e.KeyChar) = True Or e.KeyChar = "." Or e.KeyChar = "-" Then
@@ -449,7 +449,7 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTca.LostFocus
         Try
             ' Text that cannot be converted falls back to a rate of 1, e.g. "abc" becomes "1.0000"
             ' and "17.5" becomes "17.5000".
@@ -460,7 +460,7 @@ Partial Public Class frmPre_Presupuesto2
         Tipo_de_Cambio()
         txtTipIns.Focus()
     End Sub
-    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radP.CheckedChanged
         If radP.Checked = True Then
             Exhibe_Pesos()
         Else
@@ -468,7 +468,7 @@ Partial Public Class frmPre_Presupuesto2
         End If
         Exhibe_Dolares()
     End Sub
-    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radD.CheckedChanged
         If radD.Checked = True Then
             Exhibe_Dolares()
         Else
@@ -476,10 +476,10 @@ Partial Public Class frmPre_Presupuesto2
         End If
         Exhibe_Dolares()
     End Sub
-    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFac.LostFocus
         ErrorProv.SetError(txtFac, "")
     End Sub
-    Private Sub txtCli_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCli.TextChanged
         If Len(txtCli.Text) = txtCli.MaxLength Then
             Leer_Cli()
             If bolExisteCli = False Then
@@ -508,7 +508,7 @@ Partial Public Class frmPre_Presupuesto2
             End If
         End If
     End Sub
-    Private Sub txtCli_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCli_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCli.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Char.IsNumber(e.KeyChar) = True Or Char.IsControl(e.KeyChar) = True Then
@@ -516,32 +516,32 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub txtCli_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCli_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCli.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ' Pads the client code to five characters, e.g. "123" becomes "00123". The lookup in
             ' TextChanged fires only if five equals txtCli.MaxLength.
             txtCli.Text = StrDup(5 - Len(txtCli.Text), "0") & txtCli.Text
         End If
     End Sub
-    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCli.LostFocus
     End Sub
-    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtAge.Focus()
         End If
     End Sub
-    Private Sub txtOrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOrd.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
             Exit Sub
         End If
     End Sub
-    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtTca.Focus()
         End If
     End Sub
-    Private Sub txtAge_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAge_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAge.TextChanged
         ' The agent lookup uses a fixed length of 4, matching the padding in txtAge_KeyDown, not
         ' MaxLength.
         If Len(txtAge.Text) = 4 Then
@@ -555,12 +555,12 @@ Partial Public Class frmPre_Presupuesto2
             End If
         End If
     End Sub
-    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtAge.Text = StrDup(4 - Len(txtAge.Text), "0") & txtAge.Text
         End If
     End Sub
-    Private Sub txtAge_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAge_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAge.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Char.IsNumber(e.KeyChar) = True Or Char.IsControl(e.KeyChar) = True Then
@@ -568,18 +568,18 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtOrd.Focus()
         End If
     End Sub
 
-    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus()
         End If
     End Sub
-    Private Sub txtHoj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtHoj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtHoj.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Char.IsNumber(e.KeyChar) = True Or Char.IsControl(e.KeyChar) = True Then
@@ -587,12 +587,12 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtAge.Focus()
         End If
     End Sub
-    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
         If Len(txtTipIns.Text) = txtTipIns.MaxLength Then
             ' Only item types 0, 1 and 3 are accepted. Val turns non-numeric text into 0, which
             ' passes as type 0.
@@ -604,12 +604,12 @@ Partial Public Class frmPre_Presupuesto2
             End Select
         End If
     End Sub
-    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTipIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtIns.Focus()
         End If
     End Sub
-    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Char.IsNumber(e.KeyChar) = True Or Char.IsControl(e.KeyChar) = True Then
@@ -617,7 +617,7 @@ Partial Public Class frmPre_Presupuesto2
             e.Handled = True
         End If
     End Sub
-    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIns.TextChanged
         If Len(txtIns.Text) = txtIns.MaxLength Then
             ' A comment-type item skips the account check and the authorization check and goes
             ' straight to its editable description.

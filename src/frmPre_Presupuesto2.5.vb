@@ -1,7 +1,7 @@
 Partial Public Class frmPre_Presupuesto2
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If strClaveIns = modComent Then
                 txtCan.Enabled = True
@@ -16,7 +16,7 @@ Partial Public Class frmPre_Presupuesto2
             End If
         End If
     End Sub
-    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIns.KeyPress
 
         ' Enter, Tab and Escape are swallowed here because KeyDown already handles them. Only
         ' digits and control keys reach the product key box.
@@ -55,7 +55,7 @@ Partial Public Class frmPre_Presupuesto2
             txtTipIns.Focus()
         End If
     End Sub
-    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCan.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 ' Empty or non-numeric text makes the Decimal conversion throw, and the Catch
@@ -103,7 +103,7 @@ Partial Public Class frmPre_Presupuesto2
         End If
     End Sub
 
-    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCan.KeyPress
 
         If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
@@ -118,7 +118,7 @@ Partial Public Class frmPre_Presupuesto2
 
     End Sub
 
-    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUni.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decUni = txtUni.Text
@@ -153,7 +153,7 @@ Partial Public Class frmPre_Presupuesto2
         End If
     End Sub
 
-    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUni.KeyPress
 
         If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
@@ -166,7 +166,7 @@ Partial Public Class frmPre_Presupuesto2
 
     End Sub
 
-    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIva.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decIva = txtIva.Text
@@ -202,7 +202,7 @@ Partial Public Class frmPre_Presupuesto2
             txtIva.Focus()
         End If
     End Sub
-    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIva.KeyPress
 
         If e.KeyChar = ChrW(Keys.Enter) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
@@ -250,7 +250,7 @@ Partial Public Class frmPre_Presupuesto2
 
     End Sub
 
-    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAlm.Click
         Dim frmNvo As New frmPre_ConsultaAlmacen
         frmNvo.ShowDialog()
         If modClaveAlm = "" Then
@@ -265,13 +265,13 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
 
 
-    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
         Dim frmNvo As New frmPre_AltaAlmacen
         frmNvo.ShowDialog()
         txtAlm.Focus()
     End Sub
 
-    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAge.Click
         Dim frmNvo As New frmPre_ConsultarAgentes
         frmNvo.ShowDialog()
         If modClaveAge = "" Then
@@ -293,7 +293,7 @@ Partial Public Class frmPre_Presupuesto2
         lblIns.SelectionStart = Len(lblIns.Text)
     End Sub
 
-    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAgr.Click
         Leer_Cli()
         If bolExisteCli = False Then
             Beep()
@@ -345,13 +345,13 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
 
 
-    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAge.Click
         Dim frmNvo As New frmPre_AltaAgente
         frmNvo.ShowDialog()
         txtAge.Focus()
     End Sub
 
-    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIva.Click
         Dim frmNvo As New frmPre_consultarIvas
         frmNvo.ShowDialog()
         If modClaveIva = "" Then
@@ -363,32 +363,32 @@ Partial Public Class frmPre_Presupuesto2
         End If
     End Sub
 
-    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIva.Click
         Dim frmNvo As New frmPre_AltaIva
         frmNvo.ShowDialog()
         txtTabIva.Focus()
     End Sub
 
-    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacRes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacRes.Click
         modRep = 10 '10 = Pre factura.  
         modTip = 0 '0 = Presupuestos
         modStaRep = 1
         modStaRep = 0
     End Sub
 
-    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConFacDet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConFacDet.Click
         modRep = 15 '15 = Pre factura detallada.  
         modTip = 0 '0 = Presupuestos
         modStaRep = 1
         modStaRep = 0
     End Sub
 
-    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuModFacCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuModFacCom.Click
         Cursor.Current = Cursors.WaitCursor
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mncCli.Click
         Dim frmNvo As New frmPre_ConsultaClientes
         frmNvo.ShowDialog()
         If modClaveCli = "" Then
@@ -398,7 +398,7 @@ Partial Public Class frmPre_Presupuesto2
         End If
     End Sub
 
-    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltCli.Click
         ' mProCli is 1 only while the customer entry dialog is open.
         mProCli = 1
         Dim frmNvo As New frmPre_AltaClientes
@@ -407,7 +407,7 @@ Partial Public Class frmPre_Presupuesto2
         mProCli = 0
     End Sub
 
-    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIns.Click
         If Len(txtTipIns.Text) = 0 Then
             ' With no type entered, the product lookup uses type 4. Non-numeric text gives 0
             ' through Val.
@@ -481,13 +481,13 @@ Partial Public Class frmPre_Presupuesto2
         End If
     End Sub
 
-    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIns.Click
         Dim frmNvo As New frmPre_AltaInsMp
         frmNvo.ShowDialog()
         txtTipIns.Focus()
     End Sub
 
-    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConOrdCom.Click
         Cursor.Current = Cursors.WaitCursor
         modTip = 0
         Dim frmNvo As New frmPre_ConsultarPresupuestos
@@ -525,7 +525,7 @@ Partial Public Class frmPre_Presupuesto2
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grdCdx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdCdx.Click
         Dim intI As Integer
         ' The clicked row index is kept before the totals are recalculated and is set back
         ' afterwards. That way the fields below are filled from the row the user picked.

@@ -561,7 +561,7 @@ Partial Public Class frmPre_Presupuesto2
             If Val(Today.Month.ToString) = Val(modMesOpe) Then
                 dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = Today.Date
-                dtpFec.Text = Today.ToString
+                dtpFec.Text = Today.ToShortDateString
             Else
                 dtpFec.MinDate = New Date(modAno, modMesOpe, 1)
                 dtpFec.MaxDate = New Date(modAno, modMesOpe, modDia)

@@ -1,7 +1,7 @@
-''' <summary>frmPre_Presupuesto, the quote screen, opened from the main menu.</summary>
-Public Class PresupuestoTests
+''' <summary>Rows both quote screens need: warehouse, agent, IVA table, city, a client and two items.</summary>
+Public MustInherit Class DatosPresupuesto
 
-    Private strCli, strIns1, strIns2 As String
+    Protected strCli, strIns1, strIns2 As String
 
     Public Sub New()
         Inicializa_Valores()
@@ -17,6 +17,12 @@ Public Class PresupuestoTests
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Gpo, OpeIns_Pve, OpeIns_Pre, OpeIns_Pes) VALUES " &
                 "(@p0, 'TORNILLO', 'PZA', 5, '1', '001', 12, 10, 9), (@p1, 'TUERCA', 'PZA', 2, '1', '001', 6, 5, 4)", strIns1, strIns2)
     End Sub
+
+End Class
+
+''' <summary>frmPre_Presupuesto, the quote screen, opened from the main menu.</summary>
+Public Class PresupuestoTests
+    Inherits DatosPresupuesto
 
     ''' <summary>Warehouse, client, agent and IVA table of a new quote.</summary>
     Private Sub Cabecera(ByVal f As frmPre_Presupuesto)
