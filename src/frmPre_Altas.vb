@@ -9,6 +9,7 @@ Public Class frmPre_AltaClientes
                   "OpeCli_Tel", "Teléfono", 30, "OpeCli_Curp", "CURP", 18)
         btnCiudad.SetBounds(185, txtCampos(5).Top, 30, 20)
         Controls.Add(btnCiudad)
+        modClaveCli = ""
     End Sub
 
     ''' <summary>The city comes from the cities lookup.</summary>
@@ -18,7 +19,7 @@ Public Class frmPre_AltaClientes
         If modClaveCiudad <> "" Then txtCampos(5).Text = modClaveCiudad
     End Sub
 
-    ''' <summary>The new client is handed back; opened with mProCli = 1 the dialog closes after it.</summary>
+    ''' <summary>The new client is handed back (empty when none is added); opened with mProCli = 1 the dialog closes after it.</summary>
     Protected Overrides Sub Grabado()
         modClaveCli = txtCampos(0).Text.Trim
         If mProCli = 1 Then Close()

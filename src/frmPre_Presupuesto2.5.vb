@@ -403,7 +403,7 @@ Partial Public Class frmPre_Presupuesto2
         mProCli = 1
         Dim frmNvo As New frmPre_AltaClientes
         frmNvo.ShowDialog()
-        txtCli.Text = strCliX
+        txtCli.Text = modClaveCli
         mProCli = 0
     End Sub
 

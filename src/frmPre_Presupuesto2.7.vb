@@ -117,15 +117,16 @@ Partial Public Class frmPre_Presupuesto2
 
     ''' <summary>
     ''' Reads the cost and the tax key of the item in strClaveIns. The rate itself is fetched by
-    ''' Leer_PorIva. If the key column cannot be read, the rate is 0.
+    ''' Leer_PorIva. If the key column cannot be read, the rate is 0. It uses a connection of its own,
+    ''' because the group load calls it while cnnBDOpe is open for Leer_Ins2.
     ''' </summary>
     Private Sub Leer_Costo_PorIva()
         Try
-            cnnBDOpe.ConnectionString = modstrcnnBDOpe
-            cnnBDOpe.Open()
+            cnnBDOpeCdx3.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeCdx3.Open()
             strIns = "SELECT * FROM OpeIns WHERE OpeIns_Cve = " & PreparaStr(strClaveIns)
-            cmdIns = New SqlClient.SqlCommand(strIns, cnnBDOpe)
-            dapIns.SelectCommand = New SqlClient.SqlCommand(strIns, cnnBDOpe)
+            cmdIns = New SqlClient.SqlCommand(strIns, cnnBDOpeCdx3)
+            dapIns.SelectCommand = New SqlClient.SqlCommand(strIns, cnnBDOpeCdx3)
             darIns = cmdIns.ExecuteReader()
             If darIns.HasRows Then
                 If darIns.Read Then
@@ -149,8 +150,8 @@ Partial Public Class frmPre_Presupuesto2
             dapIns.Dispose()
             darIns.Close()
 
-            cnnBDOpe.Close()
-            cnnBDOpe.Dispose()
+            cnnBDOpeCdx3.Close()
+            cnnBDOpeCdx3.Dispose()
         End Try
 
     End Sub

@@ -31,4 +31,84 @@ Public Class Presupuesto2Tests
         Assert.Equal(strIns1 & "=200.00," & strIns2 & "=150.00,100407=17.00", strFilas)
         Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
     End Sub
+
+    ''' <summary>Header and two lines of 200 and 150, prices taken from the items.</summary>
+    Private Sub DosLineas(ByVal f As frmPre_Presupuesto2)
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
+        f.txtAlm.Text = "001"
+        f.txtCli.Text = strCli
+        f.txtAge.Text = "0001"
+        f.txtTabIva.Text = "1"
+        For Each l In {New String() {strIns1, "2"}, New String() {strIns2, "3"}}
+            f.txtTipIns.Text = l(0).Substring(0, 1)
+            f.txtIns.Text = l(0).Substring(1)
+            f.txtCan.Text = l(1)
+            Tecla(f.txtCan, Keys.Enter)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_PlanDePagosDescuentoAnticipoYFinanciamiento()
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
+            Sub(f)
+                DosLineas(f)
+                f.txtPorDsc.Text = "10"
+                Tecla(f.txtPorDsc, Keys.Enter)
+                f.txtPorAnt.Text = "20"
+                Tecla(f.txtPorAnt, Keys.Enter)
+                f.txtPorInt3.Text = "12"
+                f.txtMes3.Text = "3"
+                Tecla(f.txtMes3, Keys.Enter)
+                strRes = String.Join("|", f.lblSub.Text, f.lblPorDes.Text, f.lblTotCdsc.Text, f.lblPorAnt.Text, f.lblMes3.Text)
+                ' With chkTot the down payment and the months are taken on the discounted total.
+                f.chkTot.Checked = True
+                strRes &= "/" & f.lblPorAnt.Text & "|" & f.lblMes3.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr)
+        ' 350 less 10% = 315; 20% down of 350 = 70; (350 - 70) x (1 + 12%/12 x 3) / 3 = 96.13.
+        ' On the discounted total: 20% of 315 = 63; (315 - 63) x 1.03 / 3 = 86.52.
+        Assert.Equal("350.00|35.00|315.00|70.00|96.13/63.00|86.52", strRes)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_ClienteNuevoYGrupoDeProductos()
+        Mensajes.Clear()
+        Dim strNuevo As String = CStr(New Random().Next(10000, 99999))
+        Dim strGpo As String = strCli.Substring(2)
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "PAQUETE " & strCli)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 1), (@p0, @p2, 2)", strGpo, strIns1, strIns2)
+        Dim strRes As String = ""
+        Dim tmrAlta = AlAbrir(Of frmPre_AltaClientes)(
+            Sub(a)
+                a.txtCampos(0).Text = strNuevo
+                a.txtCampos(1).Text = "NUEVO " & strNuevo
+                a.txtCampos(5).Text = "001"
+                a.btnGrabar.PerformClick()
+            End Sub)
+        Dim tmrGpo = AlAbrir(Of frmPre_ConsultarAgrupaciones2)(
+            Sub(c)
+                c.txtFiltro.Text = "PAQUETE " & strCli
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
+            Sub(f)
+                f.txtAlm.Text = "001"
+                f.mnuAltCli.PerformClick()
+                strRes = f.txtCli.Text & "|" & f.lblCli.Text
+                f.mnuConAgr.PerformClick()
+                strRes &= "|" & f.txtDescripcion.Text & "|" & f.lblReg.Text & "|" & f.lblSub.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrAlta) : Termina(tmrGpo)
+        Assert.Equal(strNuevo & "|NUEVO " & strNuevo & "|PAQUETE " & strCli & "|2|200.00", strRes)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+        Assert.Equal(0, mProCli)
+    End Sub
 End Class
