@@ -13,6 +13,9 @@ Partial Public Class frmPre_Presupuesto2
         claExhibeLogo = New claseExhibeLogo
         claImpTxt = New claseImporteAtexto
         Crea_Objetos(Me, grdCdx)
+        ' The mail program's folder under Program Files ("Utilerias de Base de Datos", as the message
+        ' that reports it missing says), with this system's separator so that it can be started.
+        strDirMai = modPathDirUti.Replace("\"c, IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar
         mnuConOrdCom = New System.Windows.Forms.MenuItem("Consultar &presupuestos")
         cmnuIns.MenuItems.Add(mnuConOrdCom)
     End Sub

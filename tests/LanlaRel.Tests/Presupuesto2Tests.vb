@@ -111,4 +111,30 @@ Public Class Presupuesto2Tests
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.Equal(0, mProCli)
     End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_EnviarCorreosIniciaElProgramaDeCorreo()
+        Dim strDir As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/ProgramFiles"))
+        Dim strLog As String = IO.Path.Combine(strDir, "Utilerias VEGA/Utilerias de Base de Datos SQL/SieMail.log")
+        If IO.File.Exists(strLog) Then IO.File.Delete(strLog)
+        Environment.SetEnvironmentVariable("processor_architecture", Nothing)
+        Environment.SetEnvironmentVariable("programfiles", strDir)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(Sub(f) Pulsa(f.tbaPrincipal, 18))
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr)
+        For i As Integer = 1 To 100
+            If IO.File.Exists(strLog) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.True(IO.File.Exists(strLog), String.Join(";", Mensajes))
+        ' Where the program is missing, the code says so.
+        Environment.SetEnvironmentVariable("programfiles", IO.Path.GetTempPath())
+        Mensajes.Clear()
+        Dim tmr2 = AlAbrir(Of frmPre_Presupuesto2)(Sub(f) Pulsa(f.tbaPrincipal, 18))
+        Dim frm2 As New frmPre_Presupuesto2
+        frm2.ShowDialog()
+        Termina(tmr2)
+        Assert.Contains("Software no instalado.  Instale Utilerias de Base de Datos.", Mensajes)
+    End Sub
 End Class
