@@ -13,6 +13,7 @@ Partial Public Class frmPre_Presupuesto2
         claExhibeLogo = New claseExhibeLogo
         claImpTxt = New claseImporteAtexto
         Crea_Objetos(Me, grdCdx)
+        opfExplorador = New OpenFileDialog
         ' The mail program's folder under Program Files ("Utilerias de Base de Datos", as the message
         ' that reports it missing says), with this system's separator so that it can be started.
         strDirMai = modPathDirUti.Replace("\"c, IO.Path.DirectorySeparatorChar) & IO.Path.DirectorySeparatorChar

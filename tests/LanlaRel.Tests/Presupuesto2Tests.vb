@@ -35,6 +35,7 @@ Public Class Presupuesto2Tests
     ''' <summary>Header and two lines of 200 and 150, prices taken from the items.</summary>
     Private Sub DosLineas(ByVal f As frmPre_Presupuesto2)
         Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
+        Pulsa(f.tbaPrincipal, 2)
         f.txtAlm.Text = "001"
         f.txtCli.Text = strCli
         f.txtAge.Text = "0001"
@@ -136,5 +137,89 @@ Public Class Presupuesto2Tests
         frm2.ShowDialog()
         Termina(tmr2)
         Assert.Contains("Software no instalado.  Instale Utilerias de Base de Datos.", Mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_ConsultarPdfAbreElDialogoEnLaCarpetaDePdf()
+        mPathPdf = IO.Path.GetTempPath()
+        Dim strDir As String = ""
+        Dim frm As New frmPre_Presupuesto2
+        Dim tmrDlg As New Timer With {.Interval = 50}
+        AddHandler tmrDlg.Tick, Sub()
+                                    For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
+                                            Dim opf = CType(frm.GetType().GetField("opfExplorador", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), FileDialog)
+                                            strDir = opf.InitialDirectory
+                                            d.DialogResult = DialogResult.Cancel
+                                        End If
+                                    Next
+                                End Sub
+        tmrDlg.Start()
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(Sub(f) Pulsa(f.tbaPrincipal, 16))
+        frm.ShowDialog()
+        Termina(tmr) : tmrDlg.Stop()
+        Assert.Equal(mPathPdf, strDir)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_EncabezadoPorSusConsultasYEditarYBorrarLineas()
+        Dim strRes As String = ""
+        Dim tmrPar = AlAbrir(Of frmPre_ManParametros)(Sub(p) p.btnAceptar.PerformClick())
+        Dim tmrAge = AlAbrir(Of frmPre_ConsultarAgentes)(
+            Sub(c)
+                c.txtFiltro.Text = "AGENTE UNO"
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmrIva = AlAbrir(Of frmPre_consultarIvas)(
+            Sub(c)
+                c.txtFiltro.Text = "GENERAL"
+                c.grdDatos.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 1)
+            End Sub)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
+            Sub(f)
+                Pulsa(f.tbaPrincipal, 4)
+                DosLineas(f)
+                f.txtAge.Text = ""
+                f.mnuConAge.PerformClick()
+                f.chkIva.Checked = False
+                f.mnuConIva.PerformClick()
+                strRes = f.lblNomMes.Text & "|" & f.txtAge.Text & "|" & f.txtTabIva.Text
+                f.grdCdx.CurrentRowIndex = 0
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+                f.txtCan.Text = "1"
+                f.btnGrabar.PerformClick()
+                strRes &= "|" & f.lblSub.Text
+                f.grdCdx.CurrentRowIndex = 1
+                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+                f.btnBorrar.PerformClick()
+                strRes &= "|" & f.lblReg.Text & "|" & f.lblSub.Text
+            End Sub)
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrPar) : Termina(tmrAge) : Termina(tmrIva)
+        Assert.Equal(modNomMes & "|0001|1|250.00|1|100.00", strRes)
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_ClienteInexistenteOCantidadVaciaDanElMensajeDelCodigo()
+        Dim strError As String = ""
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
+            Sub(f)
+                f.txtAlm.Text = "001"
+                f.txtCli.Text = "X" & strCli.Substring(1)
+                strError = f.ErrorProv.GetError(f.txtCli)
+                f.txtCli.Text = strCli
+                f.txtTipIns.Text = strIns1.Substring(0, 1)
+                f.txtIns.Text = strIns1.Substring(1)
+                f.txtCan.Text = ""
+                Tecla(f.txtCan, Keys.Enter)
+                strError &= "|" & f.ErrorProv.GetError(f.txtCan)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal("No existe el cliente|Debe indicar un importe", strError)
     End Sub
 End Class
