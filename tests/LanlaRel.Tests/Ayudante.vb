@@ -61,6 +61,20 @@ Module Ayudante
             .Invoke(tba, New Object() {New ToolBarButtonClickEventArgs(tba.Buttons(intBoton))})
     End Sub
 
+    ''' <summary>When lookup T opens, types strFiltro in its filter box and picks the first row left.</summary>
+    Public Function AlElegir(Of T As frmPre_Consulta)(ByVal strFiltro As String) As Timer
+        Return AlAbrir(Of T)(Sub(c)
+                                 c.txtFiltro.Text = strFiltro
+                                 c.grdDatos.CurrentRowIndex = 0
+                                 Pulsa(c.tbaPrincipal, 1)
+                             End Sub)
+    End Function
+
+    ''' <summary>Raises Click on a control, as a click on it does.</summary>
+    Public Sub Clic(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
+    End Sub
+
     ''' <summary>Raises KeyDown for a key on a control, as pressing it does.</summary>
     Public Sub Tecla(ByVal ctl As Control, ByVal tec As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _

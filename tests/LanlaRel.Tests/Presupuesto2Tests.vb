@@ -4,23 +4,12 @@ Public Class Presupuesto2Tests
 
     <Fact>
     Public Sub Presupuesto2_SoloImprimirConInstalacion()
-        ' This screen takes the price from the item (column 23) when the quantity is entered.
-        Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
         Dim strFilas As String = ""
         Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(
             Sub(r) strFilas = String.Join(",", r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("aIns").Value & "=" & Format(x.Cells("aExt").Value, "0.00"))))
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
-                f.txtAlm.Text = "001"
-                f.txtCli.Text = strCli
-                f.txtAge.Text = "0001"
-                f.txtTabIva.Text = "1"
-                For Each l In {New String() {strIns1, "2"}, New String() {strIns2, "3"}}
-                    f.txtTipIns.Text = l(0).Substring(0, 1)
-                    f.txtIns.Text = l(0).Substring(1)
-                    f.txtCan.Text = l(1)
-                    Tecla(f.txtCan, Keys.Enter)
-                Next
+                DosLineas(f)
                 Pulsa(f.tbaPrincipal, 14)
             End Sub)
         Dim frmMenu As New frmPre_MenuPrincipal
@@ -32,7 +21,7 @@ Public Class Presupuesto2Tests
         Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
     End Sub
 
-    ''' <summary>Header and two lines of 200 and 150, prices taken from the items.</summary>
+    ''' <summary>Header and two lines of 200 and 150; this screen takes the price from the item (column 23) when the quantity is entered.</summary>
     Private Sub DosLineas(ByVal f As frmPre_Presupuesto2)
         Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
         Pulsa(f.tbaPrincipal, 2)
@@ -91,12 +80,7 @@ Public Class Presupuesto2Tests
                 a.txtCampos(5).Text = "001"
                 a.btnGrabar.PerformClick()
             End Sub)
-        Dim tmrGpo = AlAbrir(Of frmPre_ConsultarAgrupaciones2)(
-            Sub(c)
-                c.txtFiltro.Text = "PAQUETE " & strCli
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
+        Dim tmrGpo = AlElegir(Of frmPre_ConsultarAgrupaciones2)("PAQUETE " & strCli)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
                 f.txtAlm.Text = "001"
@@ -165,18 +149,8 @@ Public Class Presupuesto2Tests
     Public Sub Presupuesto2_EncabezadoPorSusConsultasYEditarYBorrarLineas()
         Dim strRes As String = ""
         Dim tmrPar = AlAbrir(Of frmPre_ManParametros)(Sub(p) p.btnAceptar.PerformClick())
-        Dim tmrAge = AlAbrir(Of frmPre_ConsultarAgentes)(
-            Sub(c)
-                c.txtFiltro.Text = "AGENTE UNO"
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
-        Dim tmrIva = AlAbrir(Of frmPre_consultarIvas)(
-            Sub(c)
-                c.txtFiltro.Text = "GENERAL"
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
+        Dim tmrAge = AlElegir(Of frmPre_ConsultarAgentes)("AGENTE UNO")
+        Dim tmrIva = AlElegir(Of frmPre_consultarIvas)("GENERAL")
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
                 Pulsa(f.tbaPrincipal, 4)
@@ -187,12 +161,12 @@ Public Class Presupuesto2Tests
                 f.mnuConIva.PerformClick()
                 strRes = f.lblNomMes.Text & "|" & f.txtAge.Text & "|" & f.txtTabIva.Text
                 f.grdCdx.CurrentRowIndex = 0
-                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+                Clic(f.grdCdx)
                 f.txtCan.Text = "1"
                 f.btnGrabar.PerformClick()
                 strRes &= "|" & f.lblSub.Text
                 f.grdCdx.CurrentRowIndex = 1
-                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+                Clic(f.grdCdx)
                 f.btnBorrar.PerformClick()
                 strRes &= "|" & f.lblReg.Text & "|" & f.lblSub.Text
             End Sub)

@@ -45,7 +45,7 @@ Public Class PresupuestoTests
     ''' <summary>Clicks line i of the grid, which loads it into the entry fields.</summary>
     Private Sub ClicEnLinea(ByVal f As frmPre_Presupuesto, ByVal i As Integer)
         f.grdCdx.CurrentRowIndex = i
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grdCdx, New Object() {EventArgs.Empty})
+        Clic(f.grdCdx)
     End Sub
 
     <Fact>
@@ -204,18 +204,8 @@ Public Class PresupuestoTests
                 p.cmbMes.SelectedIndex = CInt(modMesOpe) - 1
                 p.btnAceptar.PerformClick()
             End Sub)
-        Dim tmrAlm = AlAbrir(Of frmPre_ConsultaAlmacen)(
-            Sub(c)
-                c.txtFiltro.Text = "GENERAL"
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
-        Dim tmrCli = AlAbrir(Of frmPre_ConsultaClientes)(
-            Sub(c)
-                c.txtFiltro.Text = "CLIENTE " & strCli
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
+        Dim tmrAlm = AlElegir(Of frmPre_ConsultaAlmacen)("GENERAL")
+        Dim tmrCli = AlElegir(Of frmPre_ConsultaClientes)("CLIENTE " & strCli)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
                 Pulsa(f.tbaPrincipal, 4)
@@ -242,12 +232,7 @@ Public Class PresupuestoTests
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 2), (@p0, @p2, 3)", strGpo, strIns1, strIns2)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePed VALUES (@p0, @p1, 'LAREDO')", strPed, New Date(2026, 11, 5))
         Dim strTexto As String = ""
-        Dim tmrGpo = AlAbrir(Of frmPre_ConsultarAgrupaciones)(
-            Sub(c)
-                c.txtFiltro.Text = "KIT " & strCli
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
+        Dim tmrGpo = AlElegir(Of frmPre_ConsultarAgrupaciones)("KIT " & strCli)
         Dim tmrPed = AlAbrir(Of frmPre_ConsultarPedimentos)(
             Sub(c)
                 Dim dav As DataView = CType(c.grdCdx.DataSource, DataTable).DefaultView
@@ -312,12 +297,7 @@ Public Class PresupuestoTests
         Ejecuta(modstrcnnBDPol, "INSERT INTO PolSerie VALUES (@p0, @p1, '001', '0', NULL, 'PED9', '2026-11-05', 'ADUANA9')", strSer, strIns1)
         Dim bolAlta As Boolean = False
         Dim tmrAlta = AlAbrir(Of frmPre_AltaAlmacen)(Sub(a) bolAlta = True)
-        Dim tmrSer = AlAbrir(Of frmPre_ConsultarSeries)(
-            Sub(c)
-                c.txtFiltro.Text = strSer
-                c.grdDatos.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 1)
-            End Sub)
+        Dim tmrSer = AlElegir(Of frmPre_ConsultarSeries)(strSer)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
                 Cabecera(f)
