@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Partial Public Class frmPre_ManModPresupuesto
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Manda llamar la clase que  lee el logo de la empresa desde la BD y exhibe en el formulario
         claExhibeLogo.clase_ExhibeLogo()
@@ -61,10 +61,10 @@ Partial Public Class frmPre_ManModPresupuesto
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     End Sub
 
-    Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
         ' Actions are chosen by button position, so adding or reordering toolbar buttons changes
         ' which action runs.
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
@@ -344,7 +344,7 @@ Partial Public Class frmPre_ManModPresupuesto
             cnnBDOpeCdxIns.Dispose()
         End Try
     End Sub
-    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBorrar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrar.Click
         If grdCdx.CurrentRowIndex = -1 Then
         Else
             ' Deletes by grid row index, so the grid must show davCdx in the view's own order. An
@@ -361,11 +361,11 @@ Partial Public Class frmPre_ManModPresupuesto
         ' Set even when no row was selected.
         bolNuevoCdx = True
     End Sub
-    Private Sub btnLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnLimpiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLimpiar.Click
         Limpiar_Insumo()
     End Sub
 
-    Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGrabar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGrabar.Click
         Try
             ' Text that does not convert counts as 0, for both quantity and price, before
             ' Proceso_BorraModifica.
@@ -387,7 +387,7 @@ Partial Public Class frmPre_ManModPresupuesto
 
     End Sub
 
-    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlm_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlm.TextChanged
         If Len(txtAlm.Text) = txtAlm.MaxLength Then
             Proceso_claveAlm()
             txtAlm.Enabled = True
@@ -396,7 +396,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAlm_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAlm.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ' An empty or all-zero code is cleared and keeps the focus.
             If Len(txtAlm.Text) = 0 Or Val(txtAlm.Text) = 0 Then
@@ -411,7 +411,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAlm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAlm.KeyPress
         ' Enter, Tab and Escape are swallowed so that KeyDown alone moves focus. Only digits and
         ' control keys reach the box.
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
@@ -420,7 +420,7 @@ Partial Public Class frmPre_ManModPresupuesto
             e.Handled = True
         End If
     End Sub
-    Private Sub chkIva_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkIva_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkIva.CheckedChanged
         If chkIva.Checked Then
             txtTabIva.Text = ""
             lblIva.Text = ""
@@ -446,26 +446,26 @@ Partial Public Class frmPre_ManModPresupuesto
             Calcula_TotalExt()
         End If
     End Sub
-    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.LostFocus
         If Len(txtTabIva.Text) = 0 Then
             txtTabIva.Text = "1"
         End If
         Leer_Iva()
     End Sub
-    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTabIva_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTabIva.TextChanged
         If Len(txtTabIva.Text) = txtTabIva.MaxLength Then
             txtTca.Focus()
             Exit Sub
         End If
     End Sub
 
-    Private Sub txtTca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTca.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus()
         End If
     End Sub
 
-    Private Sub txtTca_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTca_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTca.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Not Char.IsNumber(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
@@ -476,7 +476,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTca_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTca.LostFocus
         'Valida tipo de cambio
         Try
             ' "17.5" becomes "17.5000". Text that does not convert resets the rate to 1.0000
@@ -495,7 +495,7 @@ Partial Public Class frmPre_ManModPresupuesto
     ''' routine. Exhibe_Pesos and Exhibe_Dolares therefore run twice per switch and must give the
     ''' same result when repeated.
     ''' </summary>
-    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radP.CheckedChanged
         If radP.Checked Then
             Exhibe_Pesos()
         Else
@@ -503,7 +503,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radD.CheckedChanged
         If radD.Checked Then
             Exhibe_Dolares()
         Else
@@ -511,27 +511,27 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtFac_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFac_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFac.TextChanged
     End Sub
 
-    Private Sub txtFac_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtFac_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFac.KeyDown
     End Sub
 
-    Private Sub txtFac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtFac_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFac.KeyPress
     End Sub
 
-    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtFac_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFac.LostFocus
         ErrorProv.SetError(txtFac, "")
     End Sub
 
-    Private Sub txtCli_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCli.TextChanged
         If Len(txtCli.Text) = txtCli.MaxLength Then
             txtOrd.Focus()
             Exit Sub
         End If
     End Sub
 
-    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCli_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCli.LostFocus
         If Not Len(txtCli.Text) = 0 Then
             ' "42" becomes "00042" before the lookup. StrDup raises an error for text longer than
             ' five. An unknown client keeps the focus and the error until corrected.
@@ -550,25 +550,25 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtAge.Focus()
         End If
     End Sub
 
-    Private Sub txtOrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOrd.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtOrd_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrd.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtTca.Focus()
         End If
     End Sub
 
-    Private Sub txtAge_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAge_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAge.TextChanged
         ' The lookup fires at exactly four characters, not at MaxLength.
         If Len(txtAge.Text) = 4 Then
             Leer_Agente()
@@ -583,14 +583,14 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             ' "7" becomes "0007". That makes the length 4, so TextChanged looks up the agent.
             txtAge.Text = StrDup(4 - Len(txtAge.Text), "0") & txtAge.Text
         End If
     End Sub
 
-    Private Sub txtAge_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtAge_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAge.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Not Char.IsNumber(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
@@ -598,19 +598,19 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAge.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtOrd.Focus()
         End If
     End Sub
 
-    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtTipIns.Focus()
         End If
     End Sub
 
-    Private Sub txtHoj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtHoj_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtHoj.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Not Char.IsNumber(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
@@ -618,13 +618,13 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtHoj_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHoj.KeyUp
         If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Escape Then
             txtAge.Focus()
         End If
     End Sub
 
-    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTipIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTipIns.TextChanged
         If Len(txtTipIns.Text) = txtTipIns.MaxLength Then
             ' Only item types 0, 1 and 3 are accepted. Val reads non-numeric text as 0.
             Select Case Val(txtTipIns.Text)
@@ -640,20 +640,20 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTipIns_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTipIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             txtIns.Focus()
         End If
     End Sub
 
-    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtTipIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTipIns.KeyPress
         If e.KeyChar = Chr(13) Or e.KeyChar = Chr(9) Or e.KeyChar = Chr(27) Then
             e.Handled = True
         ElseIf Not Char.IsNumber(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
         End If
     End Sub
-    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtIns_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtIns.TextChanged
         If Len(txtIns.Text) = txtIns.MaxLength Then
             ' When the key equals modComent, account validation and the existence check are
             ' skipped and the description opens for editing.

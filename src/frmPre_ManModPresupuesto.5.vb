@@ -14,7 +14,7 @@ Partial Public Class frmPre_ManModPresupuesto
 
 #End Region
 
-    Private Sub txtIns_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIns_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIns.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If Len(txtIns.Text) = 0 Then
                 txtIns.Focus()
@@ -27,7 +27,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIns_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIns.KeyPress
         ' Enter, Tab and Escape are swallowed here because KeyDown handles navigation. Only digits
         ' and control characters get through.
         If e.KeyChar = CChar(ChrW(Keys.Enter)) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
@@ -67,7 +67,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCan_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCan.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 ' Text that won't parse becomes zero, and zero is then rejected below.
@@ -109,7 +109,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCan_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCan.KeyPress
         If e.KeyChar = CChar(ChrW(Keys.Enter)) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
@@ -121,7 +121,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtUni_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUni.KeyDown
 
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
@@ -153,7 +153,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtUni_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtUni.KeyPress
         If e.KeyChar = CChar(ChrW(Keys.Enter)) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
@@ -163,7 +163,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtIva_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIva.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try
                 decIva = CType(txtIva.Text, Decimal)
@@ -199,7 +199,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtIva_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIva.KeyPress
         If e.KeyChar = CChar(ChrW(Keys.Enter)) Or e.KeyChar = ChrW(Keys.Tab) Or e.KeyChar = ChrW(Keys.Escape) Then
             e.Handled = True
         Else
@@ -243,7 +243,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAlm.Click
         Dim frmCA As New frmPre_ConsultaAlmacen()
         frmCA.ShowDialog()
         ' An empty modClaveAlm means the lookup was closed without a choice.
@@ -258,13 +258,13 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAlm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAlm.Click
         Dim frmAA As New frmPre_AltaAlmacen()
         frmAA.ShowDialog()
         txtAlm.Focus()
     End Sub
 
-    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAge.Click
         Dim frmCA As New frmPre_ConsultarAgentes()
         frmCA.ShowDialog()
         If modClaveAge = "" Then
@@ -276,7 +276,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConAgr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConAgr.Click
         Call Leer_Cli()
         ' A group can only be loaded for an existing client.
         If bolExisteCli = False Then
@@ -325,13 +325,13 @@ Partial Public Class frmPre_ManModPresupuesto
         txtTipIns.Focus()
     End Sub
 
-    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltAge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltAge.Click
         Dim frmAA As New frmPre_AltaAgente()
         frmAA.ShowDialog()
         txtAge.Focus()
     End Sub
 
-    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIva.Click
         Dim frmCI As New frmPre_consultarIvas()
         frmCI.ShowDialog()
         If modClaveIva = "" Then
@@ -343,7 +343,7 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
     End Sub
 
-    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIva.Click
         Dim frmAI As New frmPre_AltaIva()
         frmAI.ShowDialog()
         txtTabIva.Focus()
@@ -369,7 +369,7 @@ Partial Public Class frmPre_ManModPresupuesto
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
-    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mncCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mncCli.Click
         Dim frmCC As New frmPre_ConsultaClientes()
         frmCC.ShowDialog()
         If modClaveCli = "" Then
@@ -379,14 +379,14 @@ Partial Public Class frmPre_ManModPresupuesto
         txtCli.Text = modClaveCli
         Call Leer_Cli()
     End Sub
-    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltCli_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltCli.Click
         mProCli = 0
         Dim frmAC As New frmPre_AltaClientes()
         frmAC.ShowDialog()
         txtCli.Focus()
     End Sub
 
-    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConIns.Click
 
         ' With no item type typed, the lookup opens on type 4.
         If Len(txtTipIns.Text) = 0 Then
@@ -407,12 +407,12 @@ Partial Public Class frmPre_ManModPresupuesto
         End If
 
     End Sub
-    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuAltIns_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAltIns.Click
         Dim frmAI As New frmPre_AltaInsMp()
         frmAI.ShowDialog()
         txtTipIns.Focus()
     End Sub
-    Private Sub mnuConPre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConPre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConPre.Click
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         modTip = 0
 
@@ -429,7 +429,7 @@ Partial Public Class frmPre_ManModPresupuesto
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuConOrdCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuConOrdCom.Click
         Windows.Forms.Cursor.Current = Cursors.WaitCursor
         modTip = 0
 
@@ -533,7 +533,7 @@ Partial Public Class frmPre_ManModPresupuesto
     ':::::: G R I D S ::::::::::::::::::::::::::::::::::::::::::::::::::::::::::::
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-    Private Sub grdCdx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grdCdx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCdx.Click
         ' The clicked row index is kept and restored around the totals recalculation, so the row
         ' loaded below is the one the user clicked.
         Dim i As Int32

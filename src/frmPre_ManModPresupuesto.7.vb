@@ -452,7 +452,7 @@ Partial Public Class frmPre_ManModPresupuesto
                 Leer_Costo_PorIva()
                 decTotIva = decTotIva + ((decTem * decPorIva) / 100)
             End If
-            grdCdx.CurrentRowIndex = intI
+            If intI < intReg Then grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdx.Count.ToString
         ' With no rows, only lblReg is updated and the other total labels keep what they showed

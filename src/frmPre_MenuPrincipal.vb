@@ -10,6 +10,7 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuPresupuestos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuModPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuInsumos As System.Windows.Forms.MenuItem
 
@@ -26,7 +27,8 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuestos = New System.Windows.Forms.MenuItem("&Presupuestos")
         Me.mnuPresupuesto = New System.Windows.Forms.MenuItem("&Presupuestar")
         Me.mnuPresupuesto2 = New System.Windows.Forms.MenuItem("Presupuestar con &instalación y pagos")
-        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2})
+        Me.mnuModPresupuesto = New System.Windows.Forms.MenuItem("&Modificar presupuestos")
+        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto})
         Me.mnuCatalogos = New System.Windows.Forms.MenuItem("&Catálogos")
         Me.mnuInsumos = New System.Windows.Forms.MenuItem("&Insumos")
         Me.mnuCatalogos.MenuItems.Add(Me.mnuInsumos)
@@ -49,6 +51,11 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub mnuPresupuesto2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPresupuesto2.Click
         Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub mnuModPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuModPresupuesto.Click
+        Dim frm As New frmPre_ManModPresupuesto
         frm.ShowDialog()
     End Sub
 

@@ -1,0 +1,24 @@
+''' <summary>
+''' The start of the screen that modifies a saved quote: runs InitializeComponent and creates the helper objects that the
+''' other pieces use without creating them.
+''' </summary>
+Partial Public Class frmPre_ManModPresupuesto
+
+    ''' <summary>Loads a saved quote's lines (mnuConOrdCom_Click); it closes the item menu, after its last separator.</summary>
+    Friend WithEvents mnuConOrdCom As System.Windows.Forms.MenuItem
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        claExhibeLogo = New claseExhibeLogo
+        claImpTxt = New claseImporteAtexto
+        Crea_Objetos(Me, grdCdx, 4)
+        mnuConOrdCom = New System.Windows.Forms.MenuItem("Consultar &presupuestos")
+        cmnuIns.MenuItems.Add(mnuConOrdCom)
+    End Sub
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+End Class
