@@ -18,22 +18,31 @@ Public MustInherit Class DatosPresupuesto
                 "(@p0, 'TORNILLO', 'PZA', 5, '1', '001', 12, 10, 9), (@p1, 'TUERCA', 'PZA', 2, '1', '001', 6, 5, 4)", strIns1, strIns2)
     End Sub
 
-End Class
-
-''' <summary>frmPre_Presupuesto, the quote screen, opened from the main menu.</summary>
-Public Class PresupuestoTests
-    Inherits DatosPresupuesto
-
     ''' <summary>Warehouse, client, agent and IVA table of a new quote.</summary>
-    Private Sub Cabecera(ByVal f As frmPre_Presupuesto)
+    Protected Sub Cabecera(ByVal f As frmPre_Presupuesto)
         f.txtAlm.Text = "001"
         f.txtCli.Text = strCli
         f.txtAge.Text = "0001"
         f.txtTabIva.Text = "1"
     End Sub
 
+    ''' <summary>Saves a quote of two lines (2 x 100 and 3 x 50) through frmPre_Presupuesto; returns its key.</summary>
+    Protected Function GrabaPresupuesto() As String
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                Linea(f, strIns1, "2", "100")
+                Linea(f, strIns2, "3", "50")
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Return CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
+    End Function
+
     ''' <summary>Enters one item line as a user does: type, key, quantity (Enter), price (Enter).</summary>
-    Private Sub Linea(ByVal f As frmPre_Presupuesto, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
+    Protected Sub Linea(ByVal f As frmPre_Presupuesto, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
         f.txtTipIns.Text = strIns.Substring(0, 1)
         f.txtIns.Text = strIns.Substring(1)
         f.txtCan.Text = strCan
@@ -41,6 +50,11 @@ Public Class PresupuestoTests
         f.txtUni.Text = strUni
         Tecla(f.txtUni, Keys.Enter)
     End Sub
+End Class
+
+''' <summary>frmPre_Presupuesto, the quote screen, opened from the main menu.</summary>
+Public Class PresupuestoTests
+    Inherits DatosPresupuesto
 
     ''' <summary>Clicks line i of the grid, which loads it into the entry fields.</summary>
     Private Sub ClicEnLinea(ByVal f As frmPre_Presupuesto, ByVal i As Integer)
