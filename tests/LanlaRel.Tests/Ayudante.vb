@@ -40,12 +40,15 @@ Module Ayudante
 
     Private tmrMensajes As Timer
 
+    ''' <summary>The answer the next message boxes get (None: they are closed).</summary>
+    Public Respuesta As DialogResult = DialogResult.None
+
     Private Sub CierraMensajes(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim fld = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Mensajes.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
-                f.Close()
+                If Respuesta = DialogResult.None Then f.Close() Else f.DialogResult = Respuesta
             End If
         Next
     End Sub
