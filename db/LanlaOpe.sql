@@ -206,3 +206,34 @@ INSERT IGNORE INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUE
 
 -- The installation charge's item, which frmPre_Presupuesto2 adds by this key.
 INSERT IGNORE INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Gpo) VALUES ('100407', 'INSTALACION DE EQUIPO', 'PZA', '1', '000');
+
+-- Documents (invoices F, sales notes K) written by the invoicing program: 2 type, 3 client, 4 number,
+-- 5 client name, 6 warehouse, 8 date, 10 exchange rate, 12 IVA %, 13 IVA amount, 14 currency ("0"
+-- pesos), 15-17 customs entry, date and office, 18 IVA table, 19 accounting policy.
+CREATE TABLE IF NOT EXISTS OpeDoc (
+  OpeDoc_Cve VARCHAR(10) NOT NULL PRIMARY KEY,
+  OpeDoc_Con INT DEFAULT 0, OpeDoc_Tip VARCHAR(1), OpeDoc_Num VARCHAR(5), OpeDoc_Fac VARCHAR(10), OpeDoc_Nom VARCHAR(80),
+  OpeDoc_Alm VARCHAR(3), OpeDoc_Age VARCHAR(4), OpeDoc_Fec DATETIME, OpeDoc_Cc VARCHAR(1), OpeDoc_Tca DECIMAL(18,4) DEFAULT 1,
+  OpeDoc_Sub DECIMAL(18,4) DEFAULT 0, OpeDoc_Piv DECIMAL(18,4) DEFAULT 0, OpeDoc_Iva DECIMAL(18,4) DEFAULT 0, OpeDoc_Mon VARCHAR(1) DEFAULT '0',
+  OpeDoc_Ped VARCHAR(30), OpeDoc_FecPed DATETIME, OpeDoc_Adu VARCHAR(60), OpeDoc_Tiv VARCHAR(1), OpeDoc_Pol VARCHAR(10)
+);
+
+-- One row per document, with its client, agent and amounts.
+CREATE OR REPLACE VIEW vwDoc AS
+  SELECT d.OpeDoc_Cve AS aCve, d.OpeDoc_Tip AS aTip, d.OpeDoc_Num AS aNum, d.OpeDoc_Fac AS aFac, d.OpeDoc_Nom AS aNom,
+         d.OpeDoc_Fec AS aFec, d.OpeDoc_Alm AS aAlm, d.OpeDoc_Age AS aAge, a.OpeAge_Nom AS aNag,
+         (SELECT COALESCE(SUM(x.OpeCdx_Can * x.OpeCdx_Uni), 0) FROM OpeCdx x WHERE x.OpeCdx_Cve = d.OpeDoc_Cve) AS aSub,
+         d.OpeDoc_Iva AS aIva,
+         (SELECT COALESCE(SUM(x.OpeCdx_Can * x.OpeCdx_Uni), 0) FROM OpeCdx x WHERE x.OpeCdx_Cve = d.OpeDoc_Cve) + d.OpeDoc_Iva AS aTot,
+         c.OpeCli_Sel AS aSel, c.OpeCli_Gpo AS aGpo
+  FROM OpeDoc d LEFT JOIN OpeCli c ON c.OpeCli_Cve = d.OpeDoc_Num LEFT JOIN OpeAge a ON a.OpeAge_Cve = d.OpeDoc_Age;
+
+-- Document lines (movements) with their document and item: also the stock movements by item.
+CREATE OR REPLACE VIEW vwMov AS
+  SELECT x.OpeCdx_Cve AS aCve, x.OpeCdx_Con AS aCon, x.OpeCdx_Ins AS aIns, i.OpeIns_Des AS aDes, x.OpeCdx_Txt AS aTxt,
+         x.OpeCdx_Can AS aCan, i.OpeIns_Uco AS aUco, x.OpeCdx_Uni AS aUni, x.OpeCdx_Can * x.OpeCdx_Uni AS aExt,
+         i.OpeIns_Iva AS aTiv, x.OpeCdx_Iva AS aIva, d.OpeDoc_Tca AS aTca, i.OpeIns_Pco AS aCto, d.OpeDoc_Tip AS aTip,
+         d.OpeDoc_Alm AS aAlo, d.OpeDoc_Fec AS aFec, d.OpeDoc_Num AS aNum, d.OpeDoc_Fac AS aFac, d.OpeDoc_Nom AS aNom,
+         c.OpeCli_Sel AS aSel, i.OpeIns_Gpo AS aGpo
+  FROM OpeCdx x JOIN OpeDoc d ON d.OpeDoc_Cve = x.OpeCdx_Cve LEFT JOIN OpeIns i ON i.OpeIns_Cve = x.OpeCdx_Ins
+  LEFT JOIN OpeCli c ON c.OpeCli_Cve = d.OpeDoc_Num;

@@ -11,6 +11,8 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuModPresupuesto As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuFacturas As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuReimprimirFactura As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
     Friend WithEvents mnuInsumos As System.Windows.Forms.MenuItem
 
@@ -29,10 +31,13 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuesto2 = New System.Windows.Forms.MenuItem("Presupuestar con &instalación y pagos")
         Me.mnuModPresupuesto = New System.Windows.Forms.MenuItem("&Modificar presupuestos")
         Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto})
+        Me.mnuFacturas = New System.Windows.Forms.MenuItem("&Facturas")
+        Me.mnuReimprimirFactura = New System.Windows.Forms.MenuItem("&Consultar y reimprimir facturas")
+        Me.mnuFacturas.MenuItems.Add(Me.mnuReimprimirFactura)
         Me.mnuCatalogos = New System.Windows.Forms.MenuItem("&Catálogos")
         Me.mnuInsumos = New System.Windows.Forms.MenuItem("&Insumos")
         Me.mnuCatalogos.MenuItems.Add(Me.mnuInsumos)
-        Me.mnuPrincipal.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSistema, Me.mnuPresupuestos, Me.mnuCatalogos})
+        Me.mnuPrincipal.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuSistema, Me.mnuPresupuestos, Me.mnuFacturas, Me.mnuCatalogos})
         Me.Menu = Me.mnuPrincipal
         Me.ClientSize = New System.Drawing.Size(640, 120)
         Me.Name = "frmPre_MenuPrincipal"
@@ -56,6 +61,13 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub mnuModPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuModPresupuesto.Click
         Dim frm As New frmPre_ManModPresupuesto
+        frm.ShowDialog()
+    End Sub
+
+    ''' <summary>As a top-level screen: report mode 0, documents, picking allowed.</summary>
+    Private Sub mnuReimprimirFactura_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReimprimirFactura.Click
+        modRep = 0 : modTip = 0 : modStaRep = 0
+        Dim frm As New frmPre_ReimprimirFactura
         frm.ShowDialog()
     End Sub
 

@@ -372,6 +372,8 @@ Partial Public Class frmPre_Presupuesto
         modRep = 15
         modTip = 0
         modStaRep = 1   'Indica que se genera por rango de series
+        Dim frmRei As New frmPre_ReimprimirFactura
+        frmRei.ShowDialog()
         modStaRep = 0
     End Sub
 

@@ -380,6 +380,8 @@ Partial Public Class frmPre_Presupuesto2
         modRep = 15 '15 = Pre factura detallada.  
         modTip = 0 '0 = Presupuestos
         modStaRep = 1
+        Dim frmRei As New frmPre_ReimprimirFactura
+        frmRei.ShowDialog()
         modStaRep = 0
     End Sub
 

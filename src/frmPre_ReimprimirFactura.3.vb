@@ -67,7 +67,7 @@ Partial Public Class frmPre_ReimprimirFactura
     Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
     End Sub
     ' Eventos de controles del Formulario.
-    Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
         Select Case tbaPrincipal.Buttons.IndexOf(e.Button)
             Case 2          ' Reimprime la factura seleccionada.
                 ' CurrentRowIndex is -1 when the grid has no selected row; the key is returned in
@@ -126,50 +126,50 @@ Partial Public Class frmPre_ReimprimirFactura
                 Cursor.Current = Cursors.Default
         End Select
     End Sub
-    Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtNombre_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged
         If bLoad = False Then
             Procesa_grid()
             Exhibe_Factura()
         End If
     End Sub
-    Private Sub txtFactura_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtFactura_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtFactura.TextChanged
         If bLoad = False Then
             Procesa_grid()
             Exhibe_Factura()
         End If
     End Sub
-    Private Sub cmbTipo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbTipo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTipo.SelectedIndexChanged
         If bLoad = False Then
             Procesa_grid()
             Exhibe_Factura()
         End If
     End Sub
-    Private Sub dtpFechaIni_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dtpFechaIni_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaIni.ValueChanged
         If bLoad = False Then
             Procesa_grid()
             Exhibe_Factura()
         End If
     End Sub
-    Private Sub dtpFechaFin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub dtpFechaFin_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtpFechaFin.ValueChanged
         If bLoad = False Then
             Procesa_grid()
             Exhibe_Factura()
         End If
     End Sub
-    Private Sub grdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grdDoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdDoc.Click
         If grdDoc.CurrentRowIndex <> -1 Then
             Exhibe_Factura()
             ' Highlights the whole row so the selection is visible.
             grdDoc.Select(grdDoc.CurrentRowIndex)
         End If
     End Sub
-    Private Sub grdDoc_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grdDoc_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdDoc.DoubleClick
         If grdDoc.CurrentRowIndex <> -1 Then
             Asigna_campos()
             Me.Close()
         End If
     End Sub
-    Private Sub grdCdx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub grdCdx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles grdCdx.Click
         If grdCdx.CurrentRowIndex <> -1 Then
             grdCdx.Select(grdCdx.CurrentRowIndex)
         End If

@@ -211,7 +211,7 @@ Partial Public Class frmPre_ReimprimirFactura
                 grdCdx.DataSource = davCdxIns
                 ' Select(0) is called only when the grid has a current row, so an empty result
                 ' selects nothing.
-                If grdCdx.CurrentRowIndex <> -1 Then
+                If grdCdx.CurrentRowIndex <> -1 AndAlso davCdxIns.Count > 0 Then
                     grdCdx.Select(0)
                 End If
             End If
@@ -251,7 +251,7 @@ Partial Public Class frmPre_ReimprimirFactura
                 davDoc = New DataView
                 davDoc = dasDoc.Tables("tabDoc").DefaultView
                 grdDoc.DataSource = davDoc
-                If grdDoc.CurrentRowIndex <> -1 Then
+                If grdDoc.CurrentRowIndex <> -1 AndAlso davDoc.Count > 0 Then
                     grdDoc.Select(0)
                 End If
             End If
@@ -356,7 +356,7 @@ Partial Public Class frmPre_ReimprimirFactura
         'Procesa filtros del grid de busqueda
         Ejecuta_Filtro()
         grdDoc.DataSource = davDoc
-        If grdDoc.CurrentRowIndex <> -1 Then
+        If grdDoc.CurrentRowIndex <> -1 AndAlso davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)
         End If
@@ -471,7 +471,7 @@ Partial Public Class frmPre_ReimprimirFactura
     End Sub
 #End Region
 
-    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radP_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radP.CheckedChanged
         'Carga datos en pesos
         If radP.Checked Then
             Exhibe_Pesos()
@@ -479,7 +479,7 @@ Partial Public Class frmPre_ReimprimirFactura
             Exhibe_Dolares()
         End If
     End Sub
-    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub radD_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radD.CheckedChanged
         'Carga datos en dólares     
         If radD.Checked Then
             Exhibe_Dolares()
@@ -555,7 +555,7 @@ Partial Public Class frmPre_ReimprimirFactura
             CDec(davCdxIns(grdCdx.CurrentRowIndex)("aUni"))
 
             decTotSub = decTotSub + decTem
-            grdCdx.CurrentRowIndex = intI
+            If intI < intReg Then grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdxIns.Count.ToString
 
