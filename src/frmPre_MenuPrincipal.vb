@@ -11,6 +11,7 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuPresupuesto2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuModPresupuesto As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuBorPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFacturas As System.Windows.Forms.MenuItem
     Friend WithEvents mnuReimprimirFactura As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
@@ -30,7 +31,8 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuesto = New System.Windows.Forms.MenuItem("&Presupuestar")
         Me.mnuPresupuesto2 = New System.Windows.Forms.MenuItem("Presupuestar con &instalación y pagos")
         Me.mnuModPresupuesto = New System.Windows.Forms.MenuItem("&Modificar presupuestos")
-        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto})
+        Me.mnuBorPresupuesto = New System.Windows.Forms.MenuItem("&Borrar presupuestos")
+        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto, Me.mnuBorPresupuesto})
         Me.mnuFacturas = New System.Windows.Forms.MenuItem("&Facturas")
         Me.mnuReimprimirFactura = New System.Windows.Forms.MenuItem("&Consultar y reimprimir facturas")
         Me.mnuFacturas.MenuItems.Add(Me.mnuReimprimirFactura)
@@ -68,6 +70,11 @@ Public Class frmPre_MenuPrincipal
     Private Sub mnuReimprimirFactura_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuReimprimirFactura.Click
         modRep = 0 : modTip = 0 : modStaRep = 0
         Dim frm As New frmPre_ReimprimirFactura
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub mnuBorPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBorPresupuesto.Click
+        Dim frm As New frmPre_ManBorPresupuesto
         frm.ShowDialog()
     End Sub
 
