@@ -1148,8 +1148,9 @@ Public Class frmPre_ConsultarFacturas
     ''' </summary>
     Private Sub Procesa_grid()
         Ejecuta_Filtro()
+        grdCdx.DataSource = Nothing  ' Mono keeps the old row count for the same view after a new RowFilter.
         grdCdx.DataSource = davCdx
-        If grdCdx.CurrentRowIndex <> -1 Then grdCdx.Select(0)
+        If grdCdx.CurrentRowIndex <> -1 AndAlso davCdx.Count > 0 Then grdCdx.Select(0)
         lblDoc.Text = davCdx.Count.ToString
     End Sub
 
@@ -1252,7 +1253,7 @@ Public Class frmPre_ConsultarFacturas
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tabCdx").DefaultView
                 grdCdx.DataSource = davCdx
-                If grdCdx.CurrentRowIndex <> -1 Then grdCdx.Select(0)
+                If grdCdx.CurrentRowIndex <> -1 AndAlso davCdx.Count > 0 Then grdCdx.Select(0)
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -14,7 +14,13 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuBorPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFacturas As System.Windows.Forms.MenuItem
     Friend WithEvents mnuReimprimirFactura As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuReportes As System.Windows.Forms.MenuItem
     Friend WithEvents mnuCatalogos As System.Windows.Forms.MenuItem
+    ''' <summary>The report modes that frmPre_ConsultarFacturas' Load knows, with their titles.</summary>
+    Friend ReadOnly intModos As Integer() = {6, 8, 12, 13, 14, 20, 21, 22, 23, 38, 39, 45}
+    Dim strModos As String() = {"Facturas por importe", "Facturas por cliente", "Facturas por fecha", "Facturas por insumo", _
+        "Facturas por documento", "Clientes por insumo", "Insumos por cliente", "Facturación por grupo", "Facturación por tipo", _
+        "Facturación por tipo de iva", "Facturas por agente", "Clientes por agente"}
     Friend WithEvents mnuInsumos As System.Windows.Forms.MenuItem
 
     Public Sub New()
@@ -35,7 +41,11 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto, Me.mnuBorPresupuesto})
         Me.mnuFacturas = New System.Windows.Forms.MenuItem("&Facturas")
         Me.mnuReimprimirFactura = New System.Windows.Forms.MenuItem("&Consultar y reimprimir facturas")
-        Me.mnuFacturas.MenuItems.Add(Me.mnuReimprimirFactura)
+        Me.mnuReportes = New System.Windows.Forms.MenuItem("&Reportes de facturas")
+        For i As Integer = 0 To intModos.Length - 1
+            Me.mnuReportes.MenuItems.Add(strModos(i), AddressOf mnuReporte_Click)
+        Next
+        Me.mnuFacturas.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuReimprimirFactura, Me.mnuReportes})
         Me.mnuCatalogos = New System.Windows.Forms.MenuItem("&Catálogos")
         Me.mnuInsumos = New System.Windows.Forms.MenuItem("&Insumos")
         Me.mnuCatalogos.MenuItems.Add(Me.mnuInsumos)
@@ -75,6 +85,15 @@ Public Class frmPre_MenuPrincipal
 
     Private Sub mnuBorPresupuesto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBorPresupuesto.Click
         Dim frm As New frmPre_ManBorPresupuesto
+        frm.ShowDialog()
+    End Sub
+
+    ''' <summary>frmPre_ConsultarFacturas in the entry's report mode, for every item type ("Todos").</summary>
+    Private Sub mnuReporte_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        modRep = intModos(CType(sender, MenuItem).Index)
+        modStaRep = 0
+        modTip = 5
+        Dim frm As New frmPre_ConsultarFacturas
         frm.ShowDialog()
     End Sub
 

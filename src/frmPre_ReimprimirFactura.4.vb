@@ -355,6 +355,7 @@ Partial Public Class frmPre_ReimprimirFactura
 
         'Procesa filtros del grid de busqueda
         Ejecuta_Filtro()
+        grdDoc.DataSource = Nothing  ' Mono keeps the old row count for the same view after a new RowFilter.
         grdDoc.DataSource = davDoc
         If grdDoc.CurrentRowIndex <> -1 AndAlso davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0

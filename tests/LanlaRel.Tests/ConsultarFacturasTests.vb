@@ -1,0 +1,84 @@
+''' <summary>frmPre_ConsultarFacturas in each report mode of the main menu, over the tests' own invoices.</summary>
+Public Class ConsultarFacturasTests
+    Inherits DatosPresupuesto
+
+    Private strCli2 As String
+
+    Public Sub New()
+        strCli2 = CStr(New Random().Next(10000, 99999))
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli2, "SEGUNDO " & strCli2)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Age, OpeDoc_Fec, OpeDoc_Iva) VALUES " &
+                "(@p0, 'F', @p2, @p0, @p3, '001', '0001', '2026-12-03', 16), (@p1, 'F', @p4, @p1, @p5, '001', '0001', '2026-12-04', 8)",
+                "C" & strCli & "1", "C" & strCli & "2", strCli, "CLIENTE " & strCli, strCli2, "SEGUNDO " & strCli2)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCdx (OpeCdx_Cve, OpeCdx_Ins, OpeCdx_Can, OpeCdx_Uni, OpeCdx_Iva) VALUES (@p0, @p2, 1, 100, 16), (@p1, @p3, 1, 50, 8)",
+                "C" & strCli & "1", "C" & strCli & "2", strIns1, strIns2)
+    End Sub
+
+    ''' <summary>Opens mode intModo from the menu, optionally in summary, prints, and returns the report's rows.</summary>
+    Private Function Imprime(ByVal intModo As Integer, ByVal bolResumen As Boolean) As DataView
+        Dim dav As DataView = Nothing
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) dav = modDataView)
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.chkRes.Checked = bolResumen
+                Pulsa(f.tbaPrincipal, 6)
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuReportes.MenuItems(Array.IndexOf(frmMenu.intModos, intModo)).PerformClick()
+        Termina(tmr) : Termina(tmrRep)
+        Return dav
+    End Function
+
+    <Theory>
+    <InlineData(6, False, "aNum")> <InlineData(8, False, "aNum")> <InlineData(8, True, "aNum")> <InlineData(12, False, "aNum")>
+    <InlineData(12, True, "aSub")> <InlineData(13, False, "aNum")> <InlineData(13, True, "aIns")> <InlineData(14, False, "aNum")>
+    <InlineData(14, True, "aNum")> <InlineData(20, False, "aNum")> <InlineData(21, False, "aNum")> <InlineData(22, False, "aTot")>
+    <InlineData(23, False, "aTot")> <InlineData(38, False, "aTot")> <InlineData(39, False, "aNum")> <InlineData(39, True, "aAge")>
+    <InlineData(45, False, "aNum")>
+    Public Sub CadaModoImprimeFilasCalculadasDeLasFacturas(ByVal intModo As Integer, ByVal bolResumen As Boolean, ByVal strColumna As String)
+        Mensajes.Clear()
+        Dim dav As DataView = Imprime(intModo, bolResumen)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+        Assert.NotNull(dav)
+        Assert.True(dav.Count >= 1)
+        Assert.True(dav.Table.Columns.Contains(strColumna))
+        Dim strValores As String = String.Join(",", dav.Cast(Of DataRowView).Select(Function(r) Convert.ToString(r(strColumna))))
+        If strColumna = "aNum" Then Assert.Contains(strCli, strValores)
+    End Sub
+
+    <Fact>
+    Public Sub FiltraRecargaCalculaGrupoSeleccionYElige()
+        Dim strGpo As String = strCli.Substring(2)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "GRUPO " & strCli)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeSel VALUES ('007', 'SELECCION SIETE')")
+        Dim strRes As String = ""
+        Dim tmrGpo = AlElegir(Of frmPre_ConsultaGrupos)("GRUPO " & strCli)
+        Dim tmrSel = AlElegir(Of frmPre_ConsultaSelecciones)("SELECCION SIETE")
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.txtNombre.Text = "NINGUNO " & strCli
+                strRes = f.lblDoc.Text
+                f.txtNombre.Text = "CLIENTE " & strCli
+                strRes &= "|" & f.lblDoc.Text
+                Pulsa(f.tbaPrincipal, 2)
+                Pulsa(f.tbaPrincipal, 8)
+                f.txtNombre.Text = "CLIENTE " & strCli
+                strRes &= "|" & Format(CType(f.grdCdx.DataSource, DataView)(0)("aTot"), "0.00")
+                f.cmnuGpo.PerformClick()
+                f.mnuConSel.PerformClick()
+                strRes &= "|" & f.txtGpo.Text & "|" & f.txtSel.Text
+                f.txtGpo.Text = "" : f.txtSel.Text = ""
+                f.txtNombre.Text = "CLIENTE " & strCli
+                f.grdCdx.CurrentRowIndex = 0
+                Pulsa(f.tbaPrincipal, 4)
+            End Sub)
+        modRep = 6 : modStaRep = 0 : modTip = 5
+        modClave = ""
+        Dim frm As New frmPre_ConsultarFacturas
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrGpo) : Termina(tmrSel)
+        Assert.Equal("0|1|116.00|" & strGpo & "|007", strRes)
+        Assert.Equal("C" & strCli & "1", modClave)
+    End Sub
+End Class
