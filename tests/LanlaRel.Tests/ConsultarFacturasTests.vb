@@ -50,6 +50,7 @@ Public Class ConsultarFacturasTests
     Public Sub FiltraRecargaCalculaGrupoSeleccionYElige()
         Dim strGpo As String = strCli.Substring(2)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeStk WHERE OpeStk_Gpo = @p0", strGpo)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "GRUPO " & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeSel VALUES ('007', 'SELECCION SIETE')")
         Dim strRes As String = ""

@@ -24,6 +24,9 @@ Public Class DialogosTests
     Public Sub Consultas_DevuelvenElRenglonElegidoTrasFiltrar()
         Dim m As String = Marca()
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", m, "CLIENTE " & m)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAge WHERE OpeAge_Cve = @p0", m.Substring(0, 4))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAlm WHERE OpeAlm_Clave = @p0", m.Substring(0, 3))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", m.Substring(1, 3))
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeAge VALUES (@p0, @p1)", m.Substring(0, 4), "AGENTE " & m)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeAlm VALUES (@p0, @p1, NULL, NULL)", m.Substring(0, 3), "ALMACEN " & m)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", m.Substring(1, 3), "GRUPO " & m)
@@ -87,6 +90,8 @@ Public Class DialogosTests
         Dim m As String = Marca()
         Dim strIva As String = Chr(Asc("a") + New Random().Next(26))
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIva WHERE OpeIva_Clave = @p0", strIva)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAge WHERE OpeAge_Cve = @p0", m.Substring(0, 4))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAlm WHERE OpeAlm_Clave = @p0", m.Substring(0, 3))
         For Each caso In {New Object() {New frmPre_AltaIva, strIva, "16", "IVA " & m}, New Object() {New frmPre_AltaAgente, m.Substring(0, 4), "AGENTE " & m},
                           New Object() {New frmPre_AltaAlmacen, m.Substring(0, 3), "ALMACEN " & m, "1101", "CAJA"}}
             Dim frm As frmPre_Alta = CType(caso(0), frmPre_Alta)

@@ -89,6 +89,7 @@ Public Class ManModPresupuestoTests
         Dim strClave As String = GrabaPresupuesto()
         Dim strGpo As String = strCli.Substring(2)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeStk WHERE OpeStk_Gpo = @p0", strGpo)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "JUEGO " & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 1), (@p0, @p2, 1)", strGpo, strIns1, strIns2)
         Dim strRes As String = ""

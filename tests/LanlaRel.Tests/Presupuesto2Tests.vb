@@ -70,6 +70,7 @@ Public Class Presupuesto2Tests
         Dim strGpo As String = strCli.Substring(2)
         Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_X23 = CASE OpeIns_Cve WHEN @p0 THEN 100 ELSE 50 END WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeStk WHERE OpeStk_Gpo = @p0", strGpo)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "PAQUETE " & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 1), (@p0, @p2, 2)", strGpo, strIns1, strIns2)
         Dim strRes As String = ""

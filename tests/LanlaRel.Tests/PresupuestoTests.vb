@@ -8,6 +8,12 @@ Public MustInherit Class DatosPresupuesto
         Mensajes.Clear()
         Dim m As String = CStr(New Random().Next(10000, 99999))
         strCli = m : strIns1 = "1" & m : strIns2 = "3" & m
+        ' A key drawn in an earlier run is freed first.
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", strCli)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve IN (@p0, @p1)", strIns1, strIns2)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpePre WHERE OpePre_Num = @p0", strCli)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (SELECT OpeDoc_Cve FROM OpeDoc WHERE OpeDoc_Num = @p0)", strCli)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Num = @p0", strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeAlm VALUES ('001', 'ALMACEN GENERAL', '1101 0001', 'INVENTARIOS')")
         Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeAge VALUES ('0001', 'AGENTE UNO')")
         Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeIva VALUES ('1', 16, 'GENERAL')")
@@ -242,6 +248,7 @@ Public Class PresupuestoTests
         Dim strGpo As String = strCli.Substring(2)
         Dim strPed As String = "26 " & strCli
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeStk WHERE OpeStk_Gpo = @p0", strGpo)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, @p1)", strGpo, "KIT " & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeStk (OpeStk_Gpo, OpeStk_Ins, OpeStk_Can) VALUES (@p0, @p1, 2), (@p0, @p2, 3)", strGpo, strIns1, strIns2)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePed VALUES (@p0, @p1, 'LAREDO')", strPed, New Date(2026, 11, 5))
