@@ -98,7 +98,7 @@ CREATE TABLE IF NOT EXISTS OpeMpr (
 CREATE OR REPLACE VIEW vwMpr AS
   SELECT m.OpeMpr_Cve AS aCve, m.OpeMpr_Con AS aCon, m.OpeMpr_Ins AS aIns, m.OpeMpr_Txt AS aTxt, m.OpeMpr_Can AS aCan,
          m.OpeMpr_Sur AS aSur, i.OpeIns_Uco AS aUco, m.OpeMpr_Uni AS aUni, m.OpeMpr_Can * m.OpeMpr_Uni AS aExt,
-         i.OpeIns_Iva AS aTiv, m.OpeMpr_Iva AS aIva, p.OpePre_Tca AS aTca, i.OpeIns_Pco AS aCto
+         i.OpeIns_Iva AS aTiv, m.OpeMpr_Iva AS aIva, p.OpePre_Tca AS aTca, i.OpeIns_Pco AS aCto, i.OpeIns_Des AS aDes
   FROM OpeMpr m LEFT JOIN OpeIns i ON i.OpeIns_Cve = m.OpeMpr_Ins LEFT JOIN OpePre p ON p.OpePre_Cve = m.OpeMpr_Cve;
 
 CREATE OR REPLACE VIEW vwPre AS

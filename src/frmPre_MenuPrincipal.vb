@@ -12,6 +12,7 @@ Public Class frmPre_MenuPrincipal
     Friend WithEvents mnuPresupuesto2 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuModPresupuesto As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBorPresupuesto As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuPrespFact As System.Windows.Forms.MenuItem
     Friend WithEvents mnuFacturas As System.Windows.Forms.MenuItem
     Friend WithEvents mnuReimprimirFactura As System.Windows.Forms.MenuItem
     Friend WithEvents mnuReportes As System.Windows.Forms.MenuItem
@@ -38,7 +39,8 @@ Public Class frmPre_MenuPrincipal
         Me.mnuPresupuesto2 = New System.Windows.Forms.MenuItem("Presupuestar con &instalación y pagos")
         Me.mnuModPresupuesto = New System.Windows.Forms.MenuItem("&Modificar presupuestos")
         Me.mnuBorPresupuesto = New System.Windows.Forms.MenuItem("&Borrar presupuestos")
-        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto, Me.mnuBorPresupuesto})
+        Me.mnuPrespFact = New System.Windows.Forms.MenuItem("Consultar presupuestos &facturados")
+        Me.mnuPresupuestos.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuPresupuesto, Me.mnuPresupuesto2, Me.mnuModPresupuesto, Me.mnuBorPresupuesto, Me.mnuPrespFact})
         Me.mnuFacturas = New System.Windows.Forms.MenuItem("&Facturas")
         Me.mnuReimprimirFactura = New System.Windows.Forms.MenuItem("&Consultar y reimprimir facturas")
         Me.mnuReportes = New System.Windows.Forms.MenuItem("&Reportes de facturas")
@@ -94,6 +96,11 @@ Public Class frmPre_MenuPrincipal
         modStaRep = 0
         modTip = 5
         Dim frm As New frmPre_ConsultarFacturas
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub mnuPrespFact_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuPrespFact.Click
+        Dim frm As New frmPre_ConsultarPrespFact
         frm.ShowDialog()
     End Sub
 

@@ -83,3 +83,40 @@ Public Class ConsultarFacturasTests
         Assert.Equal("C" & strCli & "1", modClave)
     End Sub
 End Class
+
+''' <summary>frmPre_ConsultarPrespFact: quotes that have been invoiced.</summary>
+Public Class ConsultarPrespFactTests
+    Inherits DatosPresupuesto
+
+    <Fact>
+    Public Sub PrespFact_ListaLosFacturadosImprimeYDevuelveLaClave()
+        Dim strPendiente As String = GrabaPresupuesto()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = 'X' WHERE OpePre_Cve = @p0", strPendiente)
+        Dim strFacturado As String = GrabaPresupuesto()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = @p1, OpePre_Sfa = '0' WHERE OpePre_Cve IN (@p0, @p2)", strFacturado, strCli, strPendiente)
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Sfa = '1' WHERE OpePre_Cve = @p0", strPendiente)
+        Dim strRes As String = ""
+        Dim intFilas As Integer = -1
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count)
+        Dim tmr = AlAbrir(Of frmPre_ConsultarPrespFact)(
+            Sub(f)
+                f.dtpFechaIni.Value = Today.AddDays(-1)
+                f.txtNombre.Text = "CLIENTE " & strCli
+                Dim dav As DataView = CType(f.grdDoc.DataSource, DataView)
+                strRes = dav.Count.ToString
+                f.chkFac.Checked = False
+                strRes &= "|" & dav.Count.ToString
+                f.chkFac.Checked = True
+                f.grdDoc.CurrentRowIndex = 0
+                strRes &= "|" & f.lblReg.Text & "|" & f.lblTot.Text
+                Pulsa(f.tbaPrincipal, 4)
+                Pulsa(f.tbaPrincipal, 2)
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuPrespFact.PerformClick()
+        Termina(tmr) : Termina(tmrRep)
+        Assert.Equal("1|2|2|406.00", strRes)
+        Assert.Equal(2, intFilas)
+        Assert.Equal(strFacturado, modClave)
+    End Sub
+End Class
