@@ -6,6 +6,9 @@ Public Class ConsultarFacturasTests
 
     Public Sub New()
         strCli2 = CStr(New Random().Next(10000, 99999))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", strCli2)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (@p0, @p1)", "C" & strCli & "1", "C" & strCli & "2")
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1)", "C" & strCli & "1", "C" & strCli & "2")
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli2, "SEGUNDO " & strCli2)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Age, OpeDoc_Fec, OpeDoc_Iva) VALUES " &
                 "(@p0, 'F', @p2, @p0, @p3, '001', '0001', '2026-12-03', 16), (@p1, 'F', @p4, @p1, @p5, '001', '0001', '2026-12-04', 8)",

@@ -6,6 +6,8 @@ Public Class ReimprimirFacturaTests
 
     Public Sub New()
         strPesos = "F" & strCli & "0001" : strDolares = "F" & strCli & "0002"
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (@p0, @p1)", strPesos, strDolares)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1)", strPesos, strDolares)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Fec, OpeDoc_Tca, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon) VALUES " &
                 "(@p0, 'F', @p2, @p3, @p4, '001', '2026-12-01', 1, 16, 56, '0'), (@p1, 'F', @p2, @p5, @p4, '001', '2026-12-02', 20, 16, 320, '1')",
                 strPesos, strDolares, strCli, "P" & strCli, "CLIENTE " & strCli, "D" & strCli)
