@@ -41,4 +41,62 @@ Public Class AltaInsumosTests
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.True(intTipos >= 5)
     End Sub
+
+    ''' <summary>Types the item key in mode "by item code" (rad1).</summary>
+    Private Sub Clave(ByVal f As frmPre_AltaInsMp, ByVal strIns As String)
+        f.rad1.Checked = True
+        f.txtTip.Text = strIns.Substring(0, 1)
+        f.txtIns.Text = strIns.Substring(1)
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_GrabaCambiaYBorraUnInsumo()
+        Inicializa_Valores()
+        Mensajes.Clear()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = @p0", strIns)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIfi WHERE OpeIfi_Ins = @p0", strIns)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCif WHERE OpeCif_Ins = @p0", strIns)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeIva VALUES ('1', 16, 'GENERAL')")
+        Dim tmr = AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                f.txtDes.Text = "ARANDELA " & strIns
+                f.txtUco.Text = "PZA"
+                f.txtIva.Text = "1"
+                f.cmbTip.SelectedIndex = 1
+                f.txtPco.Text = "3.5"
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuInsumos.PerformClick()
+        Termina(tmr)
+        Assert.Equal("ARANDELA " & strIns, Consulta(modstrcnnBDOpe, "SELECT OpeIns_Des FROM OpeIns WHERE OpeIns_Cve = @p0", strIns))
+        Assert.Equal(100, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeIfi WHERE OpeIfi_Ins = @p0", strIns)))
+        Assert.Equal(100, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeCif WHERE OpeCif_Ins = @p0", strIns)))
+        Dim strDes As String = ""
+        Dim tmr2 = AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                strDes = f.txtDes.Text
+                f.txtDes.Text = "ARANDELA PLANA " & strIns
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        frmMenu.mnuInsumos.PerformClick()
+        Termina(tmr2)
+        Assert.Equal("ARANDELA " & strIns, strDes)
+        Assert.Equal("ARANDELA PLANA " & strIns, Consulta(modstrcnnBDOpe, "SELECT OpeIns_Des FROM OpeIns WHERE OpeIns_Cve = @p0", strIns))
+        Respuesta = DialogResult.Yes
+        Dim tmr3 = AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                Pulsa(f.tbaPrincipal, 12)
+            End Sub)
+        frmMenu.mnuInsumos.PerformClick()
+        Termina(tmr3)
+        Respuesta = DialogResult.None
+        Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeIns WHERE OpeIns_Cve = @p0", strIns)))
+        Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeIfi WHERE OpeIfi_Ins = @p0", strIns)))
+        Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Tip = 'A' AND SegBit_Act LIKE @p0", "%" & strIns & "%")))
+    End Sub
 End Class
