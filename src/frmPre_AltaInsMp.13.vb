@@ -134,7 +134,7 @@ Partial Public Class frmPre_AltaInsMp
     Private Sub BuscadorDeClavesYProductosToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BuscadorDeClavesYProductosToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
-        System.Diagnostics.Process.Start("http://203.0.113.10:443/PyS/catPyS.aspx")
+        System.Diagnostics.Process.Start(modPathUrl)
         Cursor.Current = Cursors.Default
 
     End Sub

@@ -211,7 +211,7 @@ Partial Public Class frmPre_AltaInsMp
                 End Try
             Case 30
                 Windows.Forms.Cursor.Current = Cursors.WaitCursor
-                System.Diagnostics.Process.Start("http://203.0.113.10:443/PyS/catPyS.aspx")
+                System.Diagnostics.Process.Start(modPathUrl)
                 Windows.Forms.Cursor.Current = Cursors.Default
             Case 32
                 Windows.Forms.Cursor.Current = Cursors.WaitCursor

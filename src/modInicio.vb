@@ -24,6 +24,8 @@ Module modInicio
             modCtaIvaF = .modCtaIvaF : modComent = .modComent
             modTca = .modTca : modDecIva = .modDecIva
             mPathPdf = .mPathPdf : modLogoChico = .modLogoChico
+            ' The SAT catalogue page ("Buscador de claves y productos"), on this machine.
+            modPathUrl = .modPathUrl
         End With
         ' Working period: the current month of the current year, up to its last day.
         modAno = Today.Year.ToString

@@ -200,6 +200,14 @@ Namespace My
                 Return CType(Me("modLogoChico"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1/PyS/catPyS.aspx")> _
+        Public ReadOnly Property modPathUrl() As String
+            Get
+                Return CType(Me("modPathUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 

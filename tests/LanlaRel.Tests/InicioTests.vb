@@ -7,6 +7,7 @@ Public Class InicioTests
         Assert.Equal(Global.LanlaRel.My.MySettings.Default.modstrCnnBDSEG, modstrCnnBDSEG)
         Assert.Equal(Global.LanlaRel.My.MySettings.Default.modVecFac, modVecFac)
         Assert.Equal("1", Mid(modOpciones, 78, 1))
+        Assert.StartsWith("http://127.0.0.1/", modPathUrl)
         Assert.Equal(Today.Year.ToString, modAno)
         Assert.Equal(Today.Month.ToString("00"), modMesOpe)
         ' modDia is the last day of the working month: the quote screens build a date from it.
