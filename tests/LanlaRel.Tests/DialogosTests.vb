@@ -23,6 +23,7 @@ Public Class DialogosTests
     <Fact>
     Public Sub Consultas_DevuelvenElRenglonElegidoTrasFiltrar()
         Dim m As String = Marca()
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", m)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", m, "CLIENTE " & m)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAge WHERE OpeAge_Cve = @p0", m.Substring(0, 4))
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeAlm WHERE OpeAlm_Clave = @p0", m.Substring(0, 3))
@@ -183,6 +184,9 @@ Public Class DialogosTests
     Public Sub ConsultarPresupuestos_FiltraMuestraLineasYDevuelveLaClave()
         Dim m As String = CStr(New Random().Next(100000, 999999))
         Dim strClave As String = "2026" & m
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", m.Substring(1))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpePre WHERE OpePre_Cve = @p0", strClave)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", m.Substring(1), "CLIENTE " & m)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Iva, OpePre_Sfa) VALUES (@p0, @p1, @p2, 16, '1')", strClave, m.Substring(1), Today)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Txt) VALUES (@p0, '400001', 2, 25, 0, 'UNO'), (@p0, '400002', 1, 50, 0, 'DOS')", strClave)
