@@ -100,4 +100,45 @@ Public Class AltaInsumosTests
         Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeIfi WHERE OpeIfi_Ins = @p0", strIns)))
         Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Tip = 'A' AND SegBit_Act LIKE @p0", "%" & strIns & "%")))
     End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_SiguienteNumeroConsultasCancelarYDescripcionVacia()
+        Inicializa_Valores()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = @p0", strIns)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES (@p0, @p1, 'PZA', '1')", strIns, "BROCA " & strIns)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeIva VALUES ('1', 16, 'GENERAL')")
+        Dim intLibre As Integer = 1
+        While CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeIns WHERE OpeIns_Cve = @p0", "3" & intLibre.ToString("00000"))) > 0
+            intLibre += 1
+        End While
+        Dim strRes As String = ""
+        Dim strError As String = ""
+        Dim tmrIns = AlElegir(Of frmPre_ConsultaInsumos)("BROCA " & strIns)
+        Dim tmrIva = AlElegir(Of frmPre_consultarIvas)("GENERAL")
+        Dim tmr = AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                f.rad1.Checked = True
+                f.txtTip.Text = "3"
+                f.mnuAsigIns.PerformClick()
+                strRes = f.txtIns.Text
+                f.txtTip.Text = "1"
+                f.txtIns.Text = ""
+                f.mnuConIns.PerformClick()
+                strRes &= "|" & f.txtTip.Text & f.txtIns.Text & "|" & f.txtDes.Text
+                f.mnuConIva.PerformClick()
+                strRes &= "|" & f.txtIva.Text & "|" & f.lblIva.Text
+                f.txtDes.Text = ""
+                Pulsa(f.tbaPrincipal, 8)
+                strError = f.ErrorProv.GetError(f.txtDes)
+                Pulsa(f.tbaPrincipal, 10)
+                strRes &= "|" & f.txtDes.Text
+            End Sub)
+        Dim frm As New frmPre_AltaInsMp
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrIns) : Termina(tmrIva)
+        Assert.Equal(intLibre.ToString("00000") & "|" & strIns & "|BROCA " & strIns & "|1|16.00|", strRes)
+        Assert.NotEqual("", strError)
+        Assert.Equal("BROCA " & strIns, Consulta(modstrcnnBDOpe, "SELECT OpeIns_Des FROM OpeIns WHERE OpeIns_Cve = @p0", strIns))
+    End Sub
 End Class
