@@ -141,4 +141,56 @@ Public Class AltaInsumosTests
         Assert.NotEqual("", strError)
         Assert.Equal("BROCA " & strIns, Consulta(modstrcnnBDOpe, "SELECT OpeIns_Des FROM OpeIns WHERE OpeIns_Cve = @p0", strIns))
     End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_GrupoGruposDePolizaYTablaIesp()
+        Inicializa_Valores()
+        Dim m As String = Marca()
+        Dim strGpo As String = CStr(New Random().Next(100, 999))
+        For Each strTabla In {"OpeGpo", "OpeAci", "OpeAcc"}
+            Ejecuta(modstrcnnBDOpe, "DELETE FROM " & strTabla & " WHERE " & strTabla & "_Clave = @p0", strGpo)
+        Next
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIesp WHERE OpeIesp_Cve = @p0", m.Substring(0, 2))
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeAci VALUES (@p0, @p1)", strGpo, "INGRESOS " & m)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeAcc VALUES (@p0, @p1)", strGpo, "COMPRAS " & m)
+        Dim strRes As String = ""
+        Dim tmrAlta = AlAbrir(Of frmPre_AltaGrupos)(
+            Sub(a)
+                a.txtCampos(0).Text = strGpo
+                a.txtCampos(1).Text = "GRUPO " & m
+                a.btnGrabar.PerformClick()
+            End Sub)
+        Dim tmrAltIesp = AlAbrir(Of frmPre_AltIesp)(
+            Sub(a)
+                a.txtCampos(0).Text = m.Substring(0, 2)
+                a.txtCampos(1).Text = "8"
+                a.txtCampos(2).Text = "IEPS " & m
+                a.btnGrabar.PerformClick()
+            End Sub)
+        Dim tmrGpo = AlElegir(Of frmPre_ConsultaGrupos)("GRUPO " & m)
+        Dim tmrIesp = AlElegir(Of frmPre_ConsultarIesp)("IEPS " & m)
+        Dim tmr = AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                f.rad1.Checked = True
+                f.txtTip.Text = "1"
+                f.txtIns.Text = CStr(New Random().Next(10000, 99999))
+                f.mnuAltGpo.PerformClick()
+                f.AltaDeTablaDeIespToolStripMenuItem.PerformClick()
+                f.cmnuGpo.PerformClick()
+                strRes = f.txtGpo.Text & "|" & f.lblGpo.Text
+                f.ConsultarTablaDeIespToolStripMenuItem.PerformClick()
+                strRes &= "|" & f.txtIesp.Text
+                Dim tmrIng = AlElegir(Of frmPre_ConsultaSelecciones)("INGRESOS " & m)
+                f.mnuGpoPolIng.PerformClick()
+                Termina(tmrIng)
+                Dim tmrCom = AlElegir(Of frmPre_ConsultaSelecciones)("COMPRAS " & m)
+                f.mnuGpoPolCom.PerformClick()
+                Termina(tmrCom)
+                strRes &= "|" & f.txtGpoIng.Text & "|" & f.lblGpoIng.Text & "|" & f.txtGpoCom.Text
+            End Sub)
+        Dim frm As New frmPre_AltaInsMp
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrAlta) : Termina(tmrAltIesp) : Termina(tmrGpo) : Termina(tmrIesp)
+        Assert.Equal(strGpo & "|GRUPO " & m & "|" & m.Substring(0, 2) & "|" & strGpo & "|INGRESOS " & m & "|" & strGpo, strRes)
+    End Sub
 End Class
