@@ -10,7 +10,6 @@ Partial Public Class frmPre_ConsultarPrespFact
         MyBase.New()
         InitializeComponent()
         claExhibeLogo = New claseExhibeLogo
-        claImpTxt = New claseImporteAtexto
     End Sub
 
     Private Sub frmPre_ConsultarPrespFact_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -57,35 +56,16 @@ Partial Public Class frmPre_ConsultarPrespFact
         Dim strClave As String = "0000000000"
         If grdDoc.CurrentRowIndex >= 0 AndAlso grdDoc.CurrentRowIndex < davDoc.Count Then strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
         Try
-            cnnBDOpeCdx = New SqlConnection(modstrcnnBDOpe)
-            Dim cmdLineas As New SqlCommand("SELECT * FROM vwMpr WHERE aCve = @Cve", cnnBDOpeCdx)
-            cmdLineas.Parameters.AddWithValue("@Cve", strClave)
-            dasCdx = New DataSet
-            Call New SqlDataAdapter(cmdLineas).Fill(dasCdx, "tblCdxIns")
-            davCdx = dasCdx.Tables("tblCdxIns").DefaultView
-            davCdx.AllowNew = False
-            If chkR.Checked Then davCdx.RowFilter = "aSur < aCan OR aSur IS NULL"
+            davCdx = Lineas_Presupuesto(strClave, chkR.Checked)
             grdCdx.DataSource = davCdx
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        Finally
-            cnnBDOpeCdx.Dispose()
         End Try
-        Dim decSub As Decimal = 0
-        For Each drv As DataRowView In davCdx
-            If Not IsDBNull(drv("aExt")) Then decSub += CDec(drv("aExt"))
-        Next
+        lblReg.Text = davCdx.Count.ToString
         Dim decIva As Decimal = 0
         If strClave <> "0000000000" AndAlso Not IsDBNull(davDoc(grdDoc.CurrentRowIndex)("aIva")) Then decIva = CDec(davDoc(grdDoc.CurrentRowIndex)("aIva"))
-        lblReg.Text = davCdx.Count.ToString
-        lblSub.Text = Format(decSub, "#,##0.00")
-        lblPorIva.Text = Format(decIva, "#,##0.00")
-        lblTot.Text = Format(decSub + decIva, "#,##0.00")
-        claImpTxt.Clase_DblImporte = decSub + decIva
-        claImpTxt.Clase_StrMoneda = If(radD.Checked, "D", "P")
-        claImpTxt.Clase_ConvierteImporteAtexto()
-        lblImporteTexto.Text = claImpTxt.Clase_StrImporte & If(radD.Checked, " DLLS)", " M.N.)")
+        Totales_Presupuesto(davCdx, decIva, radD.Checked, lblSub, lblPorIva, lblTot, lblImporteTexto)
     End Sub
 
     Private Sub grdDoc_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.CurrentCellChanged, chkR.CheckedChanged

@@ -11,7 +11,6 @@ Partial Public Class frmPre_ConsultarPresupuestos
         MyBase.New()
         InitializeComponent()
         claExhibeLogo = New claseExhibeLogo
-        claImpTxt = New claseImporteAtexto
     End Sub
 
     Private Sub frmPre_ConsultarPresupuestos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -66,38 +65,17 @@ Partial Public Class frmPre_ConsultarPresupuestos
         Dim strClave As String = "0000000000"
         If grdDoc.CurrentRowIndex >= 0 AndAlso grdDoc.CurrentRowIndex < davDoc.Count Then strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
         Try
-            cnnBDOpeCdx = New SqlConnection(modstrcnnBDOpe)
-            cmdCdx = New SqlCommand("SELECT * FROM vwMpr WHERE aCve = @Cve", cnnBDOpeCdx)
-            cmdCdx.Parameters.AddWithValue("@Cve", strClave)
-            dapCdx = New SqlDataAdapter(cmdCdx)
-            dasCdx = New DataSet
-            dapCdx.Fill(dasCdx, "tblCdxIns")
-            datCdx = dasCdx.Tables("tblCdxIns")
-            davCdx = datCdx.DefaultView
-            davCdx.AllowNew = False
-            If chkR.Checked Then davCdx.RowFilter = "aSur < aCan OR aSur IS NULL"
-            grdCdx.DataSource = datCdx
+            davCdx = Lineas_Presupuesto(strClave, chkR.Checked)
+            grdCdx.DataSource = davCdx
             If Not grdCdx.TableStyles.Contains(DataGridTableStyle1) Then grdCdx.TableStyles.Add(DataGridTableStyle1)
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        Finally
-            cnnBDOpeCdx.Dispose()
         End Try
         lblReg.Text = davCdx.Count.ToString
-        Dim decSub As Decimal = 0
-        For Each drv As DataRowView In davCdx
-            If Not IsDBNull(drv("aExt")) Then decSub += CDec(drv("aExt"))
-        Next
         Dim decIva As Decimal = 0
         If strClave <> "0000000000" AndAlso Not IsDBNull(davDoc(grdDoc.CurrentRowIndex)("aIva")) Then decIva = CDec(davDoc(grdDoc.CurrentRowIndex)("aIva"))
-        lblSub.Text = Format(decSub, "#,##0.00")
-        lblPorIva.Text = Format(decIva, "#,##0.00")
-        lblTot.Text = Format(decSub + decIva, "#,##0.00")
-        claImpTxt.Clase_DblImporte = decSub + decIva
-        claImpTxt.Clase_StrMoneda = If(radD.Checked, "D", "P")
-        claImpTxt.Clase_ConvierteImporteAtexto()
-        lblImporteTexto.Text = claImpTxt.Clase_StrImporte & If(radD.Checked, " DLLS)", " M.N.)")
+        Totales_Presupuesto(davCdx, decIva, radD.Checked, lblSub, lblPorIva, lblTot, lblImporteTexto)
     End Sub
 
     Private Sub grdDoc_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.CurrentCellChanged
@@ -128,7 +106,7 @@ Partial Public Class frmPre_ConsultarPresupuestos
                     If davCdx Is Nothing OrElse davCdx.Count = 0 Then Exit Sub
                     modRep = 24
                     modDataView = davCdx
-                    modImptxt = claImpTxt.Clase_StrImporte & If(radD.Checked, " DLLS)", " M.N.)")
+                    modImptxt = lblImporteTexto.Text
                     strActividad = "Reporte: Presupuesto " & davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
                 Else
                     modRep = 24

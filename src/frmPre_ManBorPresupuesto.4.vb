@@ -13,7 +13,6 @@ Partial Public Class frmPre_ManBorPresupuesto
         bLoad = True
         InitializeComponent()
         claExhibeLogo = New claseExhibeLogo
-        claImpTxt = New claseImporteAtexto
         cnnBDOpe = New SqlConnection
         dapCdx = New SqlDataAdapter
         intMaxOpc = 2
@@ -113,37 +112,16 @@ Partial Public Class frmPre_ManBorPresupuesto
             lblPrv.Text = davDoc(grdDoc.CurrentRowIndex)("aNom").ToString
         End If
         Try
-            cnnBDOpeCdxIns = New SqlConnection(modstrcnnBDOpe)
-            dasCdxIns = New DataSet
-            Dim dapCdxIns As New SqlDataAdapter("SELECT * FROM vwMpr WHERE aCve = " & PreparaStr(strClave), cnnBDOpeCdxIns)
-            dapCdxIns.Fill(dasCdxIns, "tblCdxIns")
-            davCdxIns = dasCdxIns.Tables("tblCdxIns").DefaultView
-            davCdxIns.AllowNew = False
-            If chkR.Checked Then davCdxIns.RowFilter = "aSur < aCan OR aSur IS NULL"
+            davCdxIns = Lineas_Presupuesto(strClave, chkR.Checked)
             grdCdx.DataSource = davCdxIns
         Catch ex As Exception
             MessageBox.Show("Error al exhibir grid: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
-        Finally
-            cnnBDOpeCdxIns.Dispose()
         End Try
-        decTotSub = 0
-        For Each drv As DataRowView In davCdxIns
-            decTotSub += CDec(drv("aCan")) * CDec(drv("aUni"))
-        Next
+        lblReg.Text = davCdxIns.Count.ToString
         decTotIva = 0
         If strClave <> StrDup(10, "0") AndAlso Not IsDBNull(davDoc(grdDoc.CurrentRowIndex)("aIva")) Then decTotIva = CDec(davDoc(grdDoc.CurrentRowIndex)("aIva"))
-        decTotTot = Math.Round(decTotSub + decTotIva, 2)
-        lblReg.Text = davCdxIns.Count.ToString
-        lblSub.Text = Format(decTotSub, "#,##0.00")
-        lblPorIva.Text = Format(decTotIva, "#,##0.00")
-        lblTot.Text = Format(decTotTot, "#,##0.00")
-        claImpTxt.Clase_DblImporte = decTotTot
-        claImpTxt.Clase_StrImporte = ""
-        claImpTxt.Clase_StrMoneda = If(radD.Checked, "D", "P")
-        claImpTxt.Clase_ConvierteImporteAtexto()
-        modImptxt = claImpTxt.Clase_StrImporte & If(radD.Checked, " DLLS)", " M.N.)")
-        lblImporteTexto.Text = modImptxt
+        modImptxt = Totales_Presupuesto(davCdxIns, decTotIva, radD.Checked, lblSub, lblPorIva, lblTot, lblImporteTexto)
     End Sub
 
     Private Sub Filtros_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged, txtFactura.TextChanged, _
