@@ -289,7 +289,7 @@ Partial Public Class frmPre_AltaInsMp
                 imgImagen.Dispose()
             End If
             ' If loading fails, the error is ignored and the picture stays hidden.
-            imgImagen = Image.FromFile(modPathInsumos & "\" & cmbIns.SelectedItem)
+            imgImagen = Image.FromFile(IO.Path.Combine(modPathInsumos, cmbIns.SelectedItem))
             picIns.Image = imgImagen
             picIns.Show()
         Catch Excep As Exception

@@ -167,12 +167,12 @@ Partial Public Class frmPre_AltaInsMp
     Dim strTipDat As String = "00"
 
     'Variables Para copiar Imagenes
-    Dim strPathDocs As String = Mid$(CurDir, 1, 2) & "\SierraDocs"
+    Dim strPathDocs As String = My.Settings.strPathDocs
     ''' <summary>
-    ''' Same drive as the line above, but this path ends in a backslash, so a file name can be
-    ''' appended straight on, as in "C:\SierraDocs\Inventarios\" &amp; strNomArc.
+    ''' The Inventarios folder under the line above. This path ends in a backslash, so a file name
+    ''' can be appended straight on, as in strPathDocsInv &amp; strNomArc.
     ''' </summary>
-    Dim strPathDocsInv As String = Mid$(CurDir, 1, 2) & "\SierraDocs\Inventarios\"
+    Dim strPathDocsInv As String = My.Settings.strPathDocs & "\Inventarios\"
     Dim strOrigen, strDestino As String
 
     ' ************************************************************* '

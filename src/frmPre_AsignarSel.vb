@@ -10,6 +10,8 @@ Public Class frmPre_AsignarSel
     Friend WithEvents btnGrabar As New Button With {.Text = "Grabar"}
     Friend lblIns As New Label
     Dim strClaves As New List(Of String)
+    ' The item key: modIns is a number, which drops the key's leading zeros.
+    Dim strIns As String
 
     Public Sub New()
         MyBase.New()
@@ -23,12 +25,13 @@ Public Class frmPre_AsignarSel
     End Sub
 
     Private Sub frmPre_AsignarSel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblIns.Text = modIns & "  " & modDes
+        strIns = Format(modIns, "000000")
+        lblIns.Text = strIns & "  " & modDes
         Try
             Using cnn As New SqlConnection(modstrcnnBDOpe)
                 cnn.Open()
                 Dim cmdIns As New SqlCommand("SELECT OpeIns_Sel FROM OpeIns WHERE OpeIns_Cve = @Cve", cnn)
-                cmdIns.Parameters.AddWithValue("@Cve", modIns)
+                cmdIns.Parameters.AddWithValue("@Cve", strIns)
                 modVecSel = Convert.ToString(cmdIns.ExecuteScalar()).PadRight(100, "0"c)
                 Dim dr As SqlDataReader = New SqlCommand("SELECT * FROM vwSel ORDER BY aCve", cnn).ExecuteReader()
                 While dr.Read()
@@ -55,7 +58,7 @@ Public Class frmPre_AsignarSel
                 cnn.Open()
                 Dim cmdSel As New SqlCommand("UPDATE OpeIns SET OpeIns_Sel = @Sel WHERE OpeIns_Cve = @Cve", cnn)
                 cmdSel.Parameters.AddWithValue("@Sel", modVecSel)
-                cmdSel.Parameters.AddWithValue("@Cve", modIns)
+                cmdSel.Parameters.AddWithValue("@Cve", strIns)
                 cmdSel.ExecuteNonQuery()
             End Using
         Catch ex As Exception

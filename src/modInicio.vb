@@ -24,6 +24,8 @@ Module modInicio
             modCtaIvaF = .modCtaIvaF : modComent = .modComent
             modTca = .modTca : modDecIva = .modDecIva
             mPathPdf = .mPathPdf : modLogoChico = .modLogoChico
+            ' The items' pictures, in a folder on this machine.
+            modPathInsumos = .modPathInsumos
             ' The SAT catalogue page ("Buscador de claves y productos"), on this machine.
             modPathUrl = .modPathUrl
         End With

@@ -194,6 +194,22 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("/tmp/VegaDocs/BitMaps/Insumos")> _
+        Public ReadOnly Property modPathInsumos() As String
+            Get
+                Return CType(Me("modPathInsumos"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("/tmp/SierraDocs")> _
+        Public ReadOnly Property strPathDocs() As String
+            Get
+                Return CType(Me("strPathDocs"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public ReadOnly Property modLogoChico() As String
             Get
