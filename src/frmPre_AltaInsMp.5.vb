@@ -16,10 +16,6 @@ Partial Public Class frmPre_AltaInsMp
         strFechaG = Format(Now, "yyyyMMdd").ToString()
         ' Same 100-zero string goes into three columns of the new row in the INSERT below.
         strVec = StrDup(100, "0")
-        strUpc = "SELECT * FROM OpeIns WHERE OpeIns_Upc = " & PreparaStr(strCveUpc)
-        ' The branch below reads bolExisteUpc after this lookup, so the query in strUpc must be
-        ' set first.
-        Existe_Upc()
         Asignar_CampoInsBas()
 
 
@@ -31,7 +27,8 @@ Partial Public Class frmPre_AltaInsMp
 
         strUpc = "SELECT * FROM OpeCatSat WHERE OpeCatSat_Cve = " & PreparaStr(txtCveSat.Text)
         ' Existe_Upc2 leaves the description in strDesc. It is copied right away because the unit
-        ' lookup below reuses strDesc.
+        ' lookup below reuses strDesc. It opens cnnBDOpeUpc itself, so the connection is closed first.
+        cnnBDOpeUpc.Close()
         Existe_Upc2()
         strCveSatDes = strDesc
 
@@ -45,6 +42,13 @@ Partial Public Class frmPre_AltaInsMp
         Existe_Upc2()
         strUniSatDes = strDesc
 
+        ' The branch below reads bolExisteUpc after this lookup, which comes after the two above
+        ' because they set the same flag; it runs on cnnBDOpeUpc, open again.
+        cnnBDOpeUpc.ConnectionString = modstrcnnBDOpe
+        cnnBDOpeUpc.Open()
+        strUpc = "SELECT * FROM OpeIns WHERE OpeIns_Upc = " & PreparaStr(strCveUpc)
+        Existe_Upc()
+
         Try
             strCtaPredial = txtCtaPredial.Text.Trim
         Catch ex As Exception
@@ -54,7 +58,7 @@ Partial Public Class frmPre_AltaInsMp
 
         Try
             If bolExisteUpc Then
-                strIns = "UPDATE OpeIns SET OpeIns_Des = " & PreparaStr(strNomUpc) & " ,OpeIns_Pre = " & PreparaStr(decPreUpc) & " ,OpeIns_Fec = " & PreparaStr(strFechaG) & " ,OpeIns_Iva = " & PreparaStr(strTabIvaUpc) & " ,OpeIns_CatSat = " & PreparaStr(txtCveSat.Text) & " ,OpeIns_UniSat = " & PreparaStr(txtUniSat.Text) & " ,OpeIns_CveSatDes = " & PreparaStr(strCveSatDes) & " ,OpeIns_UniSatDes = " & PreparaStr(strUniSatDes) & " ,OpeIns_CtaPredial = " & PreparaStr(strCtaPredial) & " WHERE OpeIns_Cve = " & PreparaStr(strClave)
+                strIns = "UPDATE OpeIns SET OpeIns_Des = " & PreparaStr(strNomUpc) & " ,OpeIns_Pve = " & PreparaStr(decPreUpc) & " ,OpeIns_Fec = " & PreparaStr(strFechaG) & " ,OpeIns_Iva = " & PreparaStr(strTabIvaUpc) & " ,OpeIns_CatSat = " & PreparaStr(txtCveSat.Text) & " ,OpeIns_UniSat = " & PreparaStr(txtUniSat.Text) & " ,OpeIns_CveSatDes = " & PreparaStr(strCveSatDes) & " ,OpeIns_UniSatDes = " & PreparaStr(strUniSatDes) & " ,OpeIns_CtaPredial = " & PreparaStr(strCtaPredial) & " WHERE OpeIns_Cve = " & PreparaStr(strClave)
                 dapIns.UpdateCommand = New System.Data.SqlClient.SqlCommand(strIns, cnnBDOpe)
                 strDatos = strIns
                 Actualiza_datos2()

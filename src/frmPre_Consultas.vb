@@ -43,11 +43,11 @@ Public Class frmPre_consultarIvas
     End Sub
 End Class
 
-''' <summary>Items of the type that modTip names; hands back the key (type then code) and its UPC.</summary>
+''' <summary>Items of the type that modTip names (4: of every type); hands back the key (type then code) and its UPC.</summary>
 Public Class frmPre_ConsultaInsumos
     Inherits frmPre_Consulta
     Public Sub New()
-        Configura("Consultar insumos", "SELECT OpeIns_Cve AS aCve, OpeIns_Des AS aDes, OpeIns_Uco AS aUco, OpeIns_Upc AS aUpc FROM OpeIns WHERE LEFT(OpeIns_Cve, 1) = @Tip ORDER BY OpeIns_Des", "aDes", _
+        Configura("Consultar insumos", "SELECT OpeIns_Cve AS aCve, OpeIns_Des AS aDes, OpeIns_Uco AS aUco, OpeIns_Upc AS aUpc FROM OpeIns WHERE @Tip = '4' OR LEFT(OpeIns_Cve, 1) = @Tip ORDER BY OpeIns_Des", "aDes", _
                   "aCve", "Clave", 60, "aDes", "Descripción", 300, "aUco", "Unidad", 60, "aUpc", "Upc", 90)
         cmdDatos.Parameters.AddWithValue("@Tip", CStr(modTip))
     End Sub

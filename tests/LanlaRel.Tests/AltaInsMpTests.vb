@@ -174,4 +174,220 @@ Partial Public Class AltaInsumosTests
             End Sub))
         Assert.Contains("Aplicación no instalada", String.Join(";", Mensajes))
     End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_PreciosEnDolaresPorcentajeYSinIva()
+        Inicializa_Valores()
+        Mensajes.Clear()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Libera(strIns)
+        Dim strRes As String = ""
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                modTca = 20
+                Clave(f, strIns)
+                Datos(f, "SIERRA " & strIns)
+                ' A cost in dollars becomes pesos at the exchange rate.
+                f.chkDls.Checked = True
+                f.txtPco.Text = "10"
+                Tecla(f.txtPco, Keys.Enter)
+                f.chkDls.Checked = False
+                ' Cost 200 at 50 percent gives the sale price 400.
+                f.txtPorVta.Text = "50"
+                Sale(f.txtPorVta)
+                Sale(f.txtPreVta)
+                ' A price with IVA loses it: 116 becomes 100.
+                f.chkIva.Checked = True
+                f.txtPreRev.Text = "116"
+                Sale(f.txtPreRev)
+                strRes = f.txtPco.Text & "|" & f.txtPreVta.Text & "|" & f.lblPorVta.Text & "|" & f.txtPreRev.Text & "|" & f.lblPreRevIva.Text
+                Pulsa(f.tbaPrincipal, 8)
+                Clave(f, strIns)
+                strRes &= "|" & f.txtPreVta.Text & "|" & f.txtPreRev.Text
+            End Sub))
+        Assert.Equal("200.0000|400.00|50.0|100.00|116.00|400.00|100.00", strRes)
+        Assert.Equal("200.0000|10.0000|400.0000|100.0000|50.0000", Campo("CONCAT(OpeIns_Pco, '|', OpeIns_Cd0, '|', OpeIns_Pve, '|', OpeIns_Pre, '|', OpeIns_Pov)", strIns))
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_CuentasContablesDeComprasEIngresos()
+        Inicializa_Valores()
+        Dim m As String = Marca()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Dim strMay As String = "6" & CStr(New Random().Next(100, 999))
+        Libera(strIns)
+        Ejecuta(modstrcnnBDCnt, "DELETE FROM CntCat WHERE CntCat_Clave LIKE @p0", strMay & "%")
+        Ejecuta(modstrcnnBDCnt, "INSERT INTO CntCat VALUES (@p0, @p1), (@p2, 'SUB'), (@p3, 'SUBSUB'), (@p4, @p5)", strMay, "GASTOS " & m, strMay & " 0001", strMay & " 0001 0001", strMay & " 0001 0001 0002", "DETALLE " & m)
+        Dim strCta As String = strMay & " 0001 0001 0002"
+        Dim tmrCta = AlElegir(Of frmPre_CatCtaDesMay)("DETALLE " & m)
+        Mensajes.Clear()
+        Dim strRes As String = ""
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                Datos(f, "TALADRO " & strIns)
+                f.txtCc1.Text = strMay
+                f.txtCc2.Text = "0001"
+                ' An account with sub-accounts is refused.
+                Tecla(f.txtCc3, Keys.Enter)
+                f.txtCc3.Text = "0001"
+                f.txtCc4.Text = "2"
+                Tecla(f.txtCc4, Keys.Enter)
+                strRes = f.lblMayor.Text & "|" & f.lblSub2.Text & "|" & f.lblSub3.Text
+                f.mnuConCatCtaCntVta.PerformClick()
+                strRes &= "|" & f.txtCc1x.Text & f.txtcc2x.Text & f.txtcc3x.Text & f.txtcc4x.Text
+                Pulsa(f.tbaPrincipal, 8)
+                Clave(f, strIns)
+                strRes &= "|" & f.txtCc4.Text & "|" & f.txtcc4x.Text
+            End Sub))
+        Termina(tmrCta)
+        Assert.Equal("GASTOS " & m & "|SUBSUB|DETALLE " & m & "|" & strCta.Replace(" ", "") & "|0002|0002", strRes)
+        Assert.Equal(strCta & "|" & strCta, Campo("CONCAT(OpeIns_CtaCntCom, '|', OpeIns_CtaCntVta)", strIns))
+        Assert.Single(Mensajes)
+        Assert.StartsWith("Sólo se permiten movimientos a último nivel.", Mensajes(0))
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_ImportaUpcsDeUnArchivo()
+        Inicializa_Valores()
+        Dim m As String = Marca()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Dim strUpc As String = "780" & CStr(New Random().Next(100000, 999999))
+        Libera(strIns)
+        For Each strCve In New String() {"", "1", "2"}
+            For Each strTabla In New String() {"OpeIfi", "OpeCif"}
+                Ejecuta(modstrcnnBDOpe, "DELETE FROM " & strTabla & " WHERE " & strTabla & "_Ins IN (SELECT OpeIns_Cve FROM OpeIns WHERE OpeIns_Upc = @p0)", strUpc & strCve)
+            Next
+            Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Upc = @p0", strUpc & strCve)
+        Next
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Upc, OpeIns_Pve) VALUES (@p0, 'VIEJO', 'PZA', '1', @p1, 1)", strIns, strUpc)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeUniSat VALUES ('H87', 'PIEZA')")
+        Dim strArc As String = IO.Path.Combine(Global.LanlaRel.My.MySettings.Default.strPathDocs, "Inventarios", "upc" & m & ".csv")
+        ' Prices in thousandths with IVA (16 %), which the shipped options take off.
+        IO.File.WriteAllText(strArc, "UPC,CORTO,LARGO,PRECIO,IVA" & vbCrLf & strUpc & ",CORTO " & m & ",,116000,1" & vbCrLf &
+                             strUpc & "1,LIMA,LIMA " & m & ",58000,1" & vbCrLf & strUpc & "2,CLAVO,,12500,1" & vbCrLf)
+        Dim strDir As String = ""
+        Dim tmrArc As New Timer With {.Interval = 50}
+        AddHandler tmrArc.Tick, Sub()
+                                    For Each d As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
+                                            tmrArc.Stop()
+                                            Dim f = Application.OpenForms.OfType(Of frmPre_AltaInsMp).First()
+                                            Dim opf = CType(f.GetType().GetField("opfExplorador", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), FileDialog)
+                                            strDir = opf.InitialDirectory
+                                            ' Types the file's name in the dialog and presses its Open button.
+                                            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                            CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(opf), ComboBox).Text = strArc
+                                            CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(opf), Button).PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+        tmrArc.Start()
+        Mensajes.Clear()
+        Respuesta = DialogResult.Yes
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                f.txtUniSat.Text = "H87"
+                Pulsa(f.tbaPrincipal, 24)
+            End Sub))
+        Respuesta = DialogResult.None
+        tmrArc.Stop()
+        Assert.Equal(Global.LanlaRel.My.MySettings.Default.strPathDocs & "\Inventarios", strDir)
+        Assert.True(Mensajes.Count = 2, String.Join(";", Mensajes))
+        Assert.Contains("Total: 3 UPCs / SKUs", Mensajes(0))
+        Assert.EndsWith("2  altas  y  1  modificaciones", Mensajes(1))
+        Assert.False(IO.File.Exists(strArc))
+        Assert.Equal("CORTO " & m & "|100.0000|H87|PIEZA", Campo("CONCAT(OpeIns_Des, '|', OpeIns_Pve, '|', OpeIns_UniSat, '|', OpeIns_UniSatDes)", strIns))
+        Dim strRes As String = ""
+        For Each strCve In New String() {"1", "2"}
+            strRes &= Convert.ToString(Consulta(modstrcnnBDOpe, "SELECT CONCAT(LEFT(OpeIns_Cve, 1), '|', OpeIns_Des, '|', OpeIns_Pve, '|', OpeIns_UniSatDes, '|', (SELECT COUNT(*) FROM OpeIfi WHERE OpeIfi_Ins = OpeIns_Cve), ';') FROM OpeIns WHERE OpeIns_Upc = @p0", strUpc & strCve))
+        Next
+        Assert.Equal("0|LIMA " & m & "|50.0000|PIEZA|100;0|CLAVO|10.7759|PIEZA|100;", strRes)
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_ClavesSatDeProductoYUnidadYPorGrupo()
+        Inicializa_Valores()
+        Dim m As String = Marca()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Dim strOtro As String = "3" & strIns.Substring(1)
+        Dim strGpo As String = CStr(New Random().Next(100, 999))
+        Dim strSat As String = "31" & CStr(New Random().Next(100000, 999999))
+        Libera(strIns) : Libera(strOtro)
+        Dim strNo As String = CStr((CInt(strGpo) + 1) Mod 900 + 100)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeGpo WHERE OpeGpo_Clave IN (@p0, @p1)", strGpo, strNo)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeGpo VALUES (@p0, 'GRUPO SAT')", strGpo)
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpeIns SET OpeIns_Gpo = '000' WHERE OpeIns_Gpo = @p0", strGpo)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Gpo) VALUES (@p0, 'TUERCA', 'PZA', '1', @p1)", strOtro, strGpo)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCatSat WHERE OpeCatSat_Cve = @p0", strSat)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCatSat VALUES (@p0, @p1)", strSat, "TORNILLERIA " & m)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeUniSat VALUES ('H87', 'PIEZA')")
+        Dim tmrSat = AlElegir(Of frmPre_ConsultarCatProdSat)("TORNILLERIA " & m)
+        Dim tmrUni = AlElegir(Of frmPre_ConsultarCatUnidSat)("PIEZA")
+        Mensajes.Clear()
+        Respuesta = DialogResult.Yes
+        Dim strRes As String = ""
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                Datos(f, "TORNILLO " & m)
+                ' A group that does not exist is marked.
+                f.txtGpo.Text = strNo
+                strRes = f.ErrorProv.GetError(f.txtGpo) & "|"
+                f.txtGpo.Text = strGpo
+                strRes &= f.ErrorProv.GetError(f.txtGpo) & "|"
+                ' A key that is not in the SAT catalogue is marked.
+                f.txtCveSat.Text = "X" & m
+                Tecla(f.txtCveSat, Keys.Enter)
+                strRes &= f.ErrorProv.GetError(f.txtCveSat)
+                Pulsa(f.tbaPrincipal, 28)
+                Pulsa(f.tbaPrincipal, 34)
+                strRes &= "|" & f.txtCveSat.Text & "|" & f.txtUniSat.Text
+                Pulsa(f.tbaPrincipal, 36)
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub))
+        Respuesta = DialogResult.None
+        Termina(tmrSat) : Termina(tmrUni)
+        Assert.Equal("No existe el grupo||No existe la clave en catálogo del SAT|" & strSat & "|H87", strRes)
+        Assert.Contains("Claves SAT actualizadas...", Mensajes)
+        Assert.Equal(strSat & "|H87|TORNILLERIA " & m & "|PIEZA", Campo("CONCAT(OpeIns_CatSat, '|', OpeIns_UniSat, '|', OpeIns_CveSatDes, '|', OpeIns_UniSatDes)", strIns))
+        Assert.Equal(strSat & "|H87", Campo("CONCAT(OpeIns_CatSat, '|', OpeIns_UniSat)", strOtro))
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_InsumoBaseClaveAlternaYCuentaPredial()
+        Inicializa_Valores()
+        Dim m As String = Marca()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Dim strBase As String = "3" & strIns.Substring(1)
+        Libera(strIns) : Libera(strBase)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva, OpeIns_Upc) VALUES (@p0, @p1, 'PZA', '1', @p2)", strBase, "MOTOR " & m, "ALT" & m)
+        Dim tmrBase = AlElegir(Of frmPre_ConsultaInsumos)("MOTOR " & m)
+        Mensajes.Clear()
+        Dim strRes As String = ""
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                Datos(f, "BOMBA " & m)
+                ' The alternate key has to be a UPC that exists, and the base item an item.
+                f.txtPrv.Text = "NO" & m
+                Tecla(f.txtPrv, Keys.Enter)
+                strRes = f.ErrorProv.GetError(f.txtPrv)
+                f.txtPrv.Text = "ALT" & m
+                Tecla(f.txtPrv, Keys.Enter)
+                f.txtInsBas.Text = "9" & strIns.Substring(1)
+                strRes &= "|" & f.ErrorProv.GetError(f.txtPrv) & "|" & f.ErrorProv.GetError(f.txtInsBas) & "|" & f.txtInsBas.Text
+                f.ConsultarInsumosToolStripMenuItem.PerformClick()
+                strRes &= "|" & f.txtInsBas.Text & "|" & f.lblInsBas.Text & "|" & f.txtCtaPredial.Visible
+                f.txtCtaPredial.Text = "PRED" & m
+                Pulsa(f.tbaPrincipal, 8)
+                Clave(f, strIns)
+                strRes &= "|" & f.txtPrv.Text & "|" & f.txtInsBas.Text & "|" & f.lblInsBas.Text & "|" & f.txtCtaPredial.Text
+            End Sub))
+        Termina(tmrBase)
+        Assert.Equal("No existe el Upc||No existe el insumo base||" & strBase & "|MOTOR " & m & "|True|ALT" & m & "|" & strBase & "|MOTOR " & m & "|PRED" & m, strRes)
+        Assert.Equal(("ALT" & m).PadRight(14) & strBase & "|PRED" & m, Campo("CONCAT(OpeIns_Prv, '|', OpeIns_CtaPredial)", strIns))
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+    End Sub
 End Class

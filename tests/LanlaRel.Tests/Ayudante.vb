@@ -84,6 +84,11 @@ Module Ayudante
             .Invoke(ctl, New Object() {New KeyEventArgs(tec)})
     End Sub
 
+    ''' <summary>Raises LostFocus on a control, as leaving it does.</summary>
+    Public Sub Sale(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnLostFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
+    End Sub
+
     Public Sub Ejecuta(ByVal strCnn As String, ByVal strSql As String, ByVal ParamArray valores As Object())
         Consulta(strCnn, strSql, valores)
     End Sub

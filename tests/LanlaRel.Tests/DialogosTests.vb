@@ -48,11 +48,14 @@ Public Class DialogosTests
     <Fact>
     Public Sub ConsultaInsumos_SoloDelTipoPedidoYDevuelveClaveYUpc()
         Dim m As String = Marca()
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Upc) VALUES (@p0, @p1, @p2)", "4" & m.Substring(0, 5), "TORNILLO " & m, "750" & m)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Upc) VALUES (@p0, @p1, @p2)", "1" & m.Substring(0, 5), "TORNILLO " & m, "750" & m)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des) VALUES (@p0, @p1)", "3" & m.Substring(0, 5), "TORNILLO " & m)
+        ' 4, which callers send when no type is typed, lists every type.
         modTip = 4
+        Assert.Equal(2, Elige(New frmPre_ConsultaInsumos, m))
+        modTip = 1
         Assert.Equal(1, Elige(New frmPre_ConsultaInsumos, m))
-        Assert.Equal("4" & m.Substring(0, 5), modClaveIns)
+        Assert.Equal("1" & m.Substring(0, 5), modClaveIns)
         Assert.Equal("750" & m, modClaveUpc)
     End Sub
 
