@@ -162,9 +162,9 @@ Partial Public Class frmPre_AltaInsMp
                     ' edits made there.
                     proProc.WaitForExit()
                     proProc.Close()
-                    ' strIns is saved and restored around the logo reload so the same logo can be
-                    ' reselected afterwards.
-                    strInsA = strIns
+                    ' The logo shown is kept around the reload so the same logo can be reselected
+                    ' afterwards.
+                    strInsA = cmbIns.Text
                     Proceso_CargarLogos()
                     strIns = strInsA
                     cmbIns.SelectedItem = strIns

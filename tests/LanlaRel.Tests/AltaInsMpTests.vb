@@ -157,12 +157,22 @@ Partial Public Class AltaInsumosTests
         If IO.File.Exists(strLog) Then IO.File.Delete(strLog)
         Environment.SetEnvironmentVariable("processor_architecture", Nothing)
         Environment.SetEnvironmentVariable("programfiles", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/ProgramFiles")))
+        Dim strImg As String = "foto" & strIns & ".jpg"
+        Using bmp As New Drawing.Bitmap(40, 30)
+            bmp.Save(IO.Path.Combine(modPathInsumos, strImg), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
         Mensajes.Clear()
+        Dim strRes As String = ""
         Abre(AlAbrir(Of frmPre_AltaInsMp)(
             Sub(f)
                 Clave(f, strIns)
+                f.cmbIns.SelectedItem = strImg
                 Pulsa(f.tbaPrincipal, 22)
+                ' The picture shown stays picked after the list of pictures is read again.
+                strRes = f.cmbIns.Text & "|" & (f.picIns.Image IsNot Nothing)
             End Sub))
+        IO.File.Delete(IO.Path.Combine(modPathInsumos, strImg))
+        Assert.Equal(strImg & "|True", strRes)
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.Contains("Tip.Dat=00", IO.File.ReadAllText(strLog))
         ' Where the program is missing, the code says so.
@@ -389,5 +399,26 @@ Partial Public Class AltaInsumosTests
         Assert.Equal("No existe el Upc||No existe el insumo base||" & strBase & "|MOTOR " & m & "|True|ALT" & m & "|" & strBase & "|MOTOR " & m & "|PRED" & m, strRes)
         Assert.Equal(("ALT" & m).PadRight(14) & strBase & "|PRED" & m, Campo("CONCAT(OpeIns_Prv, '|', OpeIns_CtaPredial)", strIns))
         Assert.Equal(New String() {}, Mensajes.ToArray())
+    End Sub
+
+    ''' <summary>Whether the item catalogue opens from a quote screen's "Alta de insumos" entry.</summary>
+    Private Function AbreDesde(Of T As Form)(ByVal frm As T, ByVal menu As Func(Of T, MenuItem)) As Boolean
+        Dim bolAbre As Boolean = False
+        Dim tmrIns As Timer = Nothing
+        Dim tmr = AlAbrir(Of T)(Sub(p)
+                                    tmrIns = AlAbrir(Of frmPre_AltaInsMp)(Sub(f) bolAbre = True)
+                                    menu(p).PerformClick()
+                                End Sub)
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrIns)
+        Return bolAbre
+    End Function
+
+    <Fact>
+    Public Sub AltaInsMp_AbreDesdeLasPantallasDePresupuesto()
+        Inicializa_Valores()
+        Assert.True(AbreDesde(New frmPre_Presupuesto, Function(p) p.mnuAltIns))
+        Assert.True(AbreDesde(New frmPre_Presupuesto2, Function(p) p.mnuAltIns))
+        Assert.True(AbreDesde(New frmPre_ManModPresupuesto, Function(p) p.mnuAltIns))
     End Sub
 End Class
