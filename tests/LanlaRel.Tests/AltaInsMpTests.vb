@@ -421,4 +421,24 @@ Partial Public Class AltaInsumosTests
         Assert.True(AbreDesde(New frmPre_Presupuesto2, Function(p) p.mnuAltIns))
         Assert.True(AbreDesde(New frmPre_ManModPresupuesto, Function(p) p.mnuAltIns))
     End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_NoBorraUnInsumoConMovimientos()
+        Inicializa_Valores()
+        Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
+        Libera(strIns)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Iva) VALUES (@p0, 'ESCUADRA', 'PZA', '1')", strIns)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMov (OpeMov_Ins, OpeMov_Can) VALUES (@p0, 1)", strIns)
+        Mensajes.Clear()
+        Respuesta = DialogResult.Yes
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Clave(f, strIns)
+                Pulsa(f.tbaPrincipal, 12)
+            End Sub))
+        Respuesta = DialogResult.None
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeMov WHERE OpeMov_Ins = @p0", strIns)
+        Assert.StartsWith("No se permite la baja de este insumo", Mensajes.Single())
+        Assert.Equal("ESCUADRA", Campo("OpeIns_Des", strIns))
+    End Sub
 End Class
