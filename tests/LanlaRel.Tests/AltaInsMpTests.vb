@@ -21,6 +21,14 @@ Partial Public Class AltaInsumosTests
         Return Convert.ToString(Consulta(modstrcnnBDOpe, "SELECT " & strCampo & " FROM OpeIns WHERE OpeIns_Cve = @p0", strIns))
     End Function
 
+    ''' <summary>A small picture in the items' pictures folder.</summary>
+    Private Sub CreaImagen(ByVal strImg As String)
+        IO.Directory.CreateDirectory(modPathInsumos)
+        Using bmp As New Drawing.Bitmap(40, 30)
+            bmp.Save(IO.Path.Combine(modPathInsumos, strImg), Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
     Private Sub Abre(ByVal tmr As Timer)
         Dim frmMenu As New frmPre_MenuPrincipal
         frmMenu.mnuInsumos.PerformClick()
@@ -123,10 +131,7 @@ Partial Public Class AltaInsumosTests
         Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
         Libera(strIns)
         Dim strImg As String = "ins" & strIns & ".jpg"
-        IO.Directory.CreateDirectory(modPathInsumos)
-        Using bmp As New Drawing.Bitmap(40, 30)
-            bmp.Save(IO.Path.Combine(modPathInsumos, strImg), Drawing.Imaging.ImageFormat.Jpeg)
-        End Using
+        CreaImagen(strImg)
         Dim strRes As String = ""
         Dim tmrMax = AlAbrir(Of frmPre_MaxImg)(Sub(x) strRes &= "|" & x.Text & "|" & x.picImagen.Image.Width)
         Abre(AlAbrir(Of frmPre_AltaInsMp)(
@@ -158,9 +163,7 @@ Partial Public Class AltaInsumosTests
         Environment.SetEnvironmentVariable("processor_architecture", Nothing)
         Environment.SetEnvironmentVariable("programfiles", IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/ProgramFiles")))
         Dim strImg As String = "foto" & strIns & ".jpg"
-        Using bmp As New Drawing.Bitmap(40, 30)
-            bmp.Save(IO.Path.Combine(modPathInsumos, strImg), Drawing.Imaging.ImageFormat.Jpeg)
-        End Using
+        CreaImagen(strImg)
         Mensajes.Clear()
         Dim strRes As String = ""
         Abre(AlAbrir(Of frmPre_AltaInsMp)(

@@ -55,10 +55,7 @@ Public Class AltaInsumosTests
         Inicializa_Valores()
         Mensajes.Clear()
         Dim strIns As String = "1" & CStr(New Random().Next(10000, 99999))
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = @p0", strIns)
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIfi WHERE OpeIfi_Ins = @p0", strIns)
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCif WHERE OpeCif_Ins = @p0", strIns)
-        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeIva VALUES ('1', 16, 'GENERAL')")
+        Libera(strIns)
         Dim tmr = AlAbrir(Of frmPre_AltaInsMp)(
             Sub(f)
                 Clave(f, strIns)
