@@ -1147,9 +1147,9 @@ Public Class frmPre_ConsultarFacturas
     ''' lblDoc.
     ''' </summary>
     Private Sub Procesa_grid()
+        grdCdx.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
         Ejecuta_Filtro()
-        grdCdx.DataSource = Nothing  ' Mono keeps the old row count for the same view after a new RowFilter.
-        grdCdx.DataSource = davCdx
+        If davCdx.Count > 0 Then grdCdx.DataSource = davCdx
         If grdCdx.CurrentRowIndex <> -1 AndAlso davCdx.Count > 0 Then grdCdx.Select(0)
         lblDoc.Text = davCdx.Count.ToString
     End Sub

@@ -42,7 +42,9 @@ Partial Public Class frmPre_ConsultarPrespFact
         If txtNombre.Text.Trim <> "" Then strFiltro &= " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''") & "%'"
         If txtFactura.Text.Trim <> "" Then strFiltro &= " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'"
         If chkFac.Checked Then strFiltro &= " AND aSfa = '0'"
+        grdDoc.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
         davDoc.RowFilter = strFiltro
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         Exhibe_Cdx()
     End Sub
 
@@ -55,6 +57,7 @@ Partial Public Class frmPre_ConsultarPrespFact
     Private Sub Exhibe_Cdx()
         Dim strClave As String = "0000000000"
         If grdDoc.CurrentRowIndex >= 0 AndAlso grdDoc.CurrentRowIndex < davDoc.Count Then strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
+        Encabezado_Presupuesto(strClave, txtFac, txtPrv, lblPrv, lblDom, lblCiu, dtpFec, txtTabIva, txtTca)
         Try
             davCdx = Lineas_Presupuesto(strClave, chkR.Checked)
             grdCdx.DataSource = davCdx
@@ -65,7 +68,7 @@ Partial Public Class frmPre_ConsultarPrespFact
         lblReg.Text = davCdx.Count.ToString
         Dim decIva As Decimal = 0
         If strClave <> "0000000000" AndAlso Not IsDBNull(davDoc(grdDoc.CurrentRowIndex)("aIva")) Then decIva = CDec(davDoc(grdDoc.CurrentRowIndex)("aIva"))
-        Totales_Presupuesto(davCdx, decIva, radD.Checked, lblSub, lblPorIva, lblTot, lblImporteTexto)
+        Totales_Presupuesto(davCdx, decIva, radD.Checked, lblSub, txtIva, lblTot, lblImporteTexto)
     End Sub
 
     Private Sub grdDoc_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdDoc.CurrentCellChanged, chkR.CheckedChanged
@@ -91,6 +94,8 @@ Partial Public Class frmPre_ConsultarPrespFact
                 If tbaPrincipal.Buttons.IndexOf(e.Button) = 4 Then
                     If davCdx Is Nothing OrElse davCdx.Count = 0 Then Exit Sub
                     modDataView = davCdx
+                    modImptxt = lblImporteTexto.Text
+                    modDecTot = CDec(lblTot.Text)
                     strActividad = "Reporte: Presupuesto facturado " & davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
                 Else
                     modDataView = davDoc

@@ -59,7 +59,7 @@ Partial Public Class frmPre_ManBorPresupuesto
 
     ''' <summary>Clears the totals and spans the date filter over the saved quotes (today if none).</summary>
     Private Sub Inicializar_Campos()
-        lblSub.Text = "" : lblPorIva.Text = "" : lblTot.Text = "" : lblReg.Text = "" : lblImporteTexto.Text = ""
+        lblSub.Text = "" : txtIva.Text = "" : lblTot.Text = "" : lblReg.Text = "" : lblImporteTexto.Text = ""
         Try
             Using cnnBDOpeFec As New SqlConnection(modstrcnnBDOpe)
                 cnnBDOpeFec.Open()
@@ -98,7 +98,9 @@ Partial Public Class frmPre_ManBorPresupuesto
         strFilNombre = If(txtNombre.Text.Trim = "", "", " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''") & "%'")
         strFilFac = If(txtFactura.Text.Trim = "", "", " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'")
         strFilSfa = If(chkFac.Checked, " AND aSfa = '1'", "")
+        grdDoc.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
         davDoc.RowFilter = strFilFecha & strFilNombre & strFilFac & strFilSfa
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         lblDoc.Text = davDoc.Count.ToString
         If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = 0
     End Sub
@@ -106,11 +108,8 @@ Partial Public Class frmPre_ManBorPresupuesto
     ''' <summary>The lines and totals of the selected quote (chkR: only the lines pending delivery).</summary>
     Private Sub Exhibe_Factura()
         strClave = StrDup(10, "0")
-        lblPrv.Text = "" : lblDom.Text = "" : lblCiu.Text = ""
-        If grdDoc.CurrentRowIndex >= 0 AndAlso grdDoc.CurrentRowIndex < davDoc.Count Then
-            strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
-            lblPrv.Text = davDoc(grdDoc.CurrentRowIndex)("aNom").ToString
-        End If
+        If grdDoc.CurrentRowIndex >= 0 AndAlso grdDoc.CurrentRowIndex < davDoc.Count Then strClave = davDoc(grdDoc.CurrentRowIndex)("aCve").ToString
+        Encabezado_Presupuesto(strClave, txtFac, txtPrv, lblPrv, lblDom, lblCiu, dtpFec, txtTabIva, txtTca)
         Try
             davCdxIns = Lineas_Presupuesto(strClave, chkR.Checked)
             grdCdx.DataSource = davCdxIns
@@ -121,7 +120,7 @@ Partial Public Class frmPre_ManBorPresupuesto
         lblReg.Text = davCdxIns.Count.ToString
         decTotIva = 0
         If strClave <> StrDup(10, "0") AndAlso Not IsDBNull(davDoc(grdDoc.CurrentRowIndex)("aIva")) Then decTotIva = CDec(davDoc(grdDoc.CurrentRowIndex)("aIva"))
-        modImptxt = Totales_Presupuesto(davCdxIns, decTotIva, radD.Checked, lblSub, lblPorIva, lblTot, lblImporteTexto)
+        modImptxt = Totales_Presupuesto(davCdxIns, decTotIva, radD.Checked, lblSub, txtIva, lblTot, lblImporteTexto)
     End Sub
 
     Private Sub Filtros_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNombre.TextChanged, txtFactura.TextChanged, _
@@ -163,6 +162,7 @@ Partial Public Class frmPre_ManBorPresupuesto
                 If davCdxIns Is Nothing OrElse davCdxIns.Count = 0 Then Exit Sub
                 modRep = 24
                 modStaRei = ""
+                modDecTot = CDec(lblTot.Text)
                 modDataView = davCdxIns
                 Dim frmImp As New frmPre_ImpReportes
                 frmImp.ShowDialog()

@@ -354,9 +354,9 @@ Partial Public Class frmPre_ReimprimirFactura
     Private Sub Procesa_grid()
 
         'Procesa filtros del grid de busqueda
+        grdDoc.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
         Ejecuta_Filtro()
-        grdDoc.DataSource = Nothing  ' Mono keeps the old row count for the same view after a new RowFilter.
-        grdDoc.DataSource = davDoc
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
         If grdDoc.CurrentRowIndex <> -1 AndAlso davDoc.Count > 0 Then
             grdDoc.CurrentRowIndex = 0
             grdDoc.Select(0)

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 ''' <summary>
 ''' What the three lists of saved quotes share (frmPre_ConsultarPresupuestos, frmPre_ConsultarPrespFact,
-''' frmPre_ManBorPresupuesto): the lines of a quote and its totals.
+''' frmPre_ManBorPresupuesto): the header of a quote, its lines and its totals.
 ''' </summary>
 Module modPresupuestos
 
@@ -20,18 +20,48 @@ Module modPresupuestos
     End Function
 
     ''' <summary>
+    ''' Shows the header of quote strClave: its folio, client (key, name, address and city), date, IVA
+    ''' table and exchange rate; all empty when there is no such quote.
+    ''' </summary>
+    Public Sub Encabezado_Presupuesto(ByVal strClave As String, ByVal txtFac As Label, ByVal txtPrv As Label, ByVal lblPrv As Label, _
+        ByVal lblDom As Label, ByVal lblCiu As Label, ByVal dtpFec As Label, ByVal txtTabIva As Label, ByVal txtTca As Label)
+        For Each lbl As Label In {txtFac, txtPrv, lblPrv, lblDom, lblCiu, dtpFec, txtTabIva, txtTca}
+            lbl.Text = ""
+        Next
+        Using cnnBDOpePre As New SqlConnection(modstrcnnBDOpe)
+            Dim cmdPre As New SqlCommand("SELECT p.OpePre_Num, c.OpeCli_Nom, c.OpeCli_Dom, u.OpeCiu_Nom, p.OpePre_Fec, p.OpePre_Tiv, p.OpePre_Tca " & _
+                "FROM OpePre p LEFT JOIN OpeCli c ON c.OpeCli_Cve = p.OpePre_Num LEFT JOIN OpeCiu u ON u.OpeCiu_Cve = c.OpeCli_Ciu " & _
+                "WHERE p.OpePre_Cve = @Cve", cnnBDOpePre)
+            cmdPre.Parameters.AddWithValue("@Cve", strClave)
+            cnnBDOpePre.Open()
+            Dim drPre As SqlDataReader = cmdPre.ExecuteReader()
+            If drPre.Read() Then
+                txtFac.Text = Mid(strClave, 5)
+                txtPrv.Text = drPre(0).ToString.Trim
+                lblPrv.Text = drPre(1).ToString.Trim
+                lblDom.Text = drPre(2).ToString.Trim
+                lblCiu.Text = drPre(3).ToString.Trim
+                If Not IsDBNull(drPre(4)) Then dtpFec.Text = CDate(drPre(4)).ToShortDateString
+                txtTabIva.Text = drPre(5).ToString.Trim
+                If Not IsDBNull(drPre(6)) Then txtTca.Text = Format(CDec(drPre(6)), "###0.0000")
+            End If
+            drPre.Close()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Shows the subtotal of the lines, the tax and the total, and the total in words with its currency
     ''' ending, which it also returns.
     ''' </summary>
     Public Function Totales_Presupuesto(ByVal davLineas As DataView, ByVal decIva As Decimal, ByVal bolDolares As Boolean, _
-        ByVal lblSub As Label, ByVal lblPorIva As Label, ByVal lblTot As Label, ByVal lblImporteTexto As Label) As String
+        ByVal lblSub As Label, ByVal txtIva As Label, ByVal lblTot As Label, ByVal lblImporteTexto As Label) As String
         Dim decSub As Decimal = 0
         For Each drv As DataRowView In davLineas
             If Not IsDBNull(drv("aExt")) Then decSub += CDec(drv("aExt"))
         Next
         Dim decTot As Decimal = Math.Round(decSub + decIva, 2)
         lblSub.Text = Format(decSub, "#,##0.00")
-        lblPorIva.Text = Format(decIva, "#,##0.00")
+        txtIva.Text = Format(decIva, "#,##0.00")
         lblTot.Text = Format(decTot, "#,##0.00")
         Dim claImpTxt As New claseImporteAtexto
         claImpTxt.Clase_DblImporte = decTot

@@ -78,6 +78,14 @@ Module Ayudante
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Presses the mouse on row intFila of a grid and clicks, as a click on that row does.</summary>
+    Public Sub ClicFila(ByVal grd As DataGrid, ByVal intFila As Integer)
+        Dim rec As System.Drawing.Rectangle = grd.GetCellBounds(intFila, 0)
+        GetType(DataGrid).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance) _
+            .Invoke(grd, New Object() {New MouseEventArgs(MouseButtons.Left, 1, rec.X + 2, rec.Y + 2, 0)})
+        Clic(grd)
+    End Sub
+
     ''' <summary>Raises KeyDown for a key on a control, as pressing it does.</summary>
     Public Sub Tecla(ByVal ctl As Control, ByVal tec As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance) _

@@ -77,13 +77,37 @@ Public Class ConsultarFacturasTests
                 f.grdCdx.CurrentRowIndex = 0
                 Pulsa(f.tbaPrincipal, 4)
             End Sub)
+        Dim strClave As String = Elige()
+        Termina(tmr) : Termina(tmrGpo) : Termina(tmrSel)
+        Assert.Equal("0|1|116.00|" & strGpo & "|007", strRes)
+        Assert.Equal("C" & strCli & "1", strClave)
+    End Sub
+
+    ''' <summary>Opens the invoice lookup as the quote screens do (mode 6); returns the key it hands back.</summary>
+    Private Function Elige() As String
         modRep = 6 : modStaRep = 0 : modTip = 5
         modClave = ""
         Dim frm As New frmPre_ConsultarFacturas
         frm.ShowDialog()
-        Termina(tmr) : Termina(tmrGpo) : Termina(tmrSel)
-        Assert.Equal("0|1|116.00|" & strGpo & "|007", strRes)
-        Assert.Equal("C" & strCli & "1", modClave)
+        Return modClave
+    End Function
+
+    <Fact>
+    Public Sub TrasUnFiltroVacioEligeLaFilaPulsada()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpeDoc SET OpeDoc_Nom = @p1 WHERE OpeDoc_Cve = @p0", "C" & strCli & "2", "CLIENTE " & strCli)
+        Dim strFila As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.txtNombre.Text = "NINGUNO " & strCli
+                f.txtNombre.Text = "CLIENTE " & strCli
+                ClicFila(f.grdCdx, 1)
+                strFila = CType(f.grdCdx.DataSource, DataView)(1)("aCve").ToString
+                Pulsa(f.tbaPrincipal, 4)
+            End Sub)
+        Dim strClave As String = Elige()
+        Termina(tmr)
+        Assert.StartsWith("C" & strCli, strFila)
+        Assert.Equal(strFila, strClave)
     End Sub
 End Class
 
@@ -93,14 +117,18 @@ Public Class ConsultarPrespFactTests
 
     <Fact>
     Public Sub PrespFact_ListaLosFacturadosImprimeYDevuelveLaClave()
-        Dim strPendiente As String = GrabaPresupuesto()
-        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = 'X' WHERE OpePre_Cve = @p0", strPendiente)
-        Dim strFacturado As String = GrabaPresupuesto()
-        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = @p1, OpePre_Sfa = '0' WHERE OpePre_Cve IN (@p0, @p2)", strFacturado, strCli, strPendiente)
+        Dim strClaves As String() = GrabaDosPresupuestos()
+        Dim strPendiente As String = strClaves(0), strFacturado As String = strClaves(1)
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Sfa = '0' WHERE OpePre_Cve = @p0", strFacturado)
         Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Sfa = '1' WHERE OpePre_Cve = @p0", strPendiente)
         Dim strRes As String = ""
         Dim intFilas As Integer = -1
-        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count)
+        Dim strParametros As String = ""
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(
+            Sub(r)
+                intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count
+                strParametros = r.CrystalReportViewer1.Controls.OfType(Of TextBox).First.Text
+            End Sub)
         Dim tmr = AlAbrir(Of frmPre_ConsultarPrespFact)(
             Sub(f)
                 f.dtpFechaIni.Value = Today.AddDays(-1)
@@ -109,17 +137,22 @@ Public Class ConsultarPrespFactTests
                 strRes = dav.Count.ToString
                 f.chkFac.Checked = False
                 strRes &= "|" & dav.Count.ToString
-                f.chkFac.Checked = True
-                f.grdDoc.CurrentRowIndex = 0
-                strRes &= "|" & f.lblReg.Text & "|" & f.lblTot.Text
+                f.txtNombre.Text = "NADIE " & strCli
+                f.txtNombre.Text = "CLIENTE " & strCli
+                ClicFila(f.grdDoc, 1)
+                strRes &= "|" & String.Join("|", f.lblReg.Text, f.txtFac.Text, f.txtPrv.Text, f.lblPrv.Text, f.lblDom.Text, f.lblCiu.Text, _
+                    f.dtpFec.Text, f.txtTabIva.Text, f.txtTca.Text, f.txtIva.Text, f.lblTot.Text)
                 Pulsa(f.tbaPrincipal, 4)
                 Pulsa(f.tbaPrincipal, 2)
             End Sub)
         Dim frmMenu As New frmPre_MenuPrincipal
         frmMenu.mnuPrespFact.PerformClick()
         Termina(tmr) : Termina(tmrRep)
-        Assert.Equal("1|2|2|406.00", strRes)
+        Assert.Equal(String.Join("|", "1", "2", "2", strFacturado.Substring(4), strCli, "CLIENTE " & strCli, "CALLE 1", "MONTERREY", _
+            Today.ToShortDateString, "1", "1.0000", "56.00", "406.00"), strRes)
         Assert.Equal(2, intFilas)
+        Assert.Contains("Total: 406", strParametros)
+        Assert.Contains("ImporteTexto: (CUATROCIENTOS SEIS PESOS 00/100 M.N.)", strParametros)
         Assert.Equal(strFacturado, modClave)
     End Sub
 End Class

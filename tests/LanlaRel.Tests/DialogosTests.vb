@@ -185,32 +185,38 @@ Public Class DialogosTests
 
     <Fact>
     Public Sub ConsultarPresupuestos_FiltraMuestraLineasYDevuelveLaClave()
-        Dim m As String = CStr(New Random().Next(100000, 999999))
-        Dim strClave As String = "2026" & m
+        Dim m As String = CStr(New Random().Next(100000, 899999))
+        Dim strClave As String = "2026" & m, strClave2 As String = "2026" & CStr(CInt(m) + 1)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", m.Substring(1))
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpePre WHERE OpePre_Cve = @p0", strClave)
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", m.Substring(1), "CLIENTE " & m)
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Iva, OpePre_Sfa) VALUES (@p0, @p1, @p2, 16, '1')", strClave, m.Substring(1), Today)
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Txt) VALUES (@p0, '400001', 2, 25, 0, 'UNO'), (@p0, '400002', 1, 50, 0, 'DOS')", strClave)
-        Dim intLineas, intDocs As Integer
-        Dim strTot As String = ""
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeMpr WHERE OpeMpr_Cve IN (@p0, @p1)", strClave, strClave2)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpePre WHERE OpePre_Cve IN (@p0, @p1)", strClave, strClave2)
+        Ejecuta(modstrcnnBDOpe, "INSERT IGNORE INTO OpeCiu VALUES ('001', 'MONTERREY', 'NUEVO LEON')")
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom, OpeCli_Dom, OpeCli_Ciu) VALUES (@p0, @p1, 'CALLE 2', '001')", m.Substring(1), "CLIENTE " & m)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Iva, OpePre_Sfa, OpePre_Tiv, OpePre_Tca) VALUES " &
+                "(@p0, @p1, @p2, 16, '1', '1', 1), (@p3, @p1, @p4, 8, '1', '2', 20)", strClave, m.Substring(1), Today, strClave2, Today.AddDays(-1))
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Txt) VALUES " &
+                "(@p0, '400001', 2, 25, 0, 'UNO'), (@p0, '400002', 1, 50, 0, 'DOS'), (@p1, '400001', 2, 25, 0, 'UNO')", strClave, strClave2)
+        Dim strRes As String = ""
         Dim tmr = AlAbrir(Of frmPre_ConsultarPresupuestos)(
             Sub(f)
                 f.chkFac.Checked = True
+                f.dtpFechaIni.Value = Today.AddDays(-1)
                 f.txtFactura.Text = m
-                intDocs = CInt(f.lblDoc.Text)
-                f.grdDoc.CurrentRowIndex = 0
-                intLineas = CInt(f.lblReg.Text)
-                strTot = f.lblTot.Text
+                ClicFila(f.grdDoc, 0)
+                strRes = String.Join("|", f.lblDoc.Text, f.lblReg.Text, f.txtIva.Text, f.lblTot.Text, f.txtFac.Text)
+                f.txtNombre.Text = "NADIE " & m
+                f.txtFactura.Text = ""
+                f.txtNombre.Text = "CLIENTE " & m
+                ClicFila(f.grdDoc, 1)
+                strRes &= "|" & String.Join("|", f.lblDoc.Text, f.lblReg.Text, f.txtFac.Text, f.txtPrv.Text, f.lblPrv.Text, f.lblDom.Text, f.lblCiu.Text, _
+                    f.dtpFec.Text, f.txtTabIva.Text, f.txtTca.Text, f.txtIva.Text, f.lblTot.Text)
                 Pulsa(f.tbaPrincipal, 2)
             End Sub)
         Dim frm As New frmPre_ConsultarPresupuestos
         frm.ShowDialog()
         Termina(tmr)
-        Assert.Equal(1, intDocs)
-        Assert.Equal(2, intLineas)
-        Assert.Equal("116.00", strTot)
-        Assert.Equal(strClave, modClave)
+        Assert.Equal(String.Join("|", "1", "2", "16.00", "116.00", m, "2", "1", CStr(CInt(m) + 1), m.Substring(1), "CLIENTE " & m, "CALLE 2", "MONTERREY", _
+            Today.AddDays(-1).ToShortDateString, "2", "20.0000", "8.00", "58.00"), strRes)
+        Assert.Equal(strClave2, modClave)
     End Sub
 End Class

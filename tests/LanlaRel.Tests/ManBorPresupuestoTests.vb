@@ -32,6 +32,29 @@ Public Class ManBorPresupuestoTests
     End Sub
 
     <Fact>
+    Public Sub ManBor_TrasUnFiltroVacioMuestraYBorraLaFilaPulsada()
+        Dim strClaves As String() = GrabaDosPresupuestos()
+        Dim strPrimero As String = strClaves(0), strSegundo As String = strClaves(1)
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ManBorPresupuesto)(
+            Sub(f)
+                f.txtNombre.Text = "NADIE " & strCli
+                f.txtNombre.Text = "CLIENTE " & strCli
+                ClicFila(f.grdDoc, 1)
+                strRes = String.Join("|", f.lblDoc.Text, f.txtFac.Text, f.txtPrv.Text, f.lblPrv.Text, f.lblDom.Text, f.lblCiu.Text, _
+                    f.dtpFec.Text, f.txtTabIva.Text, f.txtTca.Text, f.lblSub.Text, f.txtIva.Text, f.lblTot.Text)
+                Pulsa(f.tbaPrincipal, 2)
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuBorPresupuesto.PerformClick()
+        Termina(tmr)
+        Assert.Equal(String.Join("|", "2", strSegundo.Substring(4), strCli, "CLIENTE " & strCli, "CALLE 1", "MONTERREY", _
+            Today.ToShortDateString, "1", "1.0000", "350.00", "56.00", "406.00"), strRes)
+        Assert.Equal(1, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Cve = @p0", strPrimero)))
+        Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Cve = @p0", strSegundo)))
+    End Sub
+
+    <Fact>
     Public Sub ManBor_ImprimeLoPendienteCalculaYBorraLosSurtidos()
         Dim strPendiente As String = GrabaPresupuesto()
         Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = 'X' WHERE OpePre_Cve = @p0", strPendiente)

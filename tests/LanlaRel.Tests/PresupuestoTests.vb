@@ -47,6 +47,15 @@ Public MustInherit Class DatosPresupuesto
         Return CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
     End Function
 
+    ''' <summary>Saves two quotes of this client through GrabaPresupuesto; returns their keys, the older first.</summary>
+    Protected Function GrabaDosPresupuestos() As String()
+        Dim strPrimero As String = GrabaPresupuesto()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = 'X' WHERE OpePre_Cve = @p0", strPrimero)
+        Dim strSegundo As String = GrabaPresupuesto()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Num = @p1 WHERE OpePre_Cve = @p0", strPrimero, strCli)
+        Return New String() {strPrimero, strSegundo}
+    End Function
+
     ''' <summary>Enters one item line as a user does: type, key, quantity (Enter), price (Enter).</summary>
     Protected Sub Linea(ByVal f As frmPre_Presupuesto, ByVal strIns As String, ByVal strCan As String, ByVal strUni As String)
         f.txtTipIns.Text = strIns.Substring(0, 1)

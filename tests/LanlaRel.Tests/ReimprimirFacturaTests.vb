@@ -15,11 +15,11 @@ Public Class ReimprimirFacturaTests
                 "(@p0, @p2, 2, 100, 32, 'TORNILLO'), (@p0, @p3, 3, 50, 24, 'TUERCA'), (@p1, @p2, 1, 2000, 320, 'TORNILLO')", strPesos, strDolares, strIns1, strIns2)
     End Sub
 
-    ''' <summary>Filters the list to this test's client and clicks row i.</summary>
+    ''' <summary>Filters the list to no row, then to this test's client, and clicks row i.</summary>
     Private Sub Muestra(ByVal f As frmPre_ReimprimirFactura, ByVal i As Integer)
+        f.txtNombre.Text = "NADIE " & strCli
         f.txtNombre.Text = "CLIENTE " & strCli
-        f.grdDoc.CurrentRowIndex = i
-        Clic(f.grdDoc)
+        ClicFila(f.grdDoc, i)
     End Sub
 
     <Fact>
@@ -48,7 +48,7 @@ Public Class ReimprimirFacturaTests
         Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) intFilas = r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Count)
         Dim tmr = AlAbrir(Of frmPre_ReimprimirFactura)(
             Sub(f)
-                Muestra(f, 0)
+                Muestra(f, 1)
                 Pulsa(f.tbaPrincipal, 4)
                 Pulsa(f.tbaPrincipal, 6)
                 Dim dav As DataView = CType(f.grdDoc.DataSource, DataView)
@@ -59,11 +59,11 @@ Public Class ReimprimirFacturaTests
         Dim frm As New frmPre_ReimprimirFactura
         frm.ShowDialog()
         Termina(tmr) : Termina(tmrRep)
-        Assert.Equal(2, intFilas)
+        Assert.Equal(1, intFilas)
         Assert.Equal(27, modRep)
         Assert.Equal("350.00/2320.00", strSub)
-        Assert.Equal(strPesos, modClave)
-        Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Act LIKE @p0", "Reporte: Reimprime factura P" & strCli & "%")))
+        Assert.Equal(strDolares, modClave)
+        Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Act LIKE @p0", "Reporte: Reimprime factura D" & strCli & "%")))
     End Sub
 
     <Fact>
