@@ -1205,7 +1205,7 @@ Public Class frmPre_ConsultarFacturas
             strFiltro = strFiltro & " AND " & strFilTip
         End If
 
-        If strFilZro <> "" Then strFiltro = strFiltro & " OR " & strFilZro
+        If strFilZro <> "" Then strFiltro = "(" & strFiltro & " OR " & strFilZro & ")"
 
         If Len(txtSel.Text) > 0 Then
             If strFiltro = "" Then
@@ -1449,7 +1449,7 @@ Public Class frmPre_ConsultarFacturas
     End Sub
 
     ''' <summary>
-    ''' Recomputes aSub and aTot for every loaded document from its lines. aSub is SUM(aExt) in
+    ''' Recomputes aSub and aTot for every listed document (the rows of davCdx) from its lines. aSub is SUM(aExt) in
     ''' vwMov for the document key aCve, and aTot is aSub plus the aIva already in the row. For
     ''' example, lines of 100.00 and 50.50 with aIva 24.08 give aSub 150.50 and aTot 174.58. Only
     ''' the in-memory table changes; nothing is written back.
@@ -1465,7 +1465,7 @@ Public Class frmPre_ConsultarFacturas
             For intI = 0 To davCdx.Count - 1
                 PBar1.PerformStep()
                 Try
-                    dr1 = dasCdx.Tables("tabCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClave = dr1("aCve")
                         Try

@@ -290,10 +290,10 @@ Partial Public Class frmPre_ReimprimirFactura
 
                 Try
 
-                    ' Rows are taken from the table by position, not in the view's order. The
-                    ' subtotal and total are written into that in-memory table, not into the
+                    ' Rows are taken from the view, so only the listed documents are recalculated. The
+                    ' subtotal and total are written into the in-memory table, not into the
                     ' database.
-                    dr1 = dasDoc.Tables("tabDoc").Rows(intI)
+                    dr1 = davDoc(intI).Row
 
                     'Sumariza partidas en moneda corriente
                     Try

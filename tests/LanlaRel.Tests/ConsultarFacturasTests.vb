@@ -8,11 +8,11 @@ Public Class ConsultarFacturasTests
         strCli2 = CStr(New Random().Next(10000, 99999))
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", strCli2)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (@p0, @p1)", "C" & strCli & "1", "C" & strCli & "2")
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1)", "C" & strCli & "1", "C" & strCli & "2")
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1, @p2)", "C" & strCli & "1", "C" & strCli & "2", "A" & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli2, "SEGUNDO " & strCli2)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Age, OpeDoc_Fec, OpeDoc_Iva) VALUES " &
-                "(@p0, 'F', @p2, @p0, @p3, '001', '0001', '2026-12-03', 16), (@p1, 'F', @p4, @p1, @p5, '001', '0001', '2026-12-04', 8)",
-                "C" & strCli & "1", "C" & strCli & "2", strCli, "CLIENTE " & strCli, strCli2, "SEGUNDO " & strCli2)
+                "(@p0, 'F', @p2, @p0, @p3, '001', '0001', '2026-12-03', 16), (@p1, 'F', @p4, @p1, @p5, '001', '0001', '2026-12-04', 8), (@p6, 'F', @p4, @p6, @p5, '001', '0001', '2026-12-04', 0)",
+                "C" & strCli & "1", "C" & strCli & "2", strCli, "CLIENTE " & strCli, strCli2, "SEGUNDO " & strCli2, "A" & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCdx (OpeCdx_Cve, OpeCdx_Ins, OpeCdx_Can, OpeCdx_Uni, OpeCdx_Iva) VALUES (@p0, @p2, 1, 100, 16), (@p1, @p3, 1, 50, 8)",
                 "C" & strCli & "1", "C" & strCli & "2", strIns1, strIns2)
     End Sub
@@ -66,21 +66,47 @@ Public Class ConsultarFacturasTests
                 f.txtNombre.Text = "CLIENTE " & strCli
                 strRes &= "|" & f.lblDoc.Text
                 Pulsa(f.tbaPrincipal, 2)
-                Pulsa(f.tbaPrincipal, 8)
                 f.txtNombre.Text = "CLIENTE " & strCli
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 3 WHERE OpeCdx_Cve = @p0", "C" & strCli & "1")
+                Pulsa(f.tbaPrincipal, 8)
                 strRes &= "|" & Format(CType(f.grdCdx.DataSource, DataView)(0)("aTot"), "0.00")
                 f.cmnuGpo.PerformClick()
                 f.mnuConSel.PerformClick()
-                strRes &= "|" & f.txtGpo.Text & "|" & f.txtSel.Text
+                strRes &= "|" & f.txtGpo.Text & "|" & f.txtSel.Text & "|" & f.lblDoc.Text
                 f.txtGpo.Text = "" : f.txtSel.Text = ""
+                f.txtNombre.Text = ""
                 f.txtNombre.Text = "CLIENTE " & strCli
                 f.grdCdx.CurrentRowIndex = 0
                 Pulsa(f.tbaPrincipal, 4)
             End Sub)
         Dim strClave As String = Elige()
         Termina(tmr) : Termina(tmrGpo) : Termina(tmrSel)
-        Assert.Equal("0|1|116.00|" & strGpo & "|007", strRes)
+        Assert.Equal("0|1|316.00|" & strGpo & "|007|0", strRes)
         Assert.Equal("C" & strCli & "1", strClave)
+    End Sub
+
+    <Fact>
+    Public Sub FechasFiltranLaListaYElReporteDetallado()
+        Dim strRes As String = ""
+        Dim dav As DataView = Nothing
+        Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) dav = modDataView)
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.dtpFechaIni.Value = New Date(2026, 12, 4)
+                f.dtpFechaFin.Value = New Date(2026, 12, 3)
+                strRes = f.lblDoc.Text
+                f.dtpFechaIni.Value = New Date(2026, 12, 3)
+                Dim strClaves As String = String.Join(",", CType(f.grdCdx.DataSource, DataView).Cast(Of DataRowView).Select(Function(r) r("aCve").ToString))
+                strRes &= "|" & strClaves.Contains("C" & strCli & "1") & "|" & strClaves.Contains("C" & strCli & "2")
+                Pulsa(f.tbaPrincipal, 6)
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuReportes.MenuItems(Array.IndexOf(frmMenu.intModos, 8)).PerformClick()
+        Termina(tmr) : Termina(tmrRep)
+        Dim strNums As String = String.Join(",", dav.Cast(Of DataRowView).Select(Function(r) r("aNum").ToString))
+        Assert.Equal("0|True|False", strRes)
+        Assert.Contains(strCli, strNums)
+        Assert.DoesNotContain(strCli2, strNums)
     End Sub
 
     ''' <summary>Opens the invoice lookup as the quote screens do (mode 6); returns the key it hands back.</summary>

@@ -7,10 +7,12 @@ Public Class ReimprimirFacturaTests
     Public Sub New()
         strPesos = "F" & strCli & "0001" : strDolares = "F" & strCli & "0002"
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (@p0, @p1)", strPesos, strDolares)
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1)", strPesos, strDolares)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1, @p2)", strPesos, strDolares, "A" & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Fec, OpeDoc_Tca, OpeDoc_Piv, OpeDoc_Iva, OpeDoc_Mon) VALUES " &
                 "(@p0, 'F', @p2, @p3, @p4, '001', '2026-12-01', 1, 16, 56, '0'), (@p1, 'F', @p2, @p5, @p4, '001', '2026-12-02', 20, 16, 320, '1')",
                 strPesos, strDolares, strCli, "P" & strCli, "CLIENTE " & strCli, "D" & strCli)
+        ' An invoice of another client whose key sorts first, so the listed rows are not the table's first rows.
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Fec) VALUES (@p0, 'F', 'X', @p0, 'OTRO', '2026-12-01')", "A" & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCdx (OpeCdx_Cve, OpeCdx_Ins, OpeCdx_Can, OpeCdx_Uni, OpeCdx_Iva, OpeCdx_Txt) VALUES " &
                 "(@p0, @p2, 2, 100, 32, 'TORNILLO'), (@p0, @p3, 3, 50, 24, 'TUERCA'), (@p1, @p2, 1, 2000, 320, 'TORNILLO')", strPesos, strDolares, strIns1, strIns2)
     End Sub
@@ -50,6 +52,7 @@ Public Class ReimprimirFacturaTests
             Sub(f)
                 Muestra(f, 1)
                 Pulsa(f.tbaPrincipal, 4)
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 2 WHERE OpeCdx_Cve = @p0", strDolares)
                 Pulsa(f.tbaPrincipal, 6)
                 Dim dav As DataView = CType(f.grdDoc.DataSource, DataView)
                 strSub = Format(dav(0)("aSub"), "0.00") & "/" & Format(dav(1)("aTot"), "0.00")
@@ -61,7 +64,7 @@ Public Class ReimprimirFacturaTests
         Termina(tmr) : Termina(tmrRep)
         Assert.Equal(1, intFilas)
         Assert.Equal(27, modRep)
-        Assert.Equal("350.00/2320.00", strSub)
+        Assert.Equal("350.00/4320.00", strSub)
         Assert.Equal(strDolares, modClave)
         Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Act LIKE @p0", "Reporte: Reimprime factura D" & strCli & "%")))
     End Sub
