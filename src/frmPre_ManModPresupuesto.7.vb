@@ -465,6 +465,9 @@ Partial Public Class frmPre_ManModPresupuesto
             decTotTot = decTotSub + decTotIva
             decTotTot = Math.Round(decTotTot, 2)
             lblTot.Text = Format(decTotTot, "#,##0.00").ToString
+            ' The balance is the total less the quote's advance (read by Leer_Presupuesto).
+            mDecSal = decTotTot - mdecAnt
+            lblSal.Text = Format(mDecSal, "#,##0.00")
             ErrorProv.SetError(lblTot, "")
             ' Leaves the grid positioned on the last row.
             grdCdx.CurrentRowIndex = intReg - 1

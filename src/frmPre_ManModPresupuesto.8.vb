@@ -356,8 +356,6 @@ Partial Public Class frmPre_ManModPresupuesto
                         mdecAnt = 0
                     End Try
                     txtAnt.Text = Format(mdecAnt, "#,##0.00")
-                    mDecSal = decTotTot - decAnt
-                    lblSal.Text = Format(mDecSal, "#,##0.00")
                     bolExistePre = True
                 End If
             Else

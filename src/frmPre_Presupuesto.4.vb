@@ -141,7 +141,6 @@ Partial Public Class frmPre_Presupuesto
                 Carga_FormatoCdx()
                 txtCli.Focus()
             Case 14
-                bolImp = True
                 Cursor.Current = Cursors.WaitCursor
                 If Mid(modVecFac, 15, 1) = "0" Then
                     If decTotTot = 0 Then
@@ -152,6 +151,7 @@ Partial Public Class frmPre_Presupuesto
                 If ValidaCampos() = False Then
                     Exit Sub
                 End If
+                bolImp = True
                 Call Proceso_Grabar()
                 If radP.Checked = True Then 'Pesos
                     modMoneda = "PESOS"
@@ -181,6 +181,7 @@ Partial Public Class frmPre_Presupuesto
                 ' in strClave.
                 strClaveMov = strClave
                 modMsgTra = "NO REGISTRADO"
+                mDecSal = decTotTot - decAnt
                 Dim ImpPre As New frmPre_ImpReportes
                 ImpPre.ShowDialog()
                 Call Finalizar_grabar()

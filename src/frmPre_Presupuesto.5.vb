@@ -697,11 +697,18 @@ Partial Public Class frmPre_Presupuesto
     End Sub
 
     ''' <summary>
-    ''' With radD checked, amounts go through Convierte_a_Pesos before Grabar_Doc; strClavePol is
-    ''' cleared before each save.
+    ''' An empty IVA table is filled first; with radD checked, amounts then go through
+    ''' Convierte_a_Pesos before Grabar_Doc; strClavePol is cleared before each save.
     ''' </summary>
     Private Sub Proceso_Grabar()
         'Graba, Indica si son insumos
+        'Revisa si existe tabla de iva
+        '
+        If Len(txtTabIva.Text.Trim) = 0 Then
+            ' An empty table falls back to the second character of modVecFac. Filling it
+            ' recomputes the totals, so it comes before the prices are turned into pesos.
+            txtTabIva.Text = Mid(modVecFac, 2, 1)
+        End If
         If radD.Checked Then
             Convierte_a_Pesos()
         End If

@@ -80,12 +80,6 @@ Partial Public Class frmPre_Presupuesto
                 ' 18.5 becomes 296.00.
                 decIva = decIva * decTca
           End If
-          'Revisa si existe tabla de iva
-          '
-          If Len(txtTabIva.Text.Trim) = 0 Then
-                ' An empty table falls back to the second character of modVecFac.
-                txtTabIva.Text = Mid(modVecFac, 2, 1)
-          End If
           'Incrementa el folio de la base de datos
           '
           If bolImp = False Then

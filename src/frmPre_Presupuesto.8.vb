@@ -481,6 +481,8 @@ Partial Public Class frmPre_Presupuesto
 
     Private Sub Leer_OrdenDeCompra()
         'Para desplegar los datos del proveedor referidos a la facturas
+        ' Its own connection: Leer_Cli (through Leer_Zona) and Leer_Iva use the form's cnnBDOpe while this reader is open.
+        Dim cnnBDOpe As New SqlConnection(modstrcnnBDOpe)
 
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe

@@ -304,8 +304,8 @@ Partial Public Class frmPre_Presupuesto2
     Private Sub txtMes3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMes3.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try : decMes3X = CDec(txtMes3.Text) : Catch ex As Exception : decMes3X = 0 : End Try
-            ' Terms run from 0 to 36 months.
-            If decMes3X < 0 Or decMes3X > 36 Then
+            ' Terms run from 1 to 36 months; the payments divide by the term.
+            If decMes3X < 1 Or decMes3X > 36 Then
                 Beep()
                 ErrorProv.SetError(txtMes3, "Meses de crédito inválido")
                 decMes3X = 0
@@ -372,7 +372,7 @@ Partial Public Class frmPre_Presupuesto2
     Private Sub txtMes12_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtMes12.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             Try : decMes12X = CDec(txtMes12.Text) : Catch ex As Exception : decMes12X = 0 : End Try
-            If decMes12X < 0 Or decMes12X > 36 Then
+            If decMes12X < 1 Or decMes12X > 36 Then
                 Beep()
                 ErrorProv.SetError(txtMes12, "Meses de crédito inválido")
                 decMes12X = 0
@@ -418,6 +418,8 @@ Partial Public Class frmPre_Presupuesto2
         Try : mdecPorMes12X = Math.Round(CDec(txtPorInt12.Text) / 100D, 2) : Catch ex As Exception : mdecPorMes12X = 0 : End Try
         Try : mdecMes3X = Math.Round(CDec(txtMes3.Text), 2) : Catch ex As Exception : mdecMes3X = 0 : End Try
         Try : mdecMes12X = Math.Round(CDec(txtMes12.Text), 2) : Catch ex As Exception : mdecMes12X = 0 : End Try
+        ' A term of 0 months, which the term boxes refuse, leaves the payments as they were.
+        If mdecMes3X = 0 Or mdecMes12X = 0 Then Exit Sub
         Try : mdecIva = CDec(txtIva.Text) : Catch ex As Exception : mdecIva = 0 : End Try
         Try : mdecPiva = CDec(lblPorIva.Text) : Catch ex As Exception : mdecPiva = 0 : End Try
 
@@ -492,13 +494,15 @@ Partial Public Class frmPre_Presupuesto2
             cnnBDOpe.Open()
 
             'obtenemos los totales
-            For intI = 0 To davCdx.Count - 1
+            ' From the last row to the first, so deleting an installation row does not move the rows
+            ' still to be read.
+            For intI = davCdx.Count - 1 To 0 Step -1
 
                 ' Moving the current row keeps grdCdx.CurrentRowIndex equal to intI, and that
                 ' index is used to read and delete rows below.
                 grdCdx.CurrentRowIndex = intI
                 If intI > 0 Then
-                    ' Clears the previous row's selection so only the row being processed is
+                    ' Clears the selection of the row above, so only the row being processed is
                     ' highlighted.
                     grdCdx.UnSelect(grdCdx.CurrentRowIndex - 1)
                 End If

@@ -520,6 +520,8 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
 
     Private Sub Leer_OrdenDeCompra()
+        ' Its own connection: Leer_Cli (through Leer_Zona) and Leer_Iva use the form's cnnBDOpe while this reader is open.
+        Dim cnnBDOpe As New SqlConnection(modstrcnnBDOpe)
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()

@@ -17,11 +17,12 @@ Public Class ManModPresupuestoTests
     <Fact>
     Public Sub ManMod_CargaModificaUnaLineaYGraba()
         Dim strClave As String = GrabaPresupuesto()
+        Ejecuta(modstrcnnBDOpe, "UPDATE OpePre SET OpePre_Ant = 6 WHERE OpePre_Cve = @p0", strClave)
         Dim strRes As String = ""
         Dim tmr = AlAbrir(Of frmPre_ManModPresupuesto)(
             Sub(f)
                 Carga(f, strClave)
-                strRes = f.lblReg.Text & "|" & f.txtCli.Text & "|" & f.lblSub.Text
+                strRes = f.lblReg.Text & "|" & f.txtCli.Text & "|" & f.lblSub.Text & "|" & f.lblSal.Text
                 f.grdCdx.CurrentRowIndex = 0
                 Clic(f.grdCdx)
                 f.txtCan.Text = "5"
@@ -32,7 +33,7 @@ Public Class ManModPresupuestoTests
         Dim frmMenu As New frmPre_MenuPrincipal
         frmMenu.mnuModPresupuesto.PerformClick()
         Termina(tmr)
-        Assert.Equal("2|" & strCli & "|350.00|650.00", strRes)
+        Assert.Equal("2|" & strCli & "|350.00|400.00|650.00", strRes)
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.Equal(650D, CDec(Consulta(modstrcnnBDOpe, "SELECT SUM(OpeMpr_Can * OpeMpr_Uni) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
         Assert.Equal(2, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))

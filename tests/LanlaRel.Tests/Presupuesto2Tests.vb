@@ -4,12 +4,20 @@ Public Class Presupuesto2Tests
 
     <Fact>
     Public Sub Presupuesto2_SoloImprimirConInstalacion()
+        Dim strIns3 As String = "0" & strCli
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = @p0", strIns3)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Gpo, OpeIns_X23) VALUES (@p0, 'ARANDELA', 'PZA', 1, '1', '001', 20)", strIns3)
         Dim strFilas As String = ""
         Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(
             Sub(r) strFilas = String.Join(",", r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("aIns").Value & "=" & Format(x.Cells("aExt").Value, "0.00"))))
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
                 DosLineas(f)
+                f.btnActualizar.PerformClick()
+                f.txtTipIns.Text = "0"
+                f.txtIns.Text = strCli
+                f.txtCan.Text = "2"
+                Tecla(f.txtCan, Keys.Enter)
                 Pulsa(f.tbaPrincipal, 14)
             End Sub)
         Dim frmMenu As New frmPre_MenuPrincipal
@@ -17,8 +25,26 @@ Public Class Presupuesto2Tests
         Termina(tmr) : Termina(tmrRep)
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.Equal(34, modRep)
-        Assert.Equal(strIns1 & "=200.00," & strIns2 & "=150.00,100407=17.00", strFilas)
+        Assert.Equal(strIns1 & "=200.00," & strIns2 & "=150.00," & strIns3 & "=40.00,100407=19.00", strFilas)
         Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto2_CargaUnPresupuestoGrabado()
+        Dim strClave As String = PresupuestoGrabado()
+        Dim strReg As String = ""
+        Dim tmrCon = EligePresupuesto(strClave)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
+            Sub(f)
+                f.mnuConOrdCom.PerformClick()
+                strReg = f.lblReg.Text & "|" & Encabezado(f)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto2
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrCon)
+        Assert.Equal(strClave, modClave)
+        Assert.Equal("2|0001|OC-9|HOJA9|0|True|True", strReg)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 
     ''' <summary>Header and two lines of 200 and 150; this screen takes the price from the item (column 23) when the quantity is entered.</summary>
@@ -54,13 +80,18 @@ Public Class Presupuesto2Tests
                 ' With chkTot the down payment and the months are taken on the discounted total.
                 f.chkTot.Checked = True
                 strRes &= "/" & f.lblPorAnt.Text & "|" & f.lblMes3.Text
+                ' A term of 0 months is refused, and leaving the box keeps the payments shown.
+                f.txtMes3.Text = "0"
+                Tecla(f.txtMes3, Keys.Enter)
+                Sale(f.txtMes3)
+                strRes &= "/" & f.ErrorProv.GetError(f.txtMes3) & "|" & f.lblMes3.Text
             End Sub)
         Dim frm As New frmPre_Presupuesto2
         frm.ShowDialog()
         Termina(tmr)
         ' 350 less 10% = 315; 20% down of 350 = 70; (350 - 70) x (1 + 12%/12 x 3) / 3 = 96.13.
         ' On the discounted total: 20% of 315 = 63; (315 - 63) x 1.03 / 3 = 86.52.
-        Assert.Equal("350.00|35.00|315.00|70.00|96.13/63.00|86.52", strRes)
+        Assert.Equal("350.00|35.00|315.00|70.00|96.13/63.00|86.52/Meses de crédito inválido|86.52", strRes)
     End Sub
 
     <Fact>

@@ -47,6 +47,33 @@ Public MustInherit Class DatosPresupuesto
         Return CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
     End Function
 
+    ''' <summary>A saved quote of this client, as the quote screens write one: in dollars, on credit, with agent, order
+    ''' data and IVA table, and lines of 2 x 10 and 1 x 5. Returns its key.</summary>
+    Protected Function PresupuestoGrabado() As String
+        Dim strClave As String = modAno & CStr(New Random().Next(900000, 999999))
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Tca, OpePre_Piv, OpePre_Iva, OpePre_Mon, OpePre_Tiv, OpePre_Hoj, OpePre_Ord, OpePre_Age, OpePre_Cc, OpePre_Sfa) " &
+                "VALUES (@p0, @p1, @p2, 1, 16, 4, '1', '1', 'HOJA9', 'OC-9', '0001', '1', '1')", strClave, strCli, Today)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 2, 10, 0, 0, 'TORNILLO'), (@p0, @p2, 1, 5, 0, 0, 'TUERCA')", strClave, strIns1, strIns2)
+        Return strClave
+    End Function
+
+    ''' <summary>When the quotes lookup opens, picks quote strClave.</summary>
+    Protected Function EligePresupuesto(ByVal strClave As String) As Timer
+        Return AlAbrir(Of frmPre_ConsultarPresupuestos)(
+            Sub(c)
+                c.txtFactura.Text = strClave.Substring(4)
+                c.grdDoc.CurrentRowIndex = 0
+                Pulsa(c.tbaPrincipal, 2)
+            End Sub)
+    End Function
+
+    ''' <summary>The header a loaded quote shows: agent, Ordenado por, Orden, IVA table, credit and dollars.</summary>
+    Protected Function Encabezado(ByVal f As Form) As String
+        Dim c = Function(strNombre As String) f.Controls.Find(strNombre, True)(0)
+        Return String.Join("|", c("txtAge").Text, c("txtOrd").Text, c("txtHoj").Text, c("txtTabIva").Text, _
+            CType(c("radCre"), RadioButton).Checked, CType(c("radD"), RadioButton).Checked)
+    End Function
+
     ''' <summary>Saves two quotes of this client through GrabaPresupuesto; returns their keys, the older first.</summary>
     Protected Function GrabaDosPresupuestos() As String()
         Dim strPrimero As String = GrabaPresupuesto()
@@ -174,6 +201,54 @@ Public Class PresupuestoTests
     End Sub
 
     <Fact>
+    Public Sub Presupuesto_EnDolaresImprimeLaLetraYElSaldoDelPresupuesto()
+        Dim lstParametros As New List(Of String)
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                For Each intBoton As Integer In {12, 14}
+                    Cabecera(f)
+                    f.txtTabIva.Text = ""
+                    f.radD.Checked = True
+                    f.txtTca.Text = "20"
+                    Linea(f, strIns1, "2", "100")
+                    Linea(f, strIns2, "3", "50")
+                    f.txtAnt.Text = "6"
+                    Tecla(f.txtAnt, Keys.Enter)
+                    mDecSal = 999
+                    Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) lstParametros.Add(r.CrystalReportViewer1.Controls.OfType(Of TextBox).First.Text))
+                    Pulsa(f.tbaPrincipal, intBoton)
+                    Termina(tmrRep)
+                Next
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal(2, lstParametros.Count)
+        For Each strParametros As String In lstParametros
+            Assert.Contains("ImporteTexto: (CUATROCIENTOS SEIS DOLARES 00/100 DLLS)", strParametros)
+            Assert.Contains("Saldo: 400", strParametros)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Presupuesto_SoloImprimirRechazadoNoHaceBorradorElGrabarSiguiente()
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                Cabecera(f)
+                Linea(f, strIns1, "1", "10")
+                f.txtAge.Text = "9999"
+                Pulsa(f.tbaPrincipal, 14)
+                f.txtAge.Text = "0001"
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Dim strClave As String = CStr(Consulta(modstrcnnBDOpe, "SELECT OpePre_Cve FROM OpePre WHERE OpePre_Num = @p0", strCli))
+        Assert.Equal(1, CInt(Consulta(modstrCnnBDSEG, "SELECT COUNT(*) FROM SegBit WHERE SegBit_Act LIKE @p0", "Alta: Presupuesto " & strClave.Substring(4) & "%")))
+    End Sub
+
+    <Fact>
     Public Sub Presupuesto_EditarYBorrarUnaLineaYCancelar()
         Dim strSub1, strSub2, strReg As String
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
@@ -202,27 +277,21 @@ Public Class PresupuestoTests
 
     <Fact>
     Public Sub Presupuesto_CargaUnPresupuestoGrabado()
-        Dim strClave As String = modAno & CStr(New Random().Next(900000, 999999))
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Sfa) VALUES (@p0, @p1, @p2, '1')", strClave, strCli, Today)
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 2, 10, 0, 0, 'TORNILLO'), (@p0, @p2, 1, 5, 0, 0, 'TUERCA')", strClave, strIns1, strIns2)
+        Dim strClave As String = PresupuestoGrabado()
         Dim strReg As String = ""
-        Dim tmrCon = AlAbrir(Of frmPre_ConsultarPresupuestos)(
-            Sub(c)
-                c.txtFactura.Text = strClave.Substring(4)
-                c.grdDoc.CurrentRowIndex = 0
-                Pulsa(c.tbaPrincipal, 2)
-            End Sub)
+        Dim tmrCon = EligePresupuesto(strClave)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
             Sub(f)
                 Cabecera(f)
                 f.mnuConOrdCom.PerformClick()
-                strReg = f.lblReg.Text & "/" & f.lblSub.Text
+                strReg = f.lblReg.Text & "/" & f.lblSub.Text & "|" & Encabezado(f)
             End Sub)
         Dim frm As New frmPre_Presupuesto
         frm.ShowDialog()
         Termina(tmr) : Termina(tmrCon)
         Assert.Equal(strClave, modClave)
-        Assert.Equal("2/25.00", strReg)
+        Assert.Equal("2/25.00|0001|OC-9|HOJA9|1|True|True", strReg)
+        Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 
     <Fact>
