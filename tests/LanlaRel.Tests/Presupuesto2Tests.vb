@@ -7,9 +7,12 @@ Public Class Presupuesto2Tests
         Dim strIns3 As String = "0" & strCli
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeIns WHERE OpeIns_Cve = @p0", strIns3)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeIns (OpeIns_Cve, OpeIns_Des, OpeIns_Uco, OpeIns_Pco, OpeIns_Iva, OpeIns_Gpo, OpeIns_X23) VALUES (@p0, 'ARANDELA', 'PZA', 1, '1', '001', 20)", strIns3)
-        Dim strFilas As String = ""
+        Dim strFilas As String = "", strParametros As String = ""
         Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(
-            Sub(r) strFilas = String.Join(",", r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("aIns").Value & "=" & Format(x.Cells("aExt").Value, "0.00"))))
+            Sub(r)
+                strFilas = String.Join(",", r.CrystalReportViewer1.Controls.OfType(Of DataGridView).First.Rows.Cast(Of DataGridViewRow).Select(Function(x) x.Cells("aIns").Value & "=" & Format(x.Cells("aExt").Value, "0.00")))
+                strParametros = r.Text & vbCrLf & r.CrystalReportViewer1.Controls.OfType(Of TextBox).First.Text
+            End Sub)
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
                 DosLineas(f)
@@ -26,6 +29,11 @@ Public Class Presupuesto2Tests
         Assert.Equal(New String() {}, Mensajes.ToArray())
         Assert.Equal(34, modRep)
         Assert.Equal(strIns1 & "=200.00," & strIns2 & "=150.00," & strIns3 & "=40.00,100407=19.00", strFilas)
+        ' The payment plan the screen computes (10 % off, 50 % down, 3 months at 0 %, 12 at 15 %) on 409.
+        For Each strValor As String In {"Titulo: Presupuesto con instalación y pagos", "Subtotal: 409.00", "Descuento: 40.90", "TotalConDescuento: 368.10", _
+            "AnticipoPlan: 204.50", "MesesPlazo1: 3", "PagoPlazo1: 68.17", "MesesPlazo2: 12", "PagoPlazo2: 19.60", "IvaPlan: 65.44"}
+            Assert.Contains(strValor, strParametros)
+        Next
         Assert.Equal(0, CInt(Consulta(modstrcnnBDOpe, "SELECT COUNT(*) FROM OpePre WHERE OpePre_Num = @p0", strCli)))
     End Sub
 

@@ -214,6 +214,7 @@ Public Class PresupuestoTests
                     Linea(f, strIns2, "3", "50")
                     f.txtAnt.Text = "6"
                     Tecla(f.txtAnt, Keys.Enter)
+                    f.txtDesEsp.Text = "ENTREGA EN OBRA"
                     mDecSal = 999
                     Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) lstParametros.Add(r.CrystalReportViewer1.Controls.OfType(Of TextBox).First.Text))
                     Pulsa(f.tbaPrincipal, intBoton)
@@ -227,6 +228,11 @@ Public Class PresupuestoTests
         For Each strParametros As String In lstParametros
             Assert.Contains("ImporteTexto: (CUATROCIENTOS SEIS DOLARES 00/100 DLLS)", strParametros)
             Assert.Contains("Saldo: 400", strParametros)
+            ' The client's, IVA and delivery data that the screen sets before printing.
+            For Each strValor As String In {"ImporteIva: 56.00", "Rfc: XAXX010101000", "Domicilio: CALLE 1", "Colonia: CENTRO", "CodigoPostal: 64000", _
+                "Telefono: 8180000000", "DescripcionEspecial: ENTREGA EN OBRA", "HoraEntrega: 08:00 a.m.", "Anticipo: 6.00"}
+                Assert.Contains(strValor, strParametros)
+            Next
         Next
     End Sub
 
