@@ -134,7 +134,7 @@ Partial Public Class frmPre_AltaInsMp
     Private Sub BuscadorDeClavesYProductosToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles BuscadorDeClavesYProductosToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
-        System.Diagnostics.Process.Start(modPathUrl)
+        Abre_Documento(modPathUrl)
         Cursor.Current = Cursors.Default
 
     End Sub
@@ -142,7 +142,7 @@ Partial Public Class frmPre_AltaInsMp
     Private Sub TutorialToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles TutorialToolStripMenuItem.Click
 
         Cursor.Current = Cursors.WaitCursor
-        System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=fKTMmWWvD0A&feature=youtu.be")
+        Abre_Documento("https://www.youtube.com/watch?v=fKTMmWWvD0A&feature=youtu.be")
         Cursor.Current = Cursors.Default
 
     End Sub

@@ -211,11 +211,11 @@ Partial Public Class frmPre_AltaInsMp
                 End Try
             Case 30
                 Windows.Forms.Cursor.Current = Cursors.WaitCursor
-                System.Diagnostics.Process.Start(modPathUrl)
+                Abre_Documento(modPathUrl)
                 Windows.Forms.Cursor.Current = Cursors.Default
             Case 32
                 Windows.Forms.Cursor.Current = Cursors.WaitCursor
-                System.Diagnostics.Process.Start("https://www.youtube.com/watch?v=fKTMmWWvD0A&feature=youtu.be")
+                Abre_Documento("https://www.youtube.com/watch?v=fKTMmWWvD0A&feature=youtu.be")
                 Windows.Forms.Cursor.Current = Cursors.Default
                 Windows.Forms.Cursor.Current = Cursors.WaitCursor
             Case 34

@@ -245,6 +245,7 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             txtPreVta.Text = Format(0, "#,##0.00")
         End Try
+        decPreVta = CDec(txtPreVta.Text)
 
         Calcular_Utilidad()
     End Sub
@@ -365,6 +366,7 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             txtPreRev.Text = Format(0, "#,##0.00")
         End Try
+        decPreRev = CDec(txtPreRev.Text)
 
         Calcular_Utilidad2()
     End Sub
@@ -487,6 +489,7 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             txtPreEsp.Text = Format(0, "#,##0.00")
         End Try
+        decPreEsp = CDec(txtPreEsp.Text)
 
         Calcular_Utilidad3()
     End Sub

@@ -6,7 +6,8 @@ Public Class frmPre_AltaClientes
     Public Sub New()
         Configura("clientes", "OpeCli", "OpeCli_Cve", "Clave", 5, "OpeCli_Nom", "Nombre", 80, "OpeCli_Rfc", "RFC", 13, _
                   "OpeCli_Dom", "Domicilio", 80, "OpeCli_Col", "Colonia", 60, "OpeCli_Ciu", "Ciudad", 5, "OpeCli_Cp", "Código postal", 5, _
-                  "OpeCli_Tel", "Teléfono", 30, "OpeCli_Curp", "CURP", 18)
+                  "OpeCli_Tel", "Teléfono", 30, "OpeCli_Curp", "CURP", 18, "OpeCli_Cta", "Cuenta contable", 19, _
+                  "OpeCli_NomCta", "Nombre de la cuenta", 80, "OpeCli_Cta2", "Cuenta en dólares", 19, "OpeCli_NomCta2", "Nombre en dólares", 80)
         btnCiudad.SetBounds(185, txtCampos(5).Top, 30, 20)
         Controls.Add(btnCiudad)
         modClaveCli = ""

@@ -249,17 +249,14 @@ Partial Public Class frmPre_Presupuesto2
                         'Opens file and gives the path for the application.
                         strPdf = opfExplorador.FileName.Trim
                         ' The stream is opened only to confirm the file can be read, then closed.
-                        ' The file itself is opened by Process.Start through its shell
-                        ' association, so the default PDF viewer shows it.
+                        ' The file itself is opened by the system's opener (Abre_Documento), so
+                        ' the default PDF viewer shows it.
                         stmRuta.Close()
                         Try
-                            proProc = New Process()
-                            proProc.StartInfo.FileName = strPdf
-                            proProc.StartInfo.WindowStyle = ProcessWindowStyle.Normal
-                            proProc.Start()
+                            proProc = Abre_Documento(strPdf)
                             ' Close releases only this Process object. The launched viewer keeps
                             ' running.
-                            proProc.Close()
+                            If proProc IsNot Nothing Then proProc.Close()
                         Catch ex As Exception
                             ' Manejo error
                             MessageBox.Show(ex.Message.ToString)

@@ -205,21 +205,40 @@ Partial Public Class AltaInsumosTests
                 f.txtPco.Text = "10"
                 Tecla(f.txtPco, Keys.Enter)
                 f.chkDls.Checked = False
-                ' Cost 200 at 50 percent gives the sale price 400.
+                ' Cost 200 at 50 percent gives the sale price 400, and at 40 percent the resale price 500.
                 f.txtPorVta.Text = "50"
                 Sale(f.txtPorVta)
-                Sale(f.txtPreVta)
+                f.txtPorRev.Text = "40"
+                Sale(f.txtPorRev)
                 ' A price with IVA loses it: 116 becomes 100.
                 f.chkIva.Checked = True
-                f.txtPreRev.Text = "116"
-                Sale(f.txtPreRev)
-                strRes = f.txtPco.Text & "|" & f.txtPreVta.Text & "|" & f.lblPorVta.Text & "|" & f.txtPreRev.Text & "|" & f.lblPreRevIva.Text
+                f.txtPreEsp.Text = "116"
+                Sale(f.txtPreEsp)
+                strRes = f.txtPco.Text & "|" & f.txtPreVta.Text & "|" & f.lblPorVta.Text & "|" & f.txtPreRev.Text & "|" & f.txtPreEsp.Text & "|" & f.lblPreEspIva.Text
                 Pulsa(f.tbaPrincipal, 8)
                 Clave(f, strIns)
-                strRes &= "|" & f.txtPreVta.Text & "|" & f.txtPreRev.Text
+                strRes &= "|" & f.txtPreVta.Text & "|" & f.txtPreRev.Text & "|" & f.txtPreEsp.Text
             End Sub))
-        Assert.Equal("200.0000|400.00|50.0|100.00|116.00|400.00|100.00", strRes)
-        Assert.Equal("200.0000|10.0000|400.0000|100.0000|50.0000", Campo("CONCAT(OpeIns_Pco, '|', OpeIns_Cd0, '|', OpeIns_Pve, '|', OpeIns_Pre, '|', OpeIns_Pov)", strIns))
+        Assert.Equal("200.0000|400.00|50.0|500.00|100.00|116.00|400.00|500.00|100.00", strRes)
+        Assert.Equal("200.0000|10.0000|400.0000|500.0000|100.0000|50.0000", Campo("CONCAT(OpeIns_Pco, '|', OpeIns_Cd0, '|', OpeIns_Pve, '|', OpeIns_Pre, '|', OpeIns_Pes, '|', OpeIns_Pov)", strIns))
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AltaInsMp_BuscadorYTutorialSeAbrenConElAbridorDelEscritorio()
+        Inicializa_Valores()
+        Mensajes.Clear()
+        Dim strLog As String = NavegadorDePrueba()
+        Abre(AlAbrir(Of frmPre_AltaInsMp)(
+            Sub(f)
+                Pulsa(f.tbaPrincipal, 30)
+                Pulsa(f.tbaPrincipal, 32)
+                f.BuscadorDeClavesYProductosToolStripMenuItem.PerformClick()
+                f.TutorialToolStripMenuItem.PerformClick()
+            End Sub))
+        Dim strTutorial As String = "https://www.youtube.com/watch?v=fKTMmWWvD0A&feature=youtu.be"
+        ' Each opener runs on its own, so the order of the lines is not fixed.
+        Assert.Equal({modPathUrl, modPathUrl, strTutorial, strTutorial}.OrderBy(Function(x) x), Abiertos(strLog, 4).OrderBy(Function(x) x))
         Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 

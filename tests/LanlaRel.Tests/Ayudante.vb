@@ -113,6 +113,28 @@ Module Ayudante
         End Using
     End Function
 
+    ''' <summary>
+    ''' Points BROWSER, which xdg-open falls back to, at a command that only writes what it is handed
+    ''' to a log; returns the log's path.
+    ''' </summary>
+    Public Function NavegadorDePrueba() As String
+        Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "navegador" & Marca())
+        IO.Directory.CreateDirectory(strDir)
+        Dim strLog As String = IO.Path.Combine(strDir, "abiertos.log")
+        IO.File.WriteAllText(IO.Path.Combine(strDir, "navegador.sh"), "echo ""$1"" >> '" & strLog & "'" & vbLf)
+        Environment.SetEnvironmentVariable("BROWSER", "sh " & IO.Path.Combine(strDir, "navegador.sh"))
+        Return strLog
+    End Function
+
+    ''' <summary>The lines of the log, once it has intLineas of them (at most 10 seconds later).</summary>
+    Public Function Abiertos(ByVal strLog As String, ByVal intLineas As Integer) As String()
+        Dim datFin As Date = Now.AddSeconds(10)
+        Do While Now < datFin AndAlso (Not IO.File.Exists(strLog) OrElse IO.File.ReadAllLines(strLog).Length < intLineas)
+            Threading.Thread.Sleep(100)
+        Loop
+        Return If(IO.File.Exists(strLog), IO.File.ReadAllLines(strLog), New String() {})
+    End Function
+
     Public Function Marca() As String
         Return Guid.NewGuid().ToString("N").Substring(0, 5).ToUpper
     End Function

@@ -167,6 +167,9 @@ Public Class Presupuesto2Tests
     <Fact>
     Public Sub Presupuesto2_ConsultarPdfAbreElDialogoEnLaCarpetaDePdf()
         mPathPdf = IO.Path.GetTempPath()
+        Dim strPdf As String = IO.Path.Combine(mPathPdf, "presupuesto" & Marca() & ".pdf")
+        IO.File.WriteAllText(strPdf, "%PDF-1.4")
+        Dim strLog As String = NavegadorDePrueba()
         Dim strDir As String = ""
         Dim frm As New frmPre_Presupuesto2
         Dim tmrDlg As New Timer With {.Interval = 50}
@@ -175,7 +178,10 @@ Public Class Presupuesto2Tests
                                         If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
                                             Dim opf = CType(frm.GetType().GetField("opfExplorador", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), FileDialog)
                                             strDir = opf.InitialDirectory
-                                            d.DialogResult = DialogResult.Cancel
+                                            ' Types the file's name in the dialog's name box and presses its Open button.
+                                            Dim campo = Function(strCampo As String) GetType(FileDialog).GetField(strCampo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(opf)
+                                            CType(campo("fileNameComboBox"), ComboBox).Text = strPdf
+                                            CType(campo("openSaveButton"), Button).PerformClick()
                                         End If
                                     Next
                                 End Sub
@@ -184,6 +190,9 @@ Public Class Presupuesto2Tests
         frm.ShowDialog()
         Termina(tmr) : tmrDlg.Stop()
         Assert.Equal(mPathPdf, strDir)
+        ' The file chosen goes to the desktop's opener, which hands it to BROWSER.
+        Assert.Equal(New String() {}, Mensajes.ToArray())
+        Assert.Equal(New String() {strPdf}, Abiertos(strLog, 1))
     End Sub
 
     <Fact>

@@ -255,6 +255,39 @@ Public Class PresupuestoTests
     End Sub
 
     <Fact>
+    Public Sub Presupuesto_ClienteDadoDeAltaConSusCuentasSePresupuesta()
+        Dim strNuevo As String = CStr(New Random().Next(10000, 99999))
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", strNuevo)
+        Dim tmrAlta = AlAbrir(Of frmPre_AltaClientes)(
+            Sub(a)
+                a.txtCampos(0).Text = strNuevo
+                a.txtCampos(1).Text = "NUEVO " & strNuevo
+                a.txtCampos(5).Text = "001"
+                a.txtCampos(9).Text = "1105 0009"
+                a.txtCampos(10).Text = "CLIENTES NUEVOS"
+                a.txtCampos(11).Text = "1105 0010"
+                a.txtCampos(12).Text = "CLIENTES NUEVOS DLS"
+                a.btnGrabar.PerformClick()
+            End Sub)
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
+            Sub(f)
+                f.mnuAltCli.PerformClick()
+                f.txtAlm.Text = "001"
+                f.txtCli.Text = strNuevo
+                f.txtAge.Text = "0001"
+                Linea(f, strIns1, "2", "100")
+                strRes = f.lblCli.Text & "|" & f.lblReg.Text & "|" & f.ErrorProv.GetError(f.txtCli)
+            End Sub)
+        Dim frm As New frmPre_Presupuesto
+        frm.ShowDialog()
+        Termina(tmr) : Termina(tmrAlta)
+        Assert.Equal("NUEVO " & strNuevo & "|1|", strRes)
+        Assert.Equal("1105 0009|CLIENTES NUEVOS|1105 0010|CLIENTES NUEVOS DLS", CStr(Consulta(modstrcnnBDOpe,
+            "SELECT CONCAT_WS('|', OpeCli_Cta, OpeCli_NomCta, OpeCli_Cta2, OpeCli_NomCta2) FROM OpeCli WHERE OpeCli_Cve = @p0", strNuevo)))
+    End Sub
+
+    <Fact>
     Public Sub Presupuesto_EditarYBorrarUnaLineaYCancelar()
         Dim strSub1, strSub2, strReg As String
         Dim tmr = AlAbrir(Of frmPre_Presupuesto)(
