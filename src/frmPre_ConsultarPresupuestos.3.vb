@@ -50,9 +50,7 @@ Partial Public Class frmPre_ConsultarPresupuestos
         If txtNombre.Text.Trim <> "" Then strFiltro &= " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''") & "%'"
         If txtFactura.Text.Trim <> "" Then strFiltro &= " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'"
         If chkFac.Checked Then strFiltro &= " AND aSfa = '1'"
-        grdDoc.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
-        davDoc.RowFilter = strFiltro
-        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
+        Filtra_Lista(grdDoc, davDoc, strFiltro)
         lblDoc.Text = davDoc.Count.ToString
         Exhibe_Cdx()
     End Sub

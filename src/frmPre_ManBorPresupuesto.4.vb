@@ -98,9 +98,7 @@ Partial Public Class frmPre_ManBorPresupuesto
         strFilNombre = If(txtNombre.Text.Trim = "", "", " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''") & "%'")
         strFilFac = If(txtFactura.Text.Trim = "", "", " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'")
         strFilSfa = If(chkFac.Checked, " AND aSfa = '1'", "")
-        grdDoc.DataSource = Nothing  ' Mono's read-only DataGrid takes no more clicks once its view goes from no rows to some.
-        davDoc.RowFilter = strFilFecha & strFilNombre & strFilFac & strFilSfa
-        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
+        Filtra_Lista(grdDoc, davDoc, strFilFecha & strFilNombre & strFilFac & strFilSfa)
         lblDoc.Text = davDoc.Count.ToString
         If davDoc.Count > 0 Then grdDoc.CurrentRowIndex = 0
     End Sub

@@ -482,7 +482,7 @@ Partial Public Class frmPre_Presupuesto
     Private Sub Leer_OrdenDeCompra()
         'Para desplegar los datos del proveedor referidos a la facturas
         ' Its own connection: Leer_Cli (through Leer_Zona) and Leer_Iva use the form's cnnBDOpe while this reader is open.
-        Dim cnnBDOpe As New SqlConnection(modstrcnnBDOpe)
+        Dim cnnBDOpe As New SqlConnection
 
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe

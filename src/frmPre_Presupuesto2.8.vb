@@ -521,7 +521,7 @@ Partial Public Class frmPre_Presupuesto2
 
     Private Sub Leer_OrdenDeCompra()
         ' Its own connection: Leer_Cli (through Leer_Zona) and Leer_Iva use the form's cnnBDOpe while this reader is open.
-        Dim cnnBDOpe As New SqlConnection(modstrcnnBDOpe)
+        Dim cnnBDOpe As New SqlConnection
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()

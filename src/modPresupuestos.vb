@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 ''' <summary>
 ''' What the three lists of saved quotes share (frmPre_ConsultarPresupuestos, frmPre_ConsultarPrespFact,
-''' frmPre_ManBorPresupuesto): the header of a quote, its lines and its totals.
+''' frmPre_ManBorPresupuesto): filtering the list, the header of a quote, its lines and its totals.
 ''' </summary>
 Module modPresupuestos
 
@@ -18,6 +18,17 @@ Module modPresupuestos
         If bolPendientes Then davLineas.RowFilter = "aSur < aCan OR aSur IS NULL"
         Return davLineas
     End Function
+
+    ''' <summary>
+    ''' Applies strFiltro to the list of quotes davDoc shown in grdDoc. Mono's read-only DataGrid takes
+    ''' no more clicks once the view it shows goes from no rows to some, so the view is unbound while it
+    ''' is filtered and bound again only when it has rows.
+    ''' </summary>
+    Public Sub Filtra_Lista(ByVal grdDoc As DataGrid, ByVal davDoc As DataView, ByVal strFiltro As String)
+        grdDoc.DataSource = Nothing
+        davDoc.RowFilter = strFiltro
+        If davDoc.Count > 0 Then grdDoc.DataSource = davDoc
+    End Sub
 
     ''' <summary>
     ''' Shows the header of quote strClave: its folio, client (key, name, address and city), date, IVA
