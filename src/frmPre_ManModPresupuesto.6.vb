@@ -312,6 +312,8 @@ Partial Public Class frmPre_ManModPresupuesto
             If Not dasCdx Is Nothing Then
                 davCdx = New DataView
                 davCdx = dasCdx.Tables("tblCdx").DefaultView
+                ' A dollar quote's lines, saved in pesos, are shown in dollars at the quote's rate.
+                If radD.Checked Then Convierte_a_Dolares(datCdx)
                 grdCdx.DataSource = davCdx
                 If Not grdCdx.CurrentRowIndex = -1 Then
                     grdCdx.CurrentRowIndex = 0

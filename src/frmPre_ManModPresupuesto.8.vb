@@ -209,7 +209,8 @@ Partial Public Class frmPre_ManModPresupuesto
     End Sub
     ''' <summary>
     ''' Builds the key from the year label followed by modClave, with no separator. The header is
-    ''' read first because it sets radD, which decides whether the lines are converted. Totals are
+    ''' read first because it sets radD, which decides whether the lines are converted. The lines
+    ''' go on the grid after any conversion, and a dollar quote's rate comes back in txtTca. Totals are
     ''' computed last, after any conversion. Any exception here is swallowed without a message.
     ''' </summary>
     Private Sub Proceso_CargarPresupuesto()
@@ -218,8 +219,9 @@ Partial Public Class frmPre_ManModPresupuesto
             Leer_Presupuesto()
             Leer_Cdx()
             If radD.Checked = True Then
-                Convierte_a_Dolares()
+                Convierte_a_Dolares(dasCdxIns.Tables("tblCdxIns"))
             End If
+            Registra_Cdx()
             Calcula_total()
         Catch ex As Exception
         End Try
@@ -462,7 +464,6 @@ Partial Public Class frmPre_ManModPresupuesto
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()
         End Try
-        Registra_Cdx()
     End Sub
     Private Sub Registra_Cdx()
         ' Shows only the quantity still pending on each line: aCan minus aSur, floored at 0. For
@@ -510,13 +511,13 @@ Partial Public Class frmPre_ManModPresupuesto
     ''' <summary>
     ''' Rewrites the loaded line rows in place, dividing each unit price by that row's aTca. For
     ''' example, aUni 200 with aTca 20 gives 10, and with aCan 3 gives aExt 30. After the loop,
-    ''' decTca holds the rate of the last row.
+    ''' decTca holds the rate of the last row, the quote's, and Tipo cambio shows it.
     ''' </summary>
-    Private Sub Convierte_a_Dolares()
-        If davCdxIns.Count > 0 Then
-            For intI = 0 To davCdxIns.Count - 1
+    Private Sub Convierte_a_Dolares(ByVal datLineas As DataTable)
+        If datLineas.Rows.Count > 0 Then
+            For intI = 0 To datLineas.Rows.Count - 1
                 Try
-                    dr1 = dasCdxIns.Tables("tblCdxIns").Rows(intI)
+                    dr1 = datLineas.Rows(intI)
                     strClaveIns = CStr(dr1("aIns"))
                     decTca = CDec(dr1("aTca"))
                     ' A rate below 1, including 0, is treated as 1, so the division can never be
@@ -532,6 +533,7 @@ Partial Public Class frmPre_ManModPresupuesto
                     MessageBox.Show(ex.Message.ToString())
                 End Try
             Next intI
+            txtTca.Text = Format(decTca, "###0.0000")
         Else
         End If
     End Sub

@@ -468,9 +468,11 @@ Partial Public Class frmPre_Presupuesto
             Leer_OrdenDeCompra()
             Leer_Cdx()
 
+            ' A dollar quote's lines turn into dollars, at the quote's own rate, before they go on the grid.
             If radD.Checked = True Then
                 Convierte_a_Dolares()
             End If
+            Registra_Cdx()
             ' Totals are computed after any dollar conversion, so they use the converted prices.
             ' Errors in this method are ignored without a message.
             Calcula_total()
@@ -622,8 +624,6 @@ Partial Public Class frmPre_Presupuesto
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()
         End Try
-
-        Registra_Cdx()
     End Sub
 
     Private Sub Registra_Cdx()
@@ -684,8 +684,8 @@ Partial Public Class frmPre_Presupuesto
     Private Sub Convierte_a_Dolares()
         'Para convertir los precios a dólares
         If davCdxIns.Count > 0 Then
-            ' This runs after Leer_Cdx has already passed these rows to Registra_Cdx. decTca is
-            ' left holding the rate of the last row.
+            ' This runs before Registra_Cdx puts these rows on the grid. decTca is left holding
+            ' the rate of the last row, the quote's, and Tipo cambio shows it.
             For intI = 0 To davCdxIns.Count - 1
                 Try
                     dr1 = dasCdxIns.Tables("tblCdxIns").Rows(intI)
@@ -705,6 +705,7 @@ Partial Public Class frmPre_Presupuesto
                     MessageBox.Show(Excepcion.Message.ToString())
                 End Try
             Next
+            txtTca.Text = Format(decTca, "###0.0000")
         End If
     End Sub
     Private Sub Actualizar_OrdenDeCompra()

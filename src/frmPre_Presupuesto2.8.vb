@@ -506,14 +506,17 @@ Partial Public Class frmPre_Presupuesto2
             strClave = modClave
 
             ' The header must load first because it sets radD. Leer_Cdx must run before
-            ' Convierte_a_Dolares because it fills davCdxIns and dasCdxIns. Calcula_total goes
-            ' last so it uses the converted amounts. Any exception in this sequence is swallowed.
+            ' Convierte_a_Dolares because it fills davCdxIns and dasCdxIns; the lines go on the grid
+            ' (Registra_Cdx) after they are in dollars, and the quote's rate comes back in txtTca.
+            ' Calcula_total goes last so it uses the converted amounts. Any exception in this
+            ' sequence is swallowed.
             Leer_OrdenDeCompra()
             Leer_Cdx()
 
             If radD.Checked Then
                 Convierte_a_Dolares()
             End If
+            Registra_Cdx()
             Calcula_total()
         Catch ex As Exception
         End Try
@@ -659,9 +662,6 @@ Partial Public Class frmPre_Presupuesto2
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()
         End Try
-        ' This call sits outside the Try, so it runs even if the Fill failed. It also reads
-        ' dasCdxIns after the Dispose in the Finally.
-        Registra_Cdx()
     End Sub
 
     Private Sub Registra_Cdx()
@@ -731,6 +731,7 @@ Partial Public Class frmPre_Presupuesto2
                     MessageBox.Show(exc.Message.ToString)
                 End Try
             Next
+            txtTca.Text = Format$(decTca, "###0.0000")
         End If
     End Sub
 

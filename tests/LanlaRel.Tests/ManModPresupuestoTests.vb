@@ -40,6 +40,25 @@ Public Class ManModPresupuestoTests
     End Sub
 
     <Fact>
+    Public Sub ManMod_PresupuestoEnDolaresCargaYSeGrabaASuTipoDeCambio()
+        Dim strClave As String = PresupuestoGrabado()
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ManModPresupuesto)(
+            Sub(f)
+                Carga(f, strClave)
+                strRes = f.lblSub.Text & "|" & f.lblTot.Text & "|" & f.txtTca.Text
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_ManModPresupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal("25.00|29.00|18.5000", strRes)
+        ' Saved again unchanged: the lines in pesos (2 x 185 + 1 x 92.50) and the quote's rate.
+        Assert.Equal(462.5D, CDec(Consulta(modstrcnnBDOpe, "SELECT SUM(OpeMpr_Can * OpeMpr_Uni) FROM OpeMpr WHERE OpeMpr_Cve = @p0", strClave)))
+        Assert.Equal(18.5D, CDec(Consulta(modstrcnnBDOpe, "SELECT OpePre_Tca FROM OpePre WHERE OpePre_Cve = @p0", strClave)))
+    End Sub
+
+    <Fact>
     Public Sub ManMod_AgregaBorraLineaCambiaElIvaYGrabaEImprime()
         Dim strClave As String = GrabaPresupuesto()
         Dim intFilas As Integer = -1

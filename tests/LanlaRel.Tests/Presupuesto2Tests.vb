@@ -45,13 +45,13 @@ Public Class Presupuesto2Tests
         Dim tmr = AlAbrir(Of frmPre_Presupuesto2)(
             Sub(f)
                 f.mnuConOrdCom.PerformClick()
-                strReg = f.lblReg.Text & "|" & Encabezado(f)
+                strReg = f.lblReg.Text & "/" & f.lblSub.Text & "/" & f.txtTca.Text & "|" & Encabezado(f)
             End Sub)
         Dim frm As New frmPre_Presupuesto2
         frm.ShowDialog()
         Termina(tmr) : Termina(tmrCon)
         Assert.Equal(strClave, modClave)
-        Assert.Equal("2|0001|OC-9|HOJA9|0|True|True", strReg)
+        Assert.Equal("2/25.00/18.5000|0001|OC-9|HOJA9|0|True|True", strReg)
         Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 

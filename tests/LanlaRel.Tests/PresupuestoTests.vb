@@ -48,12 +48,12 @@ Public MustInherit Class DatosPresupuesto
     End Function
 
     ''' <summary>A saved quote of this client, as the quote screens write one: in dollars, on credit, with agent, order
-    ''' data and IVA table, and lines of 2 x 10 and 1 x 5. Returns its key.</summary>
+    ''' data and IVA table, at 18.5, and lines of 2 x 10 and 1 x 5 dollars, saved in pesos. Returns its key.</summary>
     Protected Function PresupuestoGrabado() As String
         Dim strClave As String = modAno & CStr(New Random().Next(900000, 999999))
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpePre (OpePre_Cve, OpePre_Num, OpePre_Fec, OpePre_Tca, OpePre_Piv, OpePre_Iva, OpePre_Mon, OpePre_Tiv, OpePre_Hoj, OpePre_Ord, OpePre_Age, OpePre_Cc, OpePre_Sfa) " &
-                "VALUES (@p0, @p1, @p2, 1, 16, 4, '1', '1', 'HOJA9', 'OC-9', '0001', '1', '1')", strClave, strCli, Today)
-        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 2, 10, 0, 0, 'TORNILLO'), (@p0, @p2, 1, 5, 0, 0, 'TUERCA')", strClave, strIns1, strIns2)
+                "VALUES (@p0, @p1, @p2, 18.5, 16, 74, '1', '1', 'HOJA9', 'OC-9', '0001', '1', '1')", strClave, strCli, Today)
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeMpr (OpeMpr_Cve, OpeMpr_Ins, OpeMpr_Can, OpeMpr_Uni, OpeMpr_Sur, OpeMpr_Iva, OpeMpr_Txt) VALUES (@p0, @p1, 2, 185, 0, 0, 'TORNILLO'), (@p0, @p2, 1, 92.5, 0, 0, 'TUERCA')", strClave, strIns1, strIns2)
         Return strClave
     End Function
 
@@ -323,13 +323,13 @@ Public Class PresupuestoTests
             Sub(f)
                 Cabecera(f)
                 f.mnuConOrdCom.PerformClick()
-                strReg = f.lblReg.Text & "/" & f.lblSub.Text & "|" & Encabezado(f)
+                strReg = f.lblReg.Text & "/" & f.lblSub.Text & "/" & f.txtTca.Text & "|" & Encabezado(f)
             End Sub)
         Dim frm As New frmPre_Presupuesto
         frm.ShowDialog()
         Termina(tmr) : Termina(tmrCon)
         Assert.Equal(strClave, modClave)
-        Assert.Equal("2/25.00|0001|OC-9|HOJA9|1|True|True", strReg)
+        Assert.Equal("2/25.00/18.5000|0001|OC-9|HOJA9|1|True|True", strReg)
         Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 
