@@ -365,6 +365,7 @@ Public Class frmPre_ConsultarFacturas
                         modRep = 8
                         Dim frmImpRep6 As New frmPre_ImpReportes
                         frmImpRep6.ShowDialog()
+                        modRep = 6
 
                     Case 8
                         ' Leer_Facturas replaces davCdx with the report query. Keeping the grid's
@@ -1462,6 +1463,10 @@ Public Class frmPre_ConsultarFacturas
             cnnBDOpeCdxIns.Open()
             intMax = davCdx.Count
             Parametros_ProgressBar()
+            ' A list sorted by an amount would reorder as its rows are rewritten, so the sort is set
+            ' aside for the loop and put back after it.
+            Dim strOrden As String = davCdx.Sort
+            davCdx.Sort = ""
             For intI = 0 To davCdx.Count - 1
                 PBar1.PerformStep()
                 Try
@@ -1495,6 +1500,7 @@ Public Class frmPre_ConsultarFacturas
                     MessageBox.Show(ex.Message.ToString)
                 End Try
             Next
+            davCdx.Sort = strOrden
 
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()

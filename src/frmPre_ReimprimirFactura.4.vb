@@ -283,7 +283,10 @@ Partial Public Class frmPre_ReimprimirFactura
             Parametros_ProgressBar()
 
             ' One open connection serves every per-document SUM query. It is closed only after the
-            ' loop.
+            ' loop. A list sorted by an amount would reorder as its rows are rewritten, so the sort
+            ' is set aside for the loop and put back after it.
+            Dim strOrden As String = davDoc.Sort
+            davDoc.Sort = ""
             For intI = 0 To davDoc.Count - 1
 
                 PBar1.PerformStep()
@@ -319,6 +322,8 @@ Partial Public Class frmPre_ReimprimirFactura
                 End Try
 
             Next
+            davDoc.Sort = strOrden
+            grdDoc.Invalidate()  ' Mono's grid repaints here only the rows whose values it was told of.
 
             cnnBDOpeCdxIns.Close()
             cnnBDOpeCdxIns.Dispose()

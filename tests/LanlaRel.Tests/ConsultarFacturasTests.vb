@@ -8,7 +8,8 @@ Public Class ConsultarFacturasTests
         strCli2 = CStr(New Random().Next(10000, 99999))
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCli WHERE OpeCli_Cve = @p0", strCli2)
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve IN (@p0, @p1)", "C" & strCli & "1", "C" & strCli & "2")
-        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1, @p2)", "C" & strCli & "1", "C" & strCli & "2", "A" & strCli)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeCdx WHERE OpeCdx_Cve = @p0", "A" & strCli)
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve IN (@p0, @p1, @p2, @p3)", "C" & strCli & "1", "C" & strCli & "2", "A" & strCli, "Z" & strCli)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCli (OpeCli_Cve, OpeCli_Nom) VALUES (@p0, @p1)", strCli2, "SEGUNDO " & strCli2)
         Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Alm, OpeDoc_Age, OpeDoc_Fec, OpeDoc_Iva) VALUES " &
                 "(@p0, 'F', @p2, @p0, @p3, '001', '0001', '2026-12-03', 16), (@p1, 'F', @p4, @p1, @p5, '001', '0001', '2026-12-04', 8), (@p6, 'F', @p4, @p6, @p5, '001', '0001', '2026-12-04', 0)",
@@ -83,6 +84,53 @@ Public Class ConsultarFacturasTests
         Termina(tmr) : Termina(tmrGpo) : Termina(tmrSel)
         Assert.Equal("0|1|316.00|" & strGpo & "|007|0", strRes)
         Assert.Equal("C" & strCli & "1", strClave)
+    End Sub
+
+    ''' <summary>"Facturas por importe" (mode 6) prints its own list each time: the second print, with the cancelled
+    ''' ones ticked, holds the cancelled invoice too.</summary>
+    <Fact>
+    Public Sub PorImporte_CadaImpresionLlevaLaListaDeLaPantalla()
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeDoc (OpeDoc_Cve, OpeDoc_Tip, OpeDoc_Num, OpeDoc_Fac, OpeDoc_Nom, OpeDoc_Fec, OpeDoc_Iva) VALUES (@p0, 'Z', @p1, @p0, @p2, '2026-12-03', 0)",
+                "Z" & strCli, strCli, "CLIENTE " & strCli)
+        Dim lstClaves As New List(Of String)
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.txtNombre.Text = "CLIENTE " & strCli
+                For Each bolCanceladas As Boolean In {False, True}
+                    f.chkUpc.Checked = bolCanceladas
+                    Dim tmrRep = AlAbrir(Of frmPre_ImpReportes)(Sub(r) lstClaves.Add(String.Join(",", modDataView.Cast(Of DataRowView).Select(Function(d) d("aCve").ToString).Where(Function(s) s.Contains(strCli)).OrderBy(Function(s) s))))
+                    Pulsa(f.tbaPrincipal, 6)
+                    Termina(tmrRep)
+                Next
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuReportes.MenuItems(Array.IndexOf(frmMenu.intModos, 6)).PerformClick()
+        ' A cancelled invoice is listed whatever its name: it goes before the other tests list theirs.
+        Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve = @p0", "Z" & strCli)
+        Termina(tmr)
+        Assert.Equal(New String() {"C" & strCli & "1", "C" & strCli & "1,Z" & strCli}, lstClaves.ToArray())
+    End Sub
+
+    ''' <summary>Calcular on a list sorted by its total: the first invoice passes the second as it is recalculated.</summary>
+    <Fact>
+    Public Sub CalculaCadaFacturaDeUnaListaOrdenadaPorImporte()
+        Ejecuta(modstrcnnBDOpe, "INSERT INTO OpeCdx (OpeCdx_Cve, OpeCdx_Ins, OpeCdx_Can, OpeCdx_Uni, OpeCdx_Iva) VALUES (@p0, @p1, 1, 10, 0)", "A" & strCli, strIns1)
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ConsultarFacturas)(
+            Sub(f)
+                f.chkUpc.Checked = False
+                f.txtNombre.Text = "SEGUNDO " & strCli2
+                Dim dav As DataView = CType(f.grdCdx.DataSource, DataView)
+                dav.Sort = "aTot"
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 100 WHERE OpeCdx_Cve = @p0", "A" & strCli)
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 3 WHERE OpeCdx_Cve = @p0", "C" & strCli & "2")
+                Pulsa(f.tbaPrincipal, 8)
+                strRes = String.Join(",", dav.Cast(Of DataRowView).Select(Function(r) Format(r("aTot"), "0.00")))
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuReportes.MenuItems(Array.IndexOf(frmMenu.intModos, 6)).PerformClick()
+        Termina(tmr)
+        Assert.Equal("158.00,1000.00", strRes)
     End Sub
 
     <Fact>

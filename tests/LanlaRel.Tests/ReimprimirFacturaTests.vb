@@ -70,6 +70,26 @@ Public Class ReimprimirFacturaTests
     End Sub
 
     <Fact>
+    Public Sub ReimprimirFactura_CalculaCadaFacturaDeUnaListaOrdenadaPorImporte()
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ReimprimirFactura)(
+            Sub(f)
+                Muestra(f, 0)
+                Dim dav As DataView = CType(f.grdDoc.DataSource, DataView)
+                dav.Sort = "aSub"
+                ' The first listed invoice (350.00) passes the second (2000.00) as it is recalculated.
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 30 WHERE OpeCdx_Cve = @p0 AND OpeCdx_Can = 2", strPesos)
+                Ejecuta(modstrcnnBDOpe, "UPDATE OpeCdx SET OpeCdx_Can = 2 WHERE OpeCdx_Cve = @p0", strDolares)
+                Pulsa(f.tbaPrincipal, 6)
+                strRes = String.Join(",", dav.Cast(Of DataRowView).Select(Function(r) Format(r("aSub"), "0.00")))
+            End Sub)
+        Dim frmMenu As New frmPre_MenuPrincipal
+        frmMenu.mnuReimprimirFactura.PerformClick()
+        Termina(tmr)
+        Assert.Equal("3150.00,4000.00", strRes)
+    End Sub
+
+    <Fact>
     Public Sub ReimprimirFactura_DetalleDelPresupuestoLaAbreSinElegir()
         Dim bolElegir As Boolean = True
         Dim tmrRei = AlAbrir(Of frmPre_ReimprimirFactura)(Sub(r) bolElegir = r.tbaPrincipal.Buttons(2).Enabled)
