@@ -105,7 +105,7 @@ Public Class ConsultarFacturasTests
             End Sub)
         Dim frmMenu As New frmPre_MenuPrincipal
         frmMenu.mnuReportes.MenuItems(Array.IndexOf(frmMenu.intModos, 6)).PerformClick()
-        ' A cancelled invoice is listed whatever its name: it goes before the other tests list theirs.
+        ' A cancelled invoice is listed whatever its name, so it is deleted before other tests list their invoices.
         Ejecuta(modstrcnnBDOpe, "DELETE FROM OpeDoc WHERE OpeDoc_Cve = @p0", "Z" & strCli)
         Termina(tmr)
         Assert.Equal(New String() {"C" & strCli & "1", "C" & strCli & "1,Z" & strCli}, lstClaves.ToArray())
