@@ -208,14 +208,14 @@ Partial Public Class frmPre_ManModPresupuesto
         End Try
     End Sub
     ''' <summary>
-    ''' Builds the key from the year label followed by modClave, with no separator. The header is
+    ''' Reads the quote under the whole key that the lookup left in modClave. The header is
     ''' read first because it sets radD, which decides whether the lines are converted. The lines
     ''' go on the grid after any conversion, and a dollar quote's rate comes back in txtTca. Totals are
     ''' computed last, after any conversion. Any exception here is swallowed without a message.
     ''' </summary>
     Private Sub Proceso_CargarPresupuesto()
         Try
-            strClave = CStr(lblAno.Text) & modClave
+            strClave = modClave
             Leer_Presupuesto()
             Leer_Cdx()
             If radD.Checked = True Then

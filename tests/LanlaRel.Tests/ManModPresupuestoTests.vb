@@ -59,6 +59,27 @@ Public Class ManModPresupuestoTests
     End Sub
 
     <Fact>
+    Public Sub ManMod_ElMenuDelInsumoCargaElPresupuestoElegido()
+        Dim strPesos As String = GrabaPresupuesto()
+        Dim strDolares As String = PresupuestoGrabado()
+        Dim strRes As String = ""
+        Dim tmr = AlAbrir(Of frmPre_ManModPresupuesto)(
+            Sub(f)
+                Carga(f, strPesos)
+                Dim tmrCon = EligePresupuesto(strDolares)
+                f.mnuConOrdCom.PerformClick()
+                Termina(tmrCon)
+                strRes = f.lblReg.Text & "|" & f.radD.Checked & "|" & f.txtTca.Text
+                Pulsa(f.tbaPrincipal, 8)
+            End Sub)
+        Dim frm As New frmPre_ManModPresupuesto
+        frm.ShowDialog()
+        Termina(tmr)
+        Assert.Equal(strDolares, modClave)
+        Assert.Equal("4|True|18.5000", strRes)
+    End Sub
+
+    <Fact>
     Public Sub ManMod_AgregaBorraLineaCambiaElIvaYGrabaEImprime()
         Dim strClave As String = GrabaPresupuesto()
         Dim intFilas As Integer = -1
