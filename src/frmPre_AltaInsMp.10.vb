@@ -235,9 +235,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch Excep As Exception
             MessageBox.Show(Excep.Message.ToString)
         Finally
-            cmdSel.Dispose()
+            If Not cmdSel Is Nothing Then cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If Not darSel Is Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try
