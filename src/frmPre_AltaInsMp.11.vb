@@ -242,7 +242,7 @@ Partial Public Class frmPre_AltaInsMp
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
 
@@ -253,9 +253,10 @@ Partial Public Class frmPre_AltaInsMp
             cmdNomCta = New SqlCommand(strNomCta, cnnBDCntNomCta)
             cmdNomCta.Parameters.AddWithValue("@Clave", strCtaContab)
             ' ExecuteScalar gives Nothing when the procedure returns no row. If the call fails,
-            ' strCtaM123 keeps the value from the previous lookup.
+            ' strCtaM123 is cleared as well.
             strCtaM123 = CStr(cmdNomCta.ExecuteScalar())
         Catch ex As Exception
+            strCtaM123 = Nothing
             MessageBox.Show(ex.Message.ToString)
         Finally
             cmdNomCta.Dispose()
@@ -285,9 +286,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdCuenta.Dispose()
+            If cmdCuenta IsNot Nothing Then cmdCuenta.Dispose()
             dapCuenta.Dispose()
-            darCuenta.Close()
+            If darCuenta IsNot Nothing Then darCuenta.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -404,9 +405,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdNivInf.Dispose()
+            If cmdNivInf IsNot Nothing Then cmdNivInf.Dispose()
             dapNivInf.Dispose()
-            darNivInf.Close()
+            If darNivInf IsNot Nothing Then darNivInf.Close()
             cnnBDCnt2.Close()
             cnnBDCnt2.Dispose()
         End Try
