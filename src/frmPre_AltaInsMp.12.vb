@@ -143,8 +143,8 @@ Partial Public Class frmPre_AltaInsMp
                             Exit Sub
                         Else
                             MessageBox.Show("No existe la cuenta contable " & strCtaContab, "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            txtcc4x.Text = ""
-                            txtcc4x.Focus()
+                            txtcc3x.Text = ""
+                            txtcc3x.Focus()
                         End If
                     Else
                         MessageBox.Show("Sólo se permiten movimientos a último nivel." & Chr(13) & "La cuenta " & Chr(13) & strCtaContab & " " & strDesc & Chr(13) & "tiene subcuentas. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -355,8 +355,8 @@ Partial Public Class frmPre_AltaInsMp
     End Function
 
     Private Sub mnuConCatCtaCntVta_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuConCatCtaCntVta.Click
-        ' Any exception from the dialog or the lookups is discarded, and the fields keep whatever
-        ' was set before it.
+        ' Any exception from the dialog or the lookups is shown to the user, and the fields keep
+        ' whatever was set before it.
         Try
             Dim frmForma As New frmPre_CatCtaDesMay
             frmForma.ShowDialog()
@@ -398,6 +398,7 @@ Partial Public Class frmPre_AltaInsMp
                 End Select
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
