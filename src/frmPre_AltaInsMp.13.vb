@@ -52,9 +52,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdInsBas.Dispose()
+            If cmdInsBas IsNot Nothing Then cmdInsBas.Dispose()
             dapInsBas.Dispose()
-            darInsBas.Close()
+            If darInsBas IsNot Nothing Then darInsBas.Close()
             cnnBDOpeInsBas.Close()
             cnnBDOpeInsBas.Dispose()
         End Try
