@@ -264,93 +264,95 @@ Partial Public Class frmPre_AltaInsMp
         intMax = intKont
         Parametros_ProgressBar()
         FileOpen(1, strTxt, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
+        Try
+            intK = 0
+            ' Four connections share one connection string and stay open for the whole file. They,
+            ' and the file, are closed once the loop ends or fails.
+            cnnBDOpeUpc.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeUpc.Open()
+            cnnBDOpe.ConnectionString = modstrcnnBDOpe
+            cnnBDOpe.Open()
+            cnnBDOpeIns.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeIns.Open()
+            cnnBDOpeIva.ConnectionString = modstrcnnBDOpe
+            cnnBDOpeIva.Open()
+            bolPri = True
+            intKA = 0
+            intKM = 0
 
-        intK = 0
-        ' Four connections share one connection string and stay open for the whole file. They are
-        ' closed and disposed once the loop ends.
-        cnnBDOpeUpc.ConnectionString = modstrcnnBDOpe
-        cnnBDOpeUpc.Open()
-        cnnBDOpe.ConnectionString = modstrcnnBDOpe
-        cnnBDOpe.Open()
-        cnnBDOpeIns.ConnectionString = modstrcnnBDOpe
-        cnnBDOpeIns.Open()
-        cnnBDOpeIva.ConnectionString = modstrcnnBDOpe
-        cnnBDOpeIva.Open()
-        bolPri = True
-        intKA = 0
-        intKM = 0
+            While Not EOF(1)
+                PBar1.PerformStep()
+                strLinea = LineInput(1)
+                ' bolPri skips only the first line, which is treated as a header.
+                If bolPri = False Then
+                    ' Fields are split on commas with no quote handling. A comma inside a name shifts
+                    ' the later fields.
+                    Dim Palabras() As String = Split(strLinea, ",")
+                    Try
+                        ' A missing field throws on the index and falls back to a default: empty for
+                        ' text, 0 for the price, "0" for the tax table.
+                        strCveUpc = Palabras(0).Trim
+                    Catch ex As Exception
+                        strCveUpc = ""
+                    End Try
+                    Try
+                        strNomcUpc = Palabras(1).Trim
+                    Catch ex As Exception
+                        strNomcUpc = ""
+                    End Try
+                    Try
+                        strNomUpc = Palabras(2).Trim
+                    Catch ex As Exception
+                        strNomUpc = ""
+                    End Try
+                    ' The short name stands in when the long name is empty.
+                    If strNomUpc = "" Then strNomUpc = strNomcUpc
+                    Try
+                        ' A price that is not numeric becomes 0.
+                        decPreUpc = Palabras(3)
+                    Catch ex As Exception
+                        decPreUpc = 0
+                    End Try
+                    ' The file carries prices in thousandths. For example, 12500 becomes 12.5.
+                    decPreUpc = decPreUpc / 1000
+                    ' After scaling, a price above 99999.999 is stored as 0.
+                    If decPreUpc > 99999.999 Then decPreUpc = 0
+                    Try
+                        strTabIvaUpc = Palabras(4).Trim
+                    Catch ex As Exception
+                        strTabIvaUpc = "0"
+                    End Try
+                    ' This compares text, not numbers. A table code that sorts after "7" is reset to
+                    ' "0".
+                    If strTabIvaUpc > "7" Then strTabIvaUpc = "0"
 
-        While Not EOF(1)
-            PBar1.PerformStep()
-            strLinea = LineInput(1)
-            ' bolPri skips only the first line, which is treated as a header.
-            If bolPri = False Then
-                ' Fields are split on commas with no quote handling. A comma inside a name shifts
-                ' the later fields.
-                Dim Palabras() As String = Split(strLinea, ",")
-                Try
-                    ' A missing field throws on the index and falls back to a default: empty for
-                    ' text, 0 for the price, "0" for the tax table.
-                    strCveUpc = Palabras(0).Trim
-                Catch ex As Exception
-                    strCveUpc = ""
-                End Try
-                Try
-                    strNomcUpc = Palabras(1).Trim
-                Catch ex As Exception
-                    strNomcUpc = ""
-                End Try
-                Try
-                    strNomUpc = Palabras(2).Trim
-                Catch ex As Exception
-                    strNomUpc = ""
-                End Try
-                ' The short name stands in when the long name is empty.
-                If strNomUpc = "" Then strNomUpc = strNomcUpc
-                Try
-                    ' A price that is not numeric becomes 0.
-                    decPreUpc = Palabras(3)
-                Catch ex As Exception
-                    decPreUpc = 0
-                End Try
-                ' The file carries prices in thousandths. For example, 12500 becomes 12.5.
-                decPreUpc = decPreUpc / 1000
-                ' After scaling, a price above 99999.999 is stored as 0.
-                If decPreUpc > 99999.999 Then decPreUpc = 0
-                Try
-                    strTabIvaUpc = Palabras(4).Trim
-                Catch ex As Exception
-                    strTabIvaUpc = "0"
-                End Try
-                ' This compares text, not numbers. A table code that sorts after "7" is reset to
-                ' "0".
-                If strTabIvaUpc > "7" Then strTabIvaUpc = "0"
-
-                ' Character 109 of modVecCom marks file prices as tax-inclusive. Tax is then
-                ' removed using the rate from Leer_Iva2.
-                If Mid(modVecCom, 109, 1) = "1" Then
-                    Leer_Iva2()
-                    ' The net price is gross / (1 + rate/100). For example, 116 at a 16 rate gives
-                    ' 100, rounded to 4 decimals.
-                    decPreUpc = decPreUpc / (1 + (decPorIva / 100))
-                    decPreUpc = Math.Round(decPreUpc, 4)
+                    ' Character 109 of modVecCom marks file prices as tax-inclusive. Tax is then
+                    ' removed using the rate from Leer_Iva2.
+                    If Mid(modVecCom, 109, 1) = "1" Then
+                        Leer_Iva2()
+                        ' The net price is gross / (1 + rate/100). For example, 116 at a 16 rate gives
+                        ' 100, rounded to 4 decimals.
+                        decPreUpc = decPreUpc / (1 + (decPorIva / 100))
+                        decPreUpc = Math.Round(decPreUpc, 4)
+                    End If
+                    Proceso_grabarUPC()
+                Else
+                    bolPri = False
                 End If
-                Proceso_grabarUPC()
-            Else
-                bolPri = False
-            End If
-        End While
-        cnnBDOpeUpc.Close()
-        cnnBDOpeUpc.Dispose()
-        cnnBDOpe.Close()
-        cnnBDOpe.Dispose()
-        cnnBDOpeIns.Close()
-        cnnBDOpeIns.Dispose()
-        cnnBDOpeIva.Close()
-        cnnBDOpeIva.Dispose()
+            End While
+        Finally
+            cnnBDOpeUpc.Close()
+            cnnBDOpeUpc.Dispose()
+            cnnBDOpe.Close()
+            cnnBDOpe.Dispose()
+            cnnBDOpeIns.Close()
+            cnnBDOpeIns.Dispose()
+            cnnBDOpeIva.Close()
+            cnnBDOpeIva.Dispose()
 
-        ' The file is closed before Kill, since an open file cannot be deleted.
-        FileClose(1)
+            ' The file is closed before Kill, since an open file cannot be deleted.
+            FileClose(1)
+        End Try
         PBar1.Visible = False
         strTipo = "P"
         strActividad = "Proceso automático: Se registraron " & intKA.ToString & " altas y " & intKM.ToString & " modificaciones"
