@@ -136,7 +136,7 @@ Partial Public Class frmPre_AltaInsMp
     End Sub
 
     ''' <summary>
-    ''' Turns whatever the sale price box holds into a pre-tax amount in local currency, rewrites
+    ''' Turns a price typed into the sale price box into a pre-tax amount in local currency, rewrites
     ''' the box with thousand separators and refreshes the margin labels. Text that CDec cannot read
     ''' counts as 0.
     ''' </summary>
@@ -150,12 +150,12 @@ Partial Public Class frmPre_AltaInsMp
         ' Dollar conversion runs before tax removal, so the tax comes off the converted amount;
         ' decPvd1 keeps the figure as typed, in dollars. Example: 10.00 with modTca 20 gives
         ' 200.00, and with modDecIva 16 that becomes 200 / 1.16 = 172.41.
-        If chkDls.Checked = True Then
+        If chkDls.Checked = True And txtPreVta.Modified Then
             decPvd1 = decPreVta
             decPreVta = decPreVta * modTca
         End If
 
-        If chkIva.Checked = True Then
+        If chkIva.Checked = True And txtPreVta.Modified Then
             Try
                 decPreVta = decPreVta / (1 + (modDecIva / 100))
             Catch ex As Exception
@@ -164,6 +164,7 @@ Partial Public Class frmPre_AltaInsMp
         End If
         ' Calcular_Utilidad reads this grouped text, such as "1,234.50", back with CDec.
         txtPreVta.Text = Format(decPreVta, "#,##0.00")
+        txtPreVta.Modified = False
         Calcular_Utilidad()
     End Sub
 
