@@ -377,11 +377,14 @@ Partial Public Class frmPre_AltaInsMp
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
+        Dim ctlGpo As Control = txtGpo
+        If modAc = 1 Then ctlGpo = txtGpoIng
+        If modAc = 2 Then ctlGpo = txtGpoCom
         If bolExisteGpo = False Then
             Beep()
-            ErrorProv.SetError(txtGpo, MsgErr(6))
+            ErrorProv.SetError(ctlGpo, MsgErr(6))
         Else
-            ErrorProv.SetError(txtGpo, "")
+            ErrorProv.SetError(ctlGpo, "")
         End If
     End Sub
 
