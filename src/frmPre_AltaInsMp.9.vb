@@ -27,9 +27,9 @@ Partial Public Class frmPre_AltaInsMp
             strError = errver.Message
             MessageBox.Show(strError.ToString)
         Finally
-            cmdIesp.Dispose()
+            If cmdIesp IsNot Nothing Then cmdIesp.Dispose()
             dapIesp.Dispose()
-            darIesp.Close()
+            If darIesp IsNot Nothing Then darIesp.Close()
             cnnBDOpeIesp.Close()
             cnnBDOpeIesp.Dispose()
         End Try
@@ -65,7 +65,7 @@ Partial Public Class frmPre_AltaInsMp
         Finally
             cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
         End Try
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class frmPre_AltaInsMp
             txtUpc.Text = strClave
         End If
 
-        txtGpo.Text = StrDup(3 - Len(txtGpo.Text), "0") & txtGpo.Text.Trim
+        txtGpo.Text = StrDup(3 - Len(txtGpo.Text.Trim), "0") & txtGpo.Text.Trim
         Asigna_Valores()
         If modTca = 0 Then modTca = 1
 
