@@ -79,7 +79,7 @@ Public Class frmPre_ConsultarPedimentos
                     Registra_seguridad()
 
                 Catch ex As Exception
-
+                    MessageBox.Show("Error al imprimir reporte: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
         End Select
     End Sub
