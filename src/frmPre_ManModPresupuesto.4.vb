@@ -251,6 +251,7 @@ Partial Public Class frmPre_ManModPresupuesto
                                 End If
                                 intKont = intKont + 1
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message.ToString(), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                         Next
                         PBar1.Visible = False
@@ -263,7 +264,7 @@ Partial Public Class frmPre_ManModPresupuesto
                         Registra_seguridad()
                         Exhibe_Docs()
                         ' Button 4 stays enabled only while the list has quotes.
-                        tbaPrincipal.Buttons(6).Enabled = True
+                        tbaPrincipal.Buttons(4).Enabled = True
                         If davDoc.Count <= 0 Then
                             tbaPrincipal.Buttons(4).Enabled = False
                         End If
