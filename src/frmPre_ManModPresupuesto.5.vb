@@ -595,12 +595,14 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             decUni = Decimal.Zero
         End Try
-        If chkDls.Checked = True Then
-            decUni = decUni * modTca
+        If bolNuevoCdx = True Then
+            If chkDls.Checked = True Then
+                decUni = decUni * modTca
+            End If
+            ' Order matters: convert to pesos first, then apply the discount. For example, 10 dollars
+            ' at a rate of 20 gives 200, and 10% off gives 180.
+            decUni = decUni * (1 - (decDsc / 100))
         End If
-        ' Order matters: convert to pesos first, then apply the discount. For example, 10 dollars
-        ' at a rate of 20 gives 200, and 10% off gives 180.
-        decUni = decUni * (1 - (decDsc / 100))
         ' The box now shows the converted, discounted price that is stored on the line.
         txtUni.Text = Format(decUni, "#,##0.0000").ToString
         decExt = decCan * decUni
