@@ -10,6 +10,8 @@ Imports dllActualizaSSKey.clsLicencias
 Partial Public Class frmPre_ManModPresupuesto
     Inherits System.Windows.Forms.Form
 
+    Private bolFalloDatos As Boolean
+
     Private Sub Grabar_Doc()
         Select Case cmbTip.SelectedIndex
 
@@ -146,6 +148,7 @@ Partial Public Class frmPre_ManModPresupuesto
                 dapCompras.UpdateCommand = New SqlCommand(strCompras, cnnBDOpe)
                 strDatos = strCompras
                 Actualiza_datos()
+                If bolFalloDatos Then Exit Sub
                 strTipo = "M"
                 strActividad = "Modificacion: Presupuesto " & txtFac.Text.Trim & ", " _
                             & dtpFec.Value.ToShortDateString & ", " & txtAlm.Text & "  " _
@@ -198,7 +201,7 @@ Partial Public Class frmPre_ManModPresupuesto
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         Leer_Costo_PorIva()
@@ -218,7 +221,7 @@ Partial Public Class frmPre_ManModPresupuesto
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         dr1("aUni") = dr1("aUni") * decTca
@@ -275,6 +278,7 @@ Partial Public Class frmPre_ManModPresupuesto
     End Sub
 
     Private Sub Actualiza_datos()
+        bolFalloDatos = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
@@ -282,6 +286,7 @@ Partial Public Class frmPre_ManModPresupuesto
             cmdDatos.ExecuteNonQuery()
         Catch ex As Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            bolFalloDatos = True
         Finally
             cmdDatos.Dispose()
             cnnBDOpe.Close()
@@ -537,7 +542,7 @@ Partial Public Class frmPre_ManModPresupuesto
         Finally
             cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
