@@ -118,6 +118,7 @@ Partial Public Class frmPre_ManModPresupuesto
     ''' </summary>
     Private Sub Leer_Costo_PorIva()
         Try
+            decPorIva = 0
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
 
@@ -173,18 +174,19 @@ Partial Public Class frmPre_ManModPresupuesto
                     Try
                         lblAlm.Text = darAlm.GetString(1).Trim
                     Catch ex As Exception
+                        lblAlm.Text = ""
                     End Try
 
                     Try
                         strCtaAlm = darAlm.GetString(2).Trim
                     Catch ex As Exception
-
+                        strCtaAlm = ""
                     End Try
 
                     Try
                         strNomAlm = darAlm.GetString(3).Trim
                     Catch ex As Exception
-
+                        strNomAlm = ""
                     End Try
                     bolExisteAlm = True
 
@@ -220,7 +222,8 @@ Partial Public Class frmPre_ManModPresupuesto
                         decPiv = darIva.GetDecimal(1)
                         lblIva.Text = Format(decPiv, "###0.0000")
                     Catch ex As Exception
-
+                        decPiv = 0
+                        lblIva.Text = ""
                     End Try
 
                     bolExisteIva = True
@@ -297,7 +300,7 @@ Partial Public Class frmPre_ManModPresupuesto
                     Try
                         lblCli.Text = darProveedores.GetString(2).Trim
                     Catch ex As Exception
-                        txtCli.Text = ""
+                        lblCli.Text = ""
                     End Try
                     Try
                         lblDom.Text = darProveedores.GetString(3).Trim
@@ -392,6 +395,8 @@ Partial Public Class frmPre_ManModPresupuesto
     Private Sub Leer_Ciudad()
         Try
             bolExisteCiu = False
+            lblCiu.Text = ""
+            strEdo = ""
             cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCiu.Open()
             strCiudades = "SELECT * FROM OpeCiu WHERE OpeCiu_Cve = @Cve"
