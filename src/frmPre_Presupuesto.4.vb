@@ -75,7 +75,7 @@ Partial Public Class frmPre_Presupuesto
                 End If
                 Call Proceso_Grabar()
                 Call Finalizar_grabar()
-                txtIva.Text = "" : txtAnt.Text = "'"
+                txtIva.Text = "" : txtAnt.Text = ""
                 ErrorProv.SetError(txtAlm, "")
                 ErrorProv.SetError(txtCli, "")
                 Inicializar_Totales()
