@@ -605,9 +605,9 @@ Partial Public Class frmPre_Presupuesto
     End Sub
 
     ''' <summary>
-    ''' Builds the row price from the text: the parsed value, times modTca when chkDls is checked,
-    ''' then less the percentage discount decDsc. The result is written back to txtUni, so the field
-    ''' then holds the converted, discounted price.
+    ''' Builds the row price from the text: for a new row, the parsed value, times modTca when chkDls
+    ''' is checked, then less the percentage discount decDsc; an edited row keeps the parsed value.
+    ''' The result is written back to txtUni, so the field then holds the converted, discounted price.
     ''' </summary>
     Private Sub Proceso_Registrar()
         Try
@@ -617,12 +617,12 @@ Partial Public Class frmPre_Presupuesto
         End Try
 
         'Convierte a pesos si lo requiere
-        If chkDls.Checked = True Then
+        If chkDls.Checked = True And bolNuevoCdx = True Then
             decUni = decUni * modTca
         End If
 
         'Calcula el subtotal del renglón.
-        decUni = decUni * (1 - (decDsc / 100))
+        If bolNuevoCdx = True Then decUni = decUni * (1 - (decDsc / 100))
         txtUni.Text = Format(decUni, "#,##0.0000").ToString
         ' Worked example: 100.0000 typed in dollars, modTca 20 and decDsc 10 give 100 × 20 × 0.90
         ' = 1,800.0000; with decCan 3 the row subtotal is 5,400.
