@@ -4,6 +4,7 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmPre_Presupuesto
     Inherits System.Windows.Forms.Form
 #Region "Declaraciones"
+    Private bolFalloDatos As Boolean
 #End Region
 #Region "Reporte"
 #End Region
@@ -82,10 +83,12 @@ Partial Public Class frmPre_Presupuesto
           End If
           'Incrementa el folio de la base de datos
           '
-          If bolImp = False Then
+          If bolExisteDoc = True Then
+                strClave = modAno & txtFac.Text.Trim
+          ElseIf bolImp = False Then
                 ' strIncFolio must be set before Genera_folioOpe, because that call uses it to
-                ' pick which folio to increment. Every save takes a new folio and overwrites the
-                ' number shown in txtFac.
+                ' pick which folio to increment. Every new document takes a new folio and
+                ' overwrites the number shown in txtFac.
                 strIncFolio = "EXEC dbo.sp_FolioPre "
                 Genera_folioOpe()
                 ' The key is modAno followed by the folio padded to six digits (folio 42 gives
@@ -224,6 +227,7 @@ Partial Public Class frmPre_Presupuesto
                     ' call.
                     strDatos = strCompras
                     Actualiza_datos()
+                    If bolFalloDatos Then Exit Sub
                     ' strTipo and strActividad must be set before Registra_seguridad writes the
                     ' audit entry.
                     strTipo = "M"
@@ -261,6 +265,7 @@ Partial Public Class frmPre_Presupuesto
                     dapCompras.InsertCommand = New SqlCommand(strCompras, cnnBDOpe)
                     strDatos = strCompras
                     Actualiza_datos()
+                    If bolFalloDatos Then Exit Sub
                     '
                     If bolImp = True Then
                         ' Saves through the alternate folio are logged with this separate wording.
@@ -282,8 +287,8 @@ Partial Public Class frmPre_Presupuesto
           Finally
                 dapCompras.Dispose()
           End Try
-          ' The detail lines are saved even when the header save failed, because both Catch blocks
-          ' only show a message.
+          ' The detail lines are skipped when the header statement fails, but the Catch above only
+          ' shows a message, so other errors still reach this call.
           Grabar_Cdx()
     End Sub
     Private Sub Grabar_Cdx()
@@ -367,6 +372,7 @@ Partial Public Class frmPre_Presupuesto
         End If
     End Sub
     Private Sub Actualiza_datos()
+        bolFalloDatos = False
         Try
             ' The connection is disposed in Finally, so the string is assigned again before every
             ' Open.
@@ -375,6 +381,7 @@ Partial Public Class frmPre_Presupuesto
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
         Catch eAcDa As Exception
+            bolFalloDatos = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, _
             "Error", _
             MessageBoxButtons.OK, MessageBoxIcon.Error)
