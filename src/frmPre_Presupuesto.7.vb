@@ -26,10 +26,10 @@ Partial Public Class frmPre_Presupuesto
             MessageBox.Show(ex.Message.ToString)
         Finally
             ' These steps run even when Open or ExecuteReader failed, so the reader and command
-            ' must already exist from an earlier call.
-            cmdDoc.Dispose()
+            ' may not exist yet on the first call.
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -191,17 +191,20 @@ Partial Public Class frmPre_Presupuesto
             If darAlm.HasRows Then
                 If darAlm.Read Then
                     Try
-                        ' A null column is skipped and leaves the previous value in that field.
+                        ' A null column leaves that field empty.
                         lblAlm.Text = darAlm.GetString(1).Trim
                     Catch ex As Exception
+                        lblAlm.Text = ""
                     End Try
                     Try
                         strCtaAlm = darAlm.GetString(2).Trim
                     Catch ex As Exception
+                        strCtaAlm = ""
                     End Try
                     Try
                         strNomAlm = darAlm.GetString(3).Trim
                     Catch ex As Exception
+                        strNomAlm = ""
                     End Try
                     ' The warehouse counts as found even when its name or account columns are
                     ' null.
@@ -236,6 +239,8 @@ Partial Public Class frmPre_Presupuesto
                         ' This rate is what Calcula_total applies when per-item tax is off.
                         lblIva.Text = Format(decPiv, "###0.0000")
                     Catch ex As Exception
+                        decPiv = 0
+                        lblIva.Text = ""
                     End Try
                     bolExisteIva = True
                 End If
@@ -252,6 +257,7 @@ Partial Public Class frmPre_Presupuesto
     End Sub
     Private Sub Leer_PorIva()
         Try
+            decPorIva = 0
             cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
             cnnBDOpePorIva.Open()
             strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = @OpeIva_Clave"
@@ -304,7 +310,7 @@ Partial Public Class frmPre_Presupuesto
                     Try
                         lblCli.Text = darProveedores.GetString(2).Trim
                     Catch ex As Exception
-                        txtCli.Text = ""
+                        lblCli.Text = ""
                     End Try
 
                     strNomCli = lblCli.Text
@@ -330,6 +336,8 @@ Partial Public Class frmPre_Presupuesto
                     End Try
                     ' Leer_Ciudad uses cnnBDOpeCiu for the same reason: the client reader on
                     ' cnnBDOpeCli stays open until the Finally block.
+                    lblCiu.Text = ""
+                    strEdo = ""
                     Leer_Ciudad()
                     ' The city label becomes "city, state" and is copied into modCiu for the
                     ' printed document.
@@ -363,7 +371,7 @@ Partial Public Class frmPre_Presupuesto
                     Try
                         strCtaCli = darProveedores.GetString(16).Trim
                     Catch ex As Exception
-                        strCiu = ""
+                        strCtaCli = ""
                     End Try
 
                     Try
@@ -478,8 +486,7 @@ Partial Public Class frmPre_Presupuesto
             If intI < intReg Then grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdx.Count.ToString
-        ' With no rows, only the row count is refreshed, and the totals labels keep whatever they
-        ' showed before.
+        ' With no rows, the totals labels are reset to zero and the grid position is left alone.
         If davCdx.Count > 0 Then
             lblSub.Text = Format(decTotSub, "#,##0.00").ToString
             txtIva.Text = Format(decTotIva, "#,##0.00").ToString
@@ -503,6 +510,13 @@ Partial Public Class frmPre_Presupuesto
                 lblDls.Text = ""
                 lblDls.Visible = False
             End If
+        Else
+            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+            txtIva.Text = Format(decTotIva, "#,##0.00").ToString
+            decTotTot = 0
+            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
+            decSal = decTotTot - decAnt
+            lblSal.Text = Format(decSal, "#,##0.00").ToString
         End If
     End Sub
     Private Sub Calcula_TotalExt()
