@@ -31,9 +31,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If Not cmdDoc Is Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If Not darDoc Is Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -75,9 +75,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If Not cmdFol Is Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If Not darFol Is Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -219,6 +219,7 @@ Partial Public Class frmPre_Presupuesto
         '****************************************************************
         '**** Lectura del inventario físico inicial.
         '****************************************************************
+        dasIni = New DataSet
         Try
             'Conexión con la base de datos de forma dinámica.
             cnnBDOpeIni.ConnectionString = modstrcnnBDOpe
