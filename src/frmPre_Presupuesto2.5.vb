@@ -588,14 +588,16 @@ Partial Public Class frmPre_Presupuesto2
         Catch ex As Exception
             decUni = 0
         End Try
-        If chkDls.Checked = True Then
+        If chkDls.Checked = True And bolNuevoCdx = True Then
             decUni = decUni * modTca
         End If
         ' The discount is applied after the dollar conversion, and the discounted price is written
         ' back to txtUni. For example, 5.00 in dollars at modTca 20 with a 10% discount gives 100
         ' and then 90.0000. decDsc stays set on the form, so every later line gets the same
         ' discount until txtDsc is changed.
-        decUni = decUni * (1 - (decDsc / 100))
+        If bolNuevoCdx = True Then
+            decUni = decUni * (1 - (decDsc / 100))
+        End If
         txtUni.Text = Format(decUni, "#,##0.0000").ToString
         decExt = decCan * decUni
         Registra_EnGrid()
