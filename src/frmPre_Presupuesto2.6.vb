@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Partial Public Class frmPre_Presupuesto2
     Inherits System.Windows.Forms.Form
+    Private bolFalloDatos As Boolean
     Private Sub Grabar_Doc()
         Select Case cmbTip.SelectedIndex
             Case 0
@@ -57,6 +58,7 @@ Partial Public Class frmPre_Presupuesto2
             txtTabIva.Text = Mid(modVecFac, 2, 1)
             txtTabIva.Text = "0"
         End If
+        If bolExisteDoc = False Then
         If bolImp = False Then
             strIncFolio = "EXEC dbo.sp_FolioPre "
             Genera_folioOpe()
@@ -70,6 +72,7 @@ Partial Public Class frmPre_Presupuesto2
             strFolio = "1" & StrDup(5 - Len(intFolio.ToString), "0") & intFolio.ToString
             mFolio = strFolio
             txtFac.Text = strFolio
+        End If
         End If
         If radCon.Checked = True Then
             strCc = "0"
@@ -126,6 +129,7 @@ Partial Public Class frmPre_Presupuesto2
                 dapCompras.UpdateCommand = New SqlCommand(strCompras, cnnBDOpe)
                 strDatos = strCompras
                 Actualiza_datos()
+                If bolFalloDatos Then Exit Sub
 
                 strTipo = "M"
                 strActividad = "Modificacion: Presupuesto " _
@@ -166,6 +170,7 @@ Partial Public Class frmPre_Presupuesto2
                 dapCompras.InsertCommand = New SqlCommand(strCompras, cnnBDOpe)
                 strDatos = strCompras
                 Actualiza_datos()
+                If bolFalloDatos Then Exit Sub
                 If bolImp = True Then
                     strActividad = "Alta No registrada: Presupuesto " _
                              & (txtFac.Text.Trim) & ", " _
@@ -254,12 +259,14 @@ Partial Public Class frmPre_Presupuesto2
         End Try
     End Sub
     Private Sub Actualiza_datos()
+        bolFalloDatos = False
         Try
             cnnBDOpe.ConnectionString = modstrcnnBDOpe
             cnnBDOpe.Open()
             cmdDatos = New SqlCommand(strDatos, cnnBDOpe)
             cmdDatos.ExecuteNonQuery()
         Catch exc As Exception
+            bolFalloDatos = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number() & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             cmdDatos.Dispose()
@@ -461,9 +468,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
