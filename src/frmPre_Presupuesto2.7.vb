@@ -287,7 +287,7 @@ Partial Public Class frmPre_Presupuesto2
                     Try
                         lblCli.Text = darProveedores.GetString(2).Trim
                     Catch ex As Exception
-                        txtCli.Text = ""
+                        lblCli.Text = ""
                     End Try
                     strNomCli = lblCli.Text
                     Try
@@ -382,6 +382,8 @@ Partial Public Class frmPre_Presupuesto2
     Private Sub Leer_Ciudad()
         Try
             bolExisteCiu = False
+            lblCiu.Text = ""
+            strEdo = ""
             cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCiu.Open()
             strCiudades = "SELECT * FROM OpeCiu WHERE OpeCiu_Cve = " & PreparaStr(strCiu)
