@@ -5,7 +5,7 @@ Partial Public Class frmPre_Presupuesto2
 
     Private Sub Actualizar_OrdenDeCompra()
         For intJ = 0 To davCdx.Count - 1
-            dr3 = dasCdx.Tables("tblCdx").Rows(intJ)
+            dr3 = davCdx(intJ).Row
             strClaveIns = CStr(dr3("aIns"))
             Try
                 decCan = CDec(dr3("aCan"))
@@ -59,9 +59,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
