@@ -207,6 +207,7 @@ Partial Public Class frmPre_ReimprimirFactura
                     Try
                         ' A row whose aIns cannot be read as text keeps its current aCto.
                         strClaveIns = CType(dr1.Item("aIns"), String)
+                        decCto = CDec(0)
                         Leer_Costo_PorIva()
                         dr1.Item("aCto") = decCto
                     Catch exc As System.Exception ' La clave del costo no fué encontrada.
@@ -410,12 +411,13 @@ Partial Public Class frmPre_ReimprimirFactura
     End Sub
     Private Sub Leer_PorIva()
         ' Lee el porcentaje de IVA del insumo.
+        Dim cnnPorIva As New SqlConnection
         Try
-            cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
-            cnnBDOpePorIva.Open()
+            cnnPorIva.ConnectionString = modstrcnnBDOpe
+            cnnPorIva.Open()
             strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(strTabIva)
-            cmdPorIva = New SqlCommand(strPorIva, cnnBDOpePorIva)
-            dapPorIva.SelectCommand = New SqlCommand(strPorIva, cnnBDOpePorIva)
+            cmdPorIva = New SqlCommand(strPorIva, cnnPorIva)
+            dapPorIva.SelectCommand = New SqlCommand(strPorIva, cnnPorIva)
             darPorIva = cmdPorIva.ExecuteReader()
             If darPorIva.HasRows Then
                 If darPorIva.Read Then
@@ -433,8 +435,8 @@ Partial Public Class frmPre_ReimprimirFactura
             cmdPorIva.Dispose()
             dapPorIva.Dispose()
             darPorIva.Close()
-            cnnBDOpePorIva.Close()
-            cnnBDOpePorIva.Dispose()
+            cnnPorIva.Close()
+            cnnPorIva.Dispose()
         End Try
     End Sub
     Private Sub Leer_Prv()
