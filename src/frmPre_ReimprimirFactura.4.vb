@@ -54,7 +54,11 @@ Partial Public Class frmPre_ReimprimirFactura
                         cmbTip.Text = ""
                     End Try
 
-                    lblPrv.Text = darDoc.GetString(5) 'SÍ FUNCIONA
+                    Try
+                        lblPrv.Text = darDoc.GetString(5) 'SÍ FUNCIONA
+                    Catch ex As Exception
+                        lblPrv.Text = ""
+                    End Try
 
                     Try
                         txtPrv.Text = darDoc.GetString(3).Trim
@@ -183,9 +187,13 @@ Partial Public Class frmPre_ReimprimirFactura
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString) ' cnnBDOpe
         Finally
-            cmdDoc.Dispose()
+            If Not cmdDoc Is Nothing Then
+                cmdDoc.Dispose()
+            End If
             dapDoc.Dispose()
-            darDoc.Close()
+            If Not darDoc Is Nothing Then
+                darDoc.Close()
+            End If
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -388,7 +396,7 @@ Partial Public Class frmPre_ReimprimirFactura
                 lblTit.Text = ""
         End Select
 
-        strFilNombre = "(aNom LIKE " + PreparaStr(txtNombre.Text + "*") + ")"
+        strFilNombre = "(aNom LIKE " + PreparaStr(txtNombre.Text.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "*") + ")"
         ' This is always added. With an empty box it becomes LIKE '*', which matches any number.
         strFilFac = "(aFac LIKE " + PreparaStr(txtFactura.Text + "*") + ")"
         ' Index 0 is invoices (F), 1 is sales notes (K), and 2 skips the type filter entirely.
@@ -575,6 +583,10 @@ Partial Public Class frmPre_ReimprimirFactura
             decTotTot = Math.Round(decTotTot, 2)
             lblTot.Text = Format(decTotTot, "#,##0.00").ToString
             grdCdx.CurrentRowIndex = intReg - 1
+        Else
+            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+            decTotTot = Math.Round(decTotSub + decTotIva, 2)
+            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
         End If
 
         'IMPORTE TOTAL EN TEXTO
