@@ -156,8 +156,8 @@ Partial Public Class frmPre_AltaInsMp
                     If bolExisteNivInf = False Then
                         If bolExisteCnt = False Then
                             MessageBox.Show("No existe la cuenta contable " & strCtaContab, "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Stop)
-                            txtCc4.Text = ""
-                            txtCc4.Focus()
+                            txtCc3.Text = ""
+                            txtCc3.Focus()
                         End If
                     Else
                         MessageBox.Show("Sólo se permiten movimientos a último nivel." & Chr(13) & "La cuenta " & Chr(13) & strCtaContab & " " & strDesc & Chr(13) & "tiene subcuentas. ", "Cuenta contable no autorizada", MessageBoxButtons.OK, MessageBoxIcon.Stop)
