@@ -214,9 +214,9 @@ Partial Public Class frmPre_AltaInsMp
 			' Any lookup error only shows a message, and strDesc keeps the "" it was reset to.
 			MessageBox.Show(ex.Message.ToString)
 		Finally
-			cmdSel.Dispose()
+			If cmdSel IsNot Nothing Then cmdSel.Dispose()
 			dapSel.Dispose()
-			darSel.Close()
+			If darSel IsNot Nothing Then darSel.Close()
 			cnnBDOpe.Close()
 			cnnBDOpe.Dispose()
 		End Try

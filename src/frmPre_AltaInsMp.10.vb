@@ -17,7 +17,7 @@ Partial Public Class frmPre_AltaInsMp
         Catch Excep As Exception
             MessageBox.Show(Excep.Message.ToString, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

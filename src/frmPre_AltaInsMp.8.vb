@@ -192,9 +192,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -296,9 +296,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdUpc.Dispose()
+            If cmdUpc IsNot Nothing Then cmdUpc.Dispose()
             dapUpc.Dispose()
-            darUpc.Close()
+            If darUpc IsNot Nothing Then darUpc.Close()
             cnnBDOpeUpc.Close()
             cnnBDOpeUpc.Dispose()
         End Try
@@ -322,9 +322,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdCdx.Dispose()
+            If cmdCdx IsNot Nothing Then cmdCdx.Dispose()
             dapCdx.Dispose()
-            darCdx.Close()
+            If darCdx IsNot Nothing Then darCdx.Close()
             cnnBDOpeCdx.Close()
             cnnBDOpeCdx.Dispose()
         End Try
@@ -371,9 +371,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpeGpo.Close()
             cnnBDOpeGpo.Dispose()
         End Try
@@ -413,9 +413,9 @@ Partial Public Class frmPre_AltaInsMp
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIva.Dispose()
+            If cmdIva IsNot Nothing Then cmdIva.Dispose()
             dapIva.Dispose()
-            darIva.Close()
+            If darIva IsNot Nothing Then darIva.Close()
             cnnBDOpeIva.Close()
             cnnBDOpeIva.Dispose()
         End Try

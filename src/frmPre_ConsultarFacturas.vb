@@ -1341,9 +1341,9 @@ Public Class frmPre_ConsultarFacturas
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -1374,9 +1374,9 @@ Public Class frmPre_ConsultarFacturas
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdSel.Dispose()
+            If cmdSel IsNot Nothing Then cmdSel.Dispose()
             dapSel.Dispose()
-            darSel.Close()
+            If darSel IsNot Nothing Then darSel.Close()
             cnnBDOpeSel.Close()
             cnnBDOpeSel.Dispose()
         End Try

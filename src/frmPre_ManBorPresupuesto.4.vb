@@ -52,7 +52,7 @@ Partial Public Class frmPre_ManBorPresupuesto
         Catch exc As System.Exception
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
         End Try
     End Sub

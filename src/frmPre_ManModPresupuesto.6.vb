@@ -288,7 +288,7 @@ Partial Public Class frmPre_ManModPresupuesto
             MessageBox.Show("Error al actualizar datos:" & Err.Number & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             bolFalloDatos = True
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -540,7 +540,7 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
             If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()

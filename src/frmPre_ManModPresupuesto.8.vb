@@ -129,9 +129,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
@@ -202,7 +202,7 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdFolio.Dispose()
+            If cmdFolio IsNot Nothing Then cmdFolio.Dispose()
             cnnBDCntfolio.Close()
             cnnBDCntfolio.Dispose()
         End Try
@@ -365,9 +365,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -430,9 +430,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdZon.Dispose()
+            If cmdZon IsNot Nothing Then cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
             cnnBDOpeZon.Close()
             cnnBDOpeZon.Dispose()
         End Try

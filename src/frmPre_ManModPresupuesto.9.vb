@@ -32,9 +32,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString())
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpeDoc.Close()
             cnnBDOpeDoc.Dispose()
         End Try
@@ -67,9 +67,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If cmdFol IsNot Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If darFol IsNot Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -126,9 +126,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -164,9 +164,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdSerie.Dispose()
+            If cmdSerie IsNot Nothing Then cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDPolSerie.Close()
             cnnBDPolSerie.Dispose()
         End Try
@@ -207,9 +207,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdPed.Dispose()
+            If cmdPed IsNot Nothing Then cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If darPed IsNot Nothing Then darPed.Close()
             cnnBDOpePed.Close()
             cnnBDOpePed.Dispose()
         End Try
@@ -410,9 +410,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -497,9 +497,9 @@ Partial Public Class frmPre_ManModPresupuesto
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

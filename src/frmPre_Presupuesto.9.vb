@@ -147,9 +147,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -435,9 +435,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -532,9 +532,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdIns.Dispose()
+            If cmdIns IsNot Nothing Then cmdIns.Dispose()
             dapIns.Dispose()
-            darIns.Close()
+            If darIns IsNot Nothing Then darIns.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -637,9 +637,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdSerie.Dispose()
+            If cmdSerie IsNot Nothing Then cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDPolSerie.Close()
             cnnBDPolSerie.Dispose()
         End Try
@@ -686,9 +686,9 @@ Partial Public Class frmPre_Presupuesto
         Catch eXep As Exception
             MessageBox.Show(eXep.Message.ToString)
         Finally
-            cmdPed.Dispose()
+            If cmdPed IsNot Nothing Then cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If darPed IsNot Nothing Then darPed.Close()
             cnnBDOpePed.Close()
             cnnBDOpePed.Dispose()
         End Try

@@ -95,9 +95,9 @@ Partial Public Class frmPre_Presupuesto2
 
         Finally
             'Cerrar el datareader.
-            cmdPed.Dispose()
+            If cmdPed IsNot Nothing Then cmdPed.Dispose()
             dapPed.Dispose()
-            darPed.Close()
+            If darPed IsNot Nothing Then darPed.Close()
             cnnBDOpePed.Close()
             cnnBDOpePed.Dispose()
 

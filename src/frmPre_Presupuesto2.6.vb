@@ -269,7 +269,7 @@ Partial Public Class frmPre_Presupuesto2
             bolFalloDatos = True
             MessageBox.Show("Error al actualizar datos:" & Err.Number() & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdDatos.Dispose()
+            If cmdDatos IsNot Nothing Then cmdDatos.Dispose()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

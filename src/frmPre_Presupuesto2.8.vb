@@ -381,9 +381,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdZon.Dispose()
+            If cmdZon IsNot Nothing Then cmdZon.Dispose()
             dapZon.Dispose()
-            darZon.Close()
+            If darZon IsNot Nothing Then darZon.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -413,9 +413,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdAge.Dispose()
+            If cmdAge IsNot Nothing Then cmdAge.Dispose()
             dapAge.Dispose()
-            darAge.Close()
+            If darAge IsNot Nothing Then darAge.Close()
             cnnBDOpeAge.Close()
             cnnBDOpeAge.Dispose()
         End Try
@@ -496,7 +496,7 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdFolio.Dispose()
+            If cmdFolio IsNot Nothing Then cmdFolio.Dispose()
             cnnBDCntfolio.Close()
             cnnBDCntfolio.Dispose()
         End Try
@@ -627,9 +627,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdDoc.Dispose()
+            If cmdDoc IsNot Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            darDoc.Close()
+            If darDoc IsNot Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try

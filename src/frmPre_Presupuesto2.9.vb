@@ -92,9 +92,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdFol.Dispose()
+            If cmdFol IsNot Nothing Then cmdFol.Dispose()
             dapFol.Dispose()
-            darFol.Close()
+            If darFol IsNot Nothing Then darFol.Close()
             cnnBDOpeFol.Close()
             cnnBDOpeFol.Dispose()
         End Try
@@ -145,9 +145,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-            cmdCnt.Dispose()
+            If cmdCnt IsNot Nothing Then cmdCnt.Dispose()
             dapCnt.Dispose()
-            darCnt.Close()
+            If darCnt IsNot Nothing Then darCnt.Close()
             cnnBDCnt.Close()
             cnnBDCnt.Dispose()
         End Try
@@ -356,9 +356,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdGpo.Dispose()
+            If cmdGpo IsNot Nothing Then cmdGpo.Dispose()
             dapGpo.Dispose()
-            darGpo.Close()
+            If darGpo IsNot Nothing Then darGpo.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -518,9 +518,9 @@ Partial Public Class frmPre_Presupuesto2
         Catch exc As Exception
             MessageBox.Show(exc.Message.ToString)
         Finally
-            cmdSerie.Dispose()
+            If cmdSerie IsNot Nothing Then cmdSerie.Dispose()
             dapSerie.Dispose()
-            darSerie.Close()
+            If darSerie IsNot Nothing Then darSerie.Close()
             cnnBDPolSerie.Close()
             cnnBDPolSerie.Dispose()
         End Try

@@ -192,7 +192,7 @@ Partial Public Class frmPre_ReimprimirFactura
             End If
             dapDoc.Dispose()
             If Not darDoc Is Nothing Then
-                darDoc.Close()
+                If darDoc IsNot Nothing Then darDoc.Close()
             End If
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
