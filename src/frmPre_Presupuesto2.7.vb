@@ -157,7 +157,7 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
 
     ''' <summary>
-    ''' If one of the name or account columns cannot be read, it keeps its previous value.
+    ''' If one of the name or account columns cannot be read, it is left empty.
     ''' bolExisteAlm is True only when a row was read.
     ''' </summary>
     Private Sub Leer_Almacen()
@@ -174,17 +174,17 @@ Partial Public Class frmPre_Presupuesto2
                     Try
                         lblAlm.Text = darAlm.GetString(1).Trim
                     Catch ex As Exception
-
+                        lblAlm.Text = ""
                     End Try
                     Try
                         strCtaAlm = darAlm.GetString(2).Trim
                     Catch ex As Exception
-
+                        strCtaAlm = ""
                     End Try
                     Try
                         strNomAlm = darAlm.GetString(3).Trim
                     Catch ex As Exception
-
+                        strNomAlm = ""
                     End Try
                     bolExisteAlm = True
                 End If
@@ -218,6 +218,8 @@ Partial Public Class frmPre_Presupuesto2
                         decPiv = darIva.GetDecimal(1)
                         lblIva.Text = Format(decPiv, "###0.0000")
                     Catch ex As Exception
+                        decPiv = 0
+                        lblIva.Text = ""
                     End Try
                     bolExisteIva = True
                 End If
@@ -234,6 +236,7 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
     Private Sub Leer_PorIva()
         Try
+            decPorIva = 0
             cnnBDOpePorIva.ConnectionString = modstrcnnBDOpe
             cnnBDOpePorIva.Open()
             strPorIva = "SELECT * FROM OpeIva WHERE OpeIva_Clave = " & PreparaStr(strTabIva)

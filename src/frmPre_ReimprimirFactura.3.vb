@@ -360,10 +360,11 @@ Partial Public Class frmPre_ReimprimirFactura
             If darAlm.HasRows Then
                 If darAlm.Read Then
                     Try
-                        ' A null name leaves the previous warehouse name shown, but the warehouse
-                        ' still counts as found.
+                        ' A null name leaves the warehouse name empty, but the warehouse still counts
+                        ' as found.
                         lblAlm.Text = darAlm.GetString(1).Trim
                     Catch exc As System.Exception
+                        lblAlm.Text = ""
                     End Try
                     bolExisteAlm = True
                 End If
@@ -395,6 +396,8 @@ Partial Public Class frmPre_ReimprimirFactura
                         ' text back with CDec.
                         lblIva.Text = Format(decPiv, "###0.0000")
                     Catch exc As System.Exception
+                        decPiv = 0
+                        lblIva.Text = ""
                     End Try
                     bolExisteIva = True
                 End If
@@ -495,6 +498,7 @@ Partial Public Class frmPre_ReimprimirFactura
     Private Sub Leer_Ciudad()
         Try
             bolExisteCiu = False
+            lblCiu.Text = ""
             cnnBDOpeCiu.ConnectionString = modstrcnnBDOpe
             cnnBDOpeCiu.Open()
             strCiudades = "SELECT * FROM OpeCiu WHERE OpeCiu_Cve = " & PreparaStr(strCiu)
@@ -504,8 +508,7 @@ Partial Public Class frmPre_ReimprimirFactura
             If darCiudades.HasRows Then
                 If darCiudades.Read Then
                     Try
-                        ' A null city name clears the label; when no city row is found the label
-                        ' is not changed.
+                        ' A null city name, or no city row, leaves the label empty.
                         lblCiu.Text = darCiudades.GetString(1).Trim
                     Catch exc As System.Exception
                         lblCiu.Text = ""
