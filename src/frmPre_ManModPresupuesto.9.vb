@@ -258,6 +258,7 @@ Partial Public Class frmPre_ManModPresupuesto
 
 #Region " Calcular Inventario físico Inicial "
     Private Sub Calcular_InvFisicoInicial()
+        dasIni = New DataSet
         Try
             cnnBDOpeIni.ConnectionString = modstrcnnBDOpe
             cnnBDOpeIni.Open()

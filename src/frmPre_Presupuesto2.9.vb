@@ -191,6 +191,7 @@ Partial Public Class frmPre_Presupuesto2
     End Sub
 
     Private Sub Calcular_InvFisicoInicial()
+        dasIni = New DataSet
         Try
             cnnBDOpeIni.ConnectionString = modstrcnnBDOpe
             cnnBDOpeIni.Open()
