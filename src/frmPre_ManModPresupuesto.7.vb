@@ -460,8 +460,7 @@ Partial Public Class frmPre_ManModPresupuesto
             If intI < intReg Then grdCdx.CurrentRowIndex = intI
         Next
         lblReg.Text = davCdx.Count.ToString
-        ' With no rows, only lblReg is updated and the other total labels keep what they showed
-        ' before.
+        ' With no rows, the total labels are reset to zero and the grid position is left alone.
         If davCdx.Count > 0 Then
             lblSub.Text = Format(decTotSub, "#,##0.00").ToString
             txtIva.Text = Format(decTotIva, "#,##0.00").ToString
@@ -485,6 +484,13 @@ Partial Public Class frmPre_ManModPresupuesto
                 lblDls.Text = ""
                 lblDls.Visible = False
             End If
+        Else
+            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+            txtIva.Text = Format(decTotIva, "#,##0.00").ToString
+            decTotTot = 0
+            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
+            mDecSal = decTotTot - mdecAnt
+            lblSal.Text = Format(mDecSal, "#,##0.00")
         End If
     End Sub
     ''' <summary>

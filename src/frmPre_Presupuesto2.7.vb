@@ -446,7 +446,7 @@ Partial Public Class frmPre_Presupuesto2
             End If
         Next intI
         lblReg.Text = davCdx.Count.ToString
-        ' With no rows, every label except lblReg keeps its previous totals.
+        ' With no rows, the total labels are reset to zero and the grid position is left alone.
         If davCdx.Count > 0 Then
             lblSub.Text = Format(decTotSub, "#,##0.00").ToString
             txtIva.Text = Format(decTotIva, "#,##0.00").ToString
@@ -466,6 +466,11 @@ Partial Public Class frmPre_Presupuesto2
                 lblDls.Text = ""
                 fraDls.Visible = False
             End If
+        Else
+            lblSub.Text = Format(decTotSub, "#,##0.00").ToString
+            txtIva.Text = Format(decTotIva, "#,##0.00").ToString
+            decTotTot = 0
+            lblTot.Text = Format(decTotTot, "#,##0.00").ToString
         End If
     End Sub
     ''' <summary>
