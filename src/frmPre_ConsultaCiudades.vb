@@ -71,6 +71,7 @@ Partial Public Class frmPre_ConsultaCiudades
                     strActividad = "Reporte: Catálogo de ciudades"
                     Registra_seguridad()
                 Catch ex As Exception
+                    MessageBox.Show("Error al imprimir reporte: " & CStr(Err.Number) & " " & Err.Description, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
         End Select
 
