@@ -543,7 +543,7 @@ Partial Public Class frmPre_ManModPresupuesto
         ' the sum back. For example, 4 supplied plus 3 now gives 7. Every run adds again, so one
         ' set of lines must be posted only once.
         For intJ = 0 To davCdx.Count - 1
-            dr3 = dasCdx.Tables("tblCdx").Rows(intJ)
+            dr3 = davCdx(intJ).Row
             strClaveIns = CStr(dr3("aIns"))
             Try
                 decCan = CDec(dr3("aCan"))

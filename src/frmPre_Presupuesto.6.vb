@@ -329,12 +329,10 @@ Partial Public Class frmPre_Presupuesto
         End Try
     End Sub
     Private Sub Carga_Costo()
-        ' The loop indexes table rows with the view's count, so the view must keep the table's row
-        ' order, with no sort or filter.
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1.Item("aIns")
                         Leer_Costo_PorIva()
@@ -356,7 +354,7 @@ Partial Public Class frmPre_Presupuesto
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1.Item("aIns")
                         ' Every call multiplies again (aUni 10 with decTca 18.5 gives 185), so it

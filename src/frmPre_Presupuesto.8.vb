@@ -713,7 +713,7 @@ Partial Public Class frmPre_Presupuesto
 
         For intJ = 0 To davCdx.Count - 1
 
-            dr3 = dasCdx.Tables("tblCdx").Rows(intJ)
+            dr3 = davCdx(intJ).Row
             strClaveIns = dr3.Item("aIns")
 
             Try

@@ -204,7 +204,7 @@ Partial Public Class frmPre_Presupuesto2
         If davCdx.Count > 0 Then 'Automatico
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         Leer_Costo_PorIva()
@@ -222,7 +222,7 @@ Partial Public Class frmPre_Presupuesto2
         If davCdx.Count > 0 Then 'Automatico
             For intI = 0 To davCdx.Count - 1
                 Try
-                    dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    dr1 = davCdx(intI).Row
                     Try
                         strClaveIns = dr1("aIns")
                         dr1("aUni") = dr1("aUni") * decTca

@@ -197,12 +197,10 @@ Partial Public Class frmPre_ReimprimirFactura
         End Try
     End Sub
     Private Sub Carga_Costo()
-        ' Rows are taken by position from the table, counted by the view; the two counts match
-        ' only while the view filters out no rows.
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    Me.dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    Me.dr1 = davCdx(intI).Row
                     ' Lee el código del insumo.
                     Try
                         ' A row whose aIns cannot be read as text keeps its current aCto.
@@ -222,7 +220,7 @@ Partial Public Class frmPre_ReimprimirFactura
         If davCdx.Count > 0 Then
             For intI = 0 To davCdx.Count - 1
                 Try
-                    Me.dr1 = dasCdx.Tables("tblCdx").Rows(intI)
+                    Me.dr1 = davCdx(intI).Row
                     ' Lee el código del insumo.
                     Try
                         strClaveIns = CType(dr1.Item("aIns"), String)
