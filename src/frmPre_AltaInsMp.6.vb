@@ -283,12 +283,12 @@ Partial Public Class frmPre_AltaInsMp
             decPreRev = 0
         End Try
 
-        If chkDls.Checked = True Then
+        If chkDls.Checked = True And txtPreRev.Modified Then
             decPvd2 = decPreRev
             decPreRev = decPreRev * modTca
         End If
 
-        If chkIva.Checked = True Then
+        If chkIva.Checked = True And txtPreRev.Modified Then
             Try
                 decPreRev = decPreRev / (1 + modDecIva / 100)
             Catch ex As Exception
@@ -296,6 +296,7 @@ Partial Public Class frmPre_AltaInsMp
             End Try
         End If
         txtPreRev.Text = Format(decPreRev, "#,##0.00")
+        txtPreRev.Modified = False
         Calcular_Utilidad2()
     End Sub
 
@@ -404,12 +405,12 @@ Partial Public Class frmPre_AltaInsMp
             decPreEsp = 0
         End Try
 
-        If chkDls.Checked = True Then
+        If chkDls.Checked = True And txtPreEsp.Modified Then
             decPvd3 = decPreEsp
             decPreEsp = decPreEsp * modTca
         End If
 
-        If chkIva.Checked = True Then
+        If chkIva.Checked = True And txtPreEsp.Modified Then
             Try
                 decPreEsp = decPreEsp / (1 + modDecIva / 100)
             Catch ex As Exception
@@ -418,6 +419,7 @@ Partial Public Class frmPre_AltaInsMp
         End If
 
         txtPreEsp.Text = Format(decPreEsp, "#,##0.00")
+        txtPreEsp.Modified = False
 
         Calcular_Utilidad3()
     End Sub

@@ -213,6 +213,10 @@ Partial Public Class AltaInsumosTests
                 ' A price with IVA loses it: 116 becomes 100.
                 f.chkIva.Checked = True
                 f.txtPreEsp.Text = "116"
+                f.txtPreEsp.Modified = True
+                Sale(f.txtPreEsp)
+                ' Leaving a price box again, with nothing typed, keeps its price.
+                Sale(f.txtPreVta)
                 Sale(f.txtPreEsp)
                 strRes = f.txtPco.Text & "|" & f.txtPreVta.Text & "|" & f.lblPorVta.Text & "|" & f.txtPreRev.Text & "|" & f.txtPreEsp.Text & "|" & f.lblPreEspIva.Text
                 Pulsa(f.tbaPrincipal, 8)
