@@ -418,6 +418,9 @@ Public Class PresupuestoTests
                 f.txtDsc.Text = "10"
                 Tecla(f.txtDsc, Keys.Enter)
                 Linea(f, strIns1, "2", "100")
+                ' Enter again on the line's discounted price keeps it.
+                ClicEnLinea(f, 0)
+                Tecla(f.txtUni, Keys.Enter)
                 Pulsa(f.tbaPrincipal, 8)
             End Sub)
         Dim frm As New frmPre_Presupuesto

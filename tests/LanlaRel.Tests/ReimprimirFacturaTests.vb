@@ -35,11 +35,14 @@ Public Class ReimprimirFacturaTests
                 strRes &= "|" & f.lblReg.Text & "|" & f.lblSub.Text & "|" & f.lblImporteTexto.Text
                 f.txtNombre.Text = "NADIE " & strCli
                 strRes &= "|" & f.lblDoc.Text
+                ' A wildcard typed in the name is looked for as it is.
+                f.txtNombre.Text = "CLIENTE * " & strCli
+                strRes &= "|" & f.lblDoc.Text
             End Sub)
         Dim frmMenu As New frmPre_MenuPrincipal
         frmMenu.mnuReimprimirFactura.PerformClick()
         Termina(tmr)
-        Assert.Equal("2|2|406.00|(CUATROCIENTOS SEIS PESOS 00/100 M.N.)|1|100.00|(CIENTO DIECISEIS DOLARES 00/100 DLLS)|0", strRes)
+        Assert.Equal("2|2|406.00|(CUATROCIENTOS SEIS PESOS 00/100 M.N.)|1|100.00|(CIENTO DIECISEIS DOLARES 00/100 DLLS)|0|0", strRes)
         Assert.Equal(New String() {}, Mensajes.ToArray())
     End Sub
 
