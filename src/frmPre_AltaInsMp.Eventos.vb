@@ -6,7 +6,7 @@ Partial Public Class frmPre_AltaInsMp
 
     Dim Respuesta As Object
 
-    Private Sub frmCnt_AltaInsMp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPre_AltaInsMp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' A 64-bit process reports AMD64 and takes the 32-bit Program Files folder. Any other
         ' value takes the default folder. strPF is the base path for launching SieWcm.
@@ -69,7 +69,7 @@ Partial Public Class frmPre_AltaInsMp
         strCveProdSat = ""
 
     End Sub
-    Private Sub frmCnt_AltaConc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmPre_AltaInsMp_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Dispose_Imagen()
     End Sub
     Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick

@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Partial Public Class frmPre_ManModPresupuesto
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPre_ManModPresupuesto_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Manda llamar la clase que  lee el logo de la empresa desde la BD y exhibe en el formulario
         claExhibeLogo.clase_ExhibeLogo()
@@ -61,7 +61,7 @@ Partial Public Class frmPre_ManModPresupuesto
 
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmPre_ManModPresupuesto_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     End Sub
 
     Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick

@@ -5,7 +5,7 @@ Partial Public Class frmPre_Presupuesto
 
 #Region " Windows Form Designer generated code "
 
-    Private Sub frmCom_Compras_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub frmPre_Presupuesto_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         'Exhibe la imagen de logo tipo
         claExhibeLogo.clase_ExhibeLogo()
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -41,7 +41,7 @@ Partial Public Class frmPre_Presupuesto
         txtCli.Focus()
     End Sub
 
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Closed
+    Private Sub frmPre_Presupuesto_Closed(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Closed
     End Sub
 
     Private Sub tbaPrincipal_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick

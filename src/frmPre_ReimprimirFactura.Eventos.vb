@@ -8,7 +8,7 @@ Partial Public Class frmPre_ReimprimirFactura
     Inherits System.Windows.Forms.Form
 
     ' Eventos del Formulario.
-    Private Sub frmCom_Compras_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPre_ReimprimirFactura_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         claExhibeLogo.clase_ExhibeLogo()                         ' Exhibe el logotipo de empresa en el Formulario.
         PicLogo.Image = claExhibeLogo.clase_imgLogo
@@ -64,7 +64,7 @@ Partial Public Class frmPre_ReimprimirFactura
         ' Autoriza la captura de las opciones del Formulario.
         Autoriza_Opciones()
     End Sub
-    Private Sub frmCom_Compras_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
+    Private Sub frmPre_ReimprimirFactura_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
     End Sub
     ' Eventos de controles del Formulario.
     Private Sub tbaPrincipal_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tbaPrincipal.ButtonClick
