@@ -8,7 +8,7 @@ Partial Public Class frmPre_AltaInsMp
 
 #Region "Se transladan todos los control cuenta a aquí"
     Private Sub txtCc2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc2.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = 40 Then 'Tecla Enter Ó 40 Abajo
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then 'Tecla Enter Ó Abajo
             Select Case Len(txtCc2.Text)
                 Case 0
                     strCtaContab = txtCc1.Text
@@ -69,7 +69,7 @@ Partial Public Class frmPre_AltaInsMp
         End If
     End Sub
     Private Sub txtCc3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc3.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = 40 Then 'Tecla Enter Ó 40 Abajo
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then 'Tecla Enter Ó Abajo
             Select Case Len(txtCc3.Text)
                 Case 0
                     ' An empty third part means a two-level key; it is accepted only if it exists
@@ -147,7 +147,7 @@ Partial Public Class frmPre_AltaInsMp
         End If
     End Sub
     Private Sub txtCc4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc4.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = 40 Then 'Tecla Enter Ó 40 Abajo
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then 'Tecla Enter Ó Abajo
             Select Case Len(txtCc4.Text)
                 Case 0
                     ' An empty fourth part means a three-level key, checked the same way as a
@@ -542,7 +542,7 @@ Partial Public Class frmPre_AltaInsMp
     End Sub
 
     Private Sub txtCc1x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCc1x.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = 40 Then 'Tecla Enter Ó 40 Abajo
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then 'Tecla Enter Ó Abajo
             If Len(txtCc1x.Text) = 4 Then
                 txtcc2x.Focus()
             Else
@@ -584,7 +584,7 @@ Partial Public Class frmPre_AltaInsMp
     End Sub
 
     Private Sub txtCc2x_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtcc2x.KeyDown
-        If e.KeyCode = Keys.Enter Or e.KeyCode = 40 Then 'Tecla Enter Ó 40 Abajo
+        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then 'Tecla Enter Ó Abajo
             Select Case Len(txtcc2x.Text)
                 Case 0
                     strCtaContab = txtCc1x.Text
