@@ -246,4 +246,11 @@ Module Module1
         claRegSeg.Actividad = strActividad.Trim
         claRegSeg.Registra_Seguridad()
     End Sub
+    ''' <summary>
+    ''' Puts the wildcards of a DataView LIKE pattern ([, * and %) in brackets, so a name typed in a
+    ''' list's search box is looked for as it is.
+    ''' </summary>
+    Public Function Escapa_Comodines(ByVal strValor As String) As String
+        Return strValor.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
+    End Function
 End Module

@@ -72,7 +72,7 @@ Public Class frmPre_Consulta
     End Sub
 
     Private Sub txtFiltro_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFiltro.TextChanged
-        Dim strValor As String = txtFiltro.Text.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]")
+        Dim strValor As String = Escapa_Comodines(txtFiltro.Text.Replace("'", "''"))
         davDatos.RowFilter = If(strValor = "", "", strCampoFiltro & " LIKE '%" & strValor & "%'")
         lblReg.Text = davDatos.Count.ToString
     End Sub

@@ -1163,7 +1163,7 @@ Public Class frmPre_ConsultarFacturas
         strTip = "F"
         ' This is a prefix match using the DataView wildcard * after the typed text, so "GA" keeps
         ' names starting with GA. Single quotes typed in the name are doubled by PreparaStr.
-        strFilNombre = "(aNom LIKE " & PreparaStr(txtNombre.Text.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*") & ")"
+        strFilNombre = "(aNom LIKE " & PreparaStr(Escapa_Comodines(txtNombre.Text) & "*") & ")"
         Select Case cmbTipo.SelectedIndex
             Case 0
                 strFilTip = "(aTip = " & PreparaStr("F") & ")"

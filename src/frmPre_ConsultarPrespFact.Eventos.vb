@@ -39,7 +39,7 @@ Partial Public Class frmPre_ConsultarPrespFact
         If davDoc Is Nothing Then Exit Sub
         Dim strFiltro As String = "aFec >= #" & dtpFechaIni.Value.Date.ToString("MM/dd/yyyy") & "# AND aFec < #" & _
             dtpFechaFin.Value.Date.AddDays(1).ToString("MM/dd/yyyy") & "#"
-        If txtNombre.Text.Trim <> "" Then strFiltro &= " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "%'"
+        If txtNombre.Text.Trim <> "" Then strFiltro &= " AND aNom LIKE '%" & Escapa_Comodines(Replace(txtNombre.Text.Trim, "'", "''")) & "%'"
         If txtFactura.Text.Trim <> "" Then strFiltro &= " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'"
         If chkFac.Checked Then strFiltro &= " AND aSfa = '0'"
         Filtra_Lista(grdDoc, davDoc, strFiltro)

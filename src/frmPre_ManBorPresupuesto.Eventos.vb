@@ -95,7 +95,7 @@ Partial Public Class frmPre_ManBorPresupuesto
     ''' <summary>Applies the filters to the list and goes to its first row.</summary>
     Private Sub Procesa_grid()
         strFilFecha = "aFec >= #" & dtpFechaIni.Value.Date.ToString("MM/dd/yyyy") & "# AND aFec < #" & dtpFechaFin.Value.Date.AddDays(1).ToString("MM/dd/yyyy") & "#"
-        strFilNombre = If(txtNombre.Text.Trim = "", "", " AND aNom LIKE '%" & Replace(txtNombre.Text.Trim, "'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "%'")
+        strFilNombre = If(txtNombre.Text.Trim = "", "", " AND aNom LIKE '%" & Escapa_Comodines(Replace(txtNombre.Text.Trim, "'", "''")) & "%'")
         strFilFac = If(txtFactura.Text.Trim = "", "", " AND aFac LIKE '%" & Replace(txtFactura.Text.Trim, "'", "''") & "%'")
         strFilSfa = If(chkFac.Checked, " AND aSfa = '1'", "")
         Filtra_Lista(grdDoc, davDoc, strFilFecha & strFilNombre & strFilFac & strFilSfa)

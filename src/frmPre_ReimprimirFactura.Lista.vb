@@ -187,13 +187,9 @@ Partial Public Class frmPre_ReimprimirFactura
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString) ' cnnBDOpe
         Finally
-            If Not cmdDoc Is Nothing Then
-                cmdDoc.Dispose()
-            End If
+            If Not cmdDoc Is Nothing Then cmdDoc.Dispose()
             dapDoc.Dispose()
-            If Not darDoc Is Nothing Then
-                If darDoc IsNot Nothing Then darDoc.Close()
-            End If
+            If Not darDoc Is Nothing Then darDoc.Close()
             cnnBDOpe.Close()
             cnnBDOpe.Dispose()
         End Try
@@ -396,7 +392,7 @@ Partial Public Class frmPre_ReimprimirFactura
                 lblTit.Text = ""
         End Select
 
-        strFilNombre = "(aNom LIKE " + PreparaStr(txtNombre.Text.Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") + "*") + ")"
+        strFilNombre = "(aNom LIKE " + PreparaStr(Escapa_Comodines(txtNombre.Text) + "*") + ")"
         ' This is always added. With an empty box it becomes LIKE '*', which matches any number.
         strFilFac = "(aFac LIKE " + PreparaStr(txtFactura.Text + "*") + ")"
         ' Index 0 is invoices (F), 1 is sales notes (K), and 2 skips the type filter entirely.
