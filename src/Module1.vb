@@ -20,7 +20,8 @@ Module Module1
     Public modAccesoAutorizado As Boolean
     Public modNombreEmpresa As String
     Public modNombreUsuario As String
-    Public modPswSqlNew As String = "<sql-password>"
+    ''' <summary>The database administrator's password, from the installation's settings (app.config), not from the code.</summary>
+    Public modPswSqlNew As String
     Public modSa As String = "sa"
     ''' <summary>
     ''' The backslash and slash forms must be kept in step by hand. The Std2 and Res2 forms end with

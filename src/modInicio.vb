@@ -16,6 +16,7 @@ Module modInicio
             modstrBDCnt = .modstrBDCnt : modstrcnnBDCnt = .modstrcnnBDCnt
             modstrBDPol = .modstrBDPol : modstrcnnBDPol = .modstrcnnBDPol
             modstrBDSEG = .modstrBDSEG : modstrCnnBDSEG = .modstrCnnBDSEG
+            modPswSqlNew = .modPswSqlNew
             modClaveUsuarioAcceso = .modClaveUsuarioAcceso
             modNombreUsuarioAcceso = .modNombreUsuarioAcceso
             modNombreEmpresa = .modNombreEmpresa

@@ -82,6 +82,14 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property modPswSqlNew() As String
+            Get
+                Return CType(Me("modPswSqlNew"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("001")> _
         Public ReadOnly Property modClaveUsuarioAcceso() As String
             Get
