@@ -520,14 +520,16 @@ Partial Public Class frmPre_AltaInsMp
 
 
                 ' For dollar prices the entered amount is kept in decPcd0 and decPco becomes
-                ' pesos, e.g. 10.5 at modTca 20 gives 210.
-                If chkDls.Checked Then
+                ' pesos, e.g. 10.5 at modTca 20 gives 210. Only a typed amount is converted, so
+                ' Enter again on the amount already in pesos leaves it as it is.
+                If chkDls.Checked And txtPco.Modified Then
                     decPcd0 = decPco
                     decPco = decPco * modTca
                 End If
 
                 ' Four decimals with thousands separators, e.g. 1234.5 shows as "1,234.5000".
                 txtPco.Text = Format(decPco, "#,###,##0.0000")
+                txtPco.Modified = False
             End If
         End If
 

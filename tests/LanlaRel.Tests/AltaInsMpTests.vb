@@ -203,6 +203,9 @@ Partial Public Class AltaInsumosTests
                 ' A cost in dollars becomes pesos at the exchange rate.
                 f.chkDls.Checked = True
                 f.txtPco.Text = "10"
+                f.txtPco.Modified = True
+                Tecla(f.txtPco, Keys.Enter)
+                ' Enter again on the cost, now in pesos, keeps it.
                 Tecla(f.txtPco, Keys.Enter)
                 f.chkDls.Checked = False
                 ' Cost 200 at 50 percent gives the sale price 400, and at 40 percent the resale price 500.
