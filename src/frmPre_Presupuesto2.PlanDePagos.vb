@@ -408,14 +408,13 @@ Partial Public Class frmPre_Presupuesto2
 
         'obtenemos los valores necesarios
         Try : mdecSubX = CDec(lblSub.Text) : Catch ex As Exception : mdecSubX = 0 : End Try
-        ' Percentages become fractions rounded to two places with Math.Round's default banker's
-        ' rounding, so 12.5 becomes 0.12 and shows again as 12.00. Any text that fails to convert
-        ' counts as 0.
-        Try : mdecPorDscX = Math.Round(CDec(txtPorDsc.Text) / 100D, 2) : Catch ex As Exception : mdecPorDscX = 0 : End Try
-        Try : mdecPinsX = Math.Round(CDec(txtPins.Text) / 100D, 2) : Catch ex As Exception : mdecPinsX = 0 : End Try
-        Try : mdecPorAntX = Math.Round(CDec(txtPorAnt.Text) / 100D, 2) : Catch ex As Exception : mdecPorAntX = 0 : End Try
-        Try : mdecPorMes3X = Math.Round(CDec(txtPorInt3.Text) / 100D, 2) : Catch ex As Exception : mdecPorMes3X = 0 : End Try
-        Try : mdecPorMes12X = Math.Round(CDec(txtPorInt12.Text) / 100D, 2) : Catch ex As Exception : mdecPorMes12X = 0 : End Try
+        ' Percentages become fractions rounded to four places, the two decimals the boxes show, so
+        ' 12.5 becomes 0.125 and shows again as 12.50. Any text that fails to convert counts as 0.
+        Try : mdecPorDscX = Math.Round(CDec(txtPorDsc.Text) / 100D, 4) : Catch ex As Exception : mdecPorDscX = 0 : End Try
+        Try : mdecPinsX = Math.Round(CDec(txtPins.Text) / 100D, 4) : Catch ex As Exception : mdecPinsX = 0 : End Try
+        Try : mdecPorAntX = Math.Round(CDec(txtPorAnt.Text) / 100D, 4) : Catch ex As Exception : mdecPorAntX = 0 : End Try
+        Try : mdecPorMes3X = Math.Round(CDec(txtPorInt3.Text) / 100D, 4) : Catch ex As Exception : mdecPorMes3X = 0 : End Try
+        Try : mdecPorMes12X = Math.Round(CDec(txtPorInt12.Text) / 100D, 4) : Catch ex As Exception : mdecPorMes12X = 0 : End Try
         Try : mdecMes3X = Math.Round(CDec(txtMes3.Text), 2) : Catch ex As Exception : mdecMes3X = 0 : End Try
         Try : mdecMes12X = Math.Round(CDec(txtMes12.Text), 2) : Catch ex As Exception : mdecMes12X = 0 : End Try
         ' A term of 0 months, which the term boxes refuse, leaves the payments as they were.
@@ -461,7 +460,7 @@ Partial Public Class frmPre_Presupuesto2
         lblMes12.Text = Format(mdecTotMes12X, "#,##0.00")
 
         ' The rounded values are written back, so the boxes show exactly what was used in the
-        ' calculation, including any percentage that lost precision in the rounding above.
+        ' calculation.
         txtPorDsc.Text = Format(mdecPorDscX * 100, "#,##0.00")
         txtPins.Text = Format(mdecPinsX * 100, "#,##0.00")
         txtPorAnt.Text = Format(mdecPorAntX * 100, "#,##0.00")

@@ -88,6 +88,10 @@ Public Class Presupuesto2Tests
                 ' With chkTot the down payment and the months are taken on the discounted total.
                 f.chkTot.Checked = True
                 strRes &= "/" & f.lblPorAnt.Text & "|" & f.lblMes3.Text
+                ' A fractional percentage is kept: 12.5% of 350 is 43.75.
+                f.txtPorDsc.Text = "12.5"
+                Tecla(f.txtPorDsc, Keys.Enter)
+                strRes &= "/" & f.txtPorDsc.Text & "|" & f.lblPorDes.Text
                 ' A term of 0 months is refused, and leaving the box keeps the payments shown.
                 f.txtMes3.Text = "0"
                 Tecla(f.txtMes3, Keys.Enter)
@@ -99,7 +103,8 @@ Public Class Presupuesto2Tests
         Termina(tmr)
         ' 350 less 10% = 315; 20% down of 350 = 70; (350 - 70) x (1 + 12%/12 x 3) / 3 = 96.13.
         ' On the discounted total: 20% of 315 = 63; (315 - 63) x 1.03 / 3 = 86.52.
-        Assert.Equal("350.00|35.00|315.00|70.00|96.13/63.00|86.52/Meses de crédito inválido|86.52", strRes)
+        ' At 12.5%: 350 - 43.75 = 306.25, 20% down 61.25, (306.25 - 61.25) x 1.03 / 3 = 84.12.
+        Assert.Equal("350.00|35.00|315.00|70.00|96.13/63.00|86.52/12.50|43.75/Meses de crédito inválido|84.12", strRes)
     End Sub
 
     <Fact>
