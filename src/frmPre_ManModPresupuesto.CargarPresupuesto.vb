@@ -279,11 +279,13 @@ Partial Public Class frmPre_ManModPresupuesto
                     End Try
                     decTotIva = CDec(txtIva.Text)
                     If radD.Checked Then
-                        ' If decTca is 0 this throws. The outer handler then shows the error and
-                        ' leaves the remaining header fields unread.
+                        ' The stored tax is divided by the quote's own rate (column 4), taken as 1
+                        ' when missing or below 1.
+                        Try : decTca = darDoc.GetDecimal(4) : Catch ex As Exception : decTca = 1 : End Try
+                        If decTca < 1 Then decTca = 1
                         decTotIva = decTotIva / decTca
                     End If
-                    ' For example, a stored tax total of 160 with decTca 20 is shown as 8.00.
+                    ' For example, a stored tax total of 160 at a rate of 20 is shown as 8.00.
                     txtIva.Text = Format(decTotIva, "#,##0.00")
                     Try
                         txtTabIva.Text = darDoc.GetString(8)

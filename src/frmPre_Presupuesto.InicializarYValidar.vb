@@ -540,8 +540,11 @@ Partial Public Class frmPre_Presupuesto
                     End Try
                     decTotIva = CDec(txtIva.Text)
                     If radD.Checked = True Then
-                        ' In dollar mode the stored tax is divided by the current decTca. For
-                        ' example, 1,800 at 18.0000 shows 100.00.
+                        ' In dollar mode the stored tax is divided by the quote's own rate (column
+                        ' 4), taken as 1 when missing or below 1. For example, 1,800 at 18.0000
+                        ' shows 100.00.
+                        Try : decTca = darDoc.GetDecimal(4) : Catch ex As Exception : decTca = 1 : End Try
+                        If decTca < 1 Then decTca = 1
                         decTotIva = CDec(decTotIva / decTca)
                     End If
                     txtIva.Text = Format(CDec(decTotIva), "#,##0.00")

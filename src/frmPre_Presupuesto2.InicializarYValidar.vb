@@ -576,10 +576,13 @@ Partial Public Class frmPre_Presupuesto2
 
                     decTotIva = CDec(txtIva.Text)
 
-                    ' In dollars, the stored IVA is divided by decTca. For example, 1600 / 20 =
-                    ' 80, shown as "80.00"; 1234.5 is shown as "1,234.50".
+                    ' In dollars, the stored IVA is divided by the quote's own rate (column 4),
+                    ' taken as 1 when missing or below 1. For example, 1600 / 20 = 80, shown as
+                    ' "80.00"; 1234.5 is shown as "1,234.50".
                     If radD.Checked Then
                         'Valida si la factura está en dólares
+                        Try : decTca = darDoc.GetDecimal(4) : Catch ex As Exception : decTca = 1 : End Try
+                        If decTca < 1 Then decTca = 1
                         decTotIva = decTotIva / decTca
                     End If
 
